@@ -347,7 +347,7 @@ Public Class frmAdressbuch
                                     End Select
 
                                     ' Yes adds the row and No skips it. Cancel stops reading, and
-                                    ' rows already added stay in the table.
+                                    ' rows already added stay in the table and are stored.
                                     If MsgBoxErgebnis = MsgBoxResult.Yes Then
                                         ' === Datensatz soll eingefügt werden
                                         TabelleAdressbuch.Rows.Add(AdressBuchNeu)
@@ -356,6 +356,7 @@ Public Class frmAdressbuch
                                         ' === Einlesen der Datei abbrechen
                                         ' Tabellenanzeige erneuern
                                         Erneuern_TabellenAnzeige()
+                                        AdressBuchAenderung = True
 
                                         Exit Sub
 
@@ -664,7 +665,7 @@ Public Class frmAdressbuch
 
         ' Clicking the ID column header rebuilds the display in table order. Because that column
         ' cannot be sorted, this is how a sort is removed.
-        nSpalteNr = grdAdressen.HitTest(e.X, e.Y).ColumnIndex
+        nSpalteNr = e.ColumnIndex
 
         ' == Tabellenanzeige erneuern um Soritierung zurückzusetzen
         If nSpalteNr = 0 Then
@@ -713,9 +714,7 @@ Public Class frmAdressbuch
 
         '== Ermiteln des Index der Tabelle
         Try
-            ' The grid row number is kept so that the same position can be selected again after
-            ' the rebuild. Because the rebuilt view is unsorted, that position then holds the
-            ' entry at that table index.
+            ' The rebuilt view below is unsorted, so its row YNeu holds the changed entry.
             YNummer = grdAdressen.CurrentRow.Index
             YNeu = ErmTabellenIndex(YNummer, grdAdressen, TabelleAdressbuch)
         Catch ex As Exception
@@ -735,8 +734,8 @@ Public Class frmAdressbuch
             Erneuern_TabellenAnzeige()
 
             Try
-                grdAdressen.Rows(YNummer).Selected = True
-                grdAdressen.CurrentCell = grdAdressen.Item(0, YNummer)
+                grdAdressen.Rows(YNeu).Selected = True
+                grdAdressen.CurrentCell = grdAdressen.Item(0, YNeu)
                 Call grdAdressen_SelectionChanged(sender, e)
             Catch ex As Exception
 
@@ -817,7 +816,8 @@ Public Class frmAdressbuch
                                     ' into position j. For example, with three lists where list 1
                                     ' holds only this ID, list 1 is removed and the former list 2
                                     ' is checked as j = 1.
-                                    If j > UBound(Verteiler) Then Exit Do
+                                    ' Removing the last list sets Verteiler to Nothing.
+                                    If IsNothing(Verteiler) OrElse j > UBound(Verteiler) Then Exit Do
                                     If IsNothing(Verteiler(j).IDNummern) = False Then
                                         Dim IDIndex As Integer = -1
                                         Dim k As Integer
@@ -835,6 +835,7 @@ Public Class frmAdressbuch
                                             If UBound(Verteiler(j).IDNummern) = 0 Then
                                                 ' === Löschen des gesamten Verteilers
                                                 Call Entferne_Verteiler(j, Verteiler)
+                                                If IsNothing(Verteiler) OrElse StandardEinstellungen.StdVerteiler > UBound(Verteiler) Then StandardEinstellungen.StdVerteiler = 0
                                             Else
                                                 ' === Löschen des Eintrages
                                                 Call Entferne_VektorKomponente(Verteiler(j).IDNummern, k)

@@ -206,14 +206,28 @@ Public Class frmAdressbuchBrief
         End If
     End Sub
 
+    Private Sub cmbAnrede_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAnrede.SelectedIndexChanged
+        Call Zeichne_Vorschau_Brief()
+    End Sub
+
+    Private Sub mnuHilfe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHilfe.Click
+        Select Case StandardEinstellungen.Sprache
+            Case "Deutsch"
+                System.Diagnostics.Process.Start("source\hilfe\adressb_01.htm")
+            Case "English"
+                System.Diagnostics.Process.Start("source\hilfe\adressb_eng_01.htm")
+            Case Else
+                System.Diagnostics.Process.Start("source\hilfe\adressb_01.htm")
+        End Select
+    End Sub
+
     Private Sub txtInhalt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtInhalt.TextChanged
         Call Zeichne_Vorschau_Brief()
     End Sub
 
     Private Sub cmdSchrift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSchrift.Click
-        ' The dialog result is not checked. After Cancel, the dialog still returns the previous
-        ' font, which is then stored again.
-        dlgFontBrief.ShowDialog()
+        ' Cancel keeps the current font.
+        If dlgFontBrief.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         StandardEinstellungen.SchriftArtText = dlgFontBrief.Font.Name
         StandardEinstellungen.SchriftGradText = dlgFontBrief.Font.Size
         ' Style.ToString gives "Regular", "Bold", "Italic" or "Bold, Italic", which are the values
@@ -239,23 +253,20 @@ Public Class frmAdressbuchBrief
             End Select
         End If
 
-        ' Printing only happens when SelVerteiler is -1 or greater.
-        If SelVerteiler > -1 Then
-            Select Case StandardEinstellungen.Sprache
-                Case "Deutsch"
-                    ' The job name is "Brief_" followed by the date as yyyyMMdd.
-                    prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
-                Case "English"
-                    prtDocVorschau.DocumentName = "Letter_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
-                Case Else
-                    prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
-            End Select
-            ' The print dialog changes the settings of prtDocVorschau itself, including the
-            ' orientation checked in PrintPage.
-            dlgPrintBrief.Document = prtDocVorschau
-            If dlgPrintBrief.ShowDialog = Windows.Forms.DialogResult.OK Then
-                prtDocVorschau.Print()
-            End If
+        Select Case StandardEinstellungen.Sprache
+            Case "Deutsch"
+                ' The job name is "Brief_" followed by the date as yyyyMMdd.
+                prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
+            Case "English"
+                prtDocVorschau.DocumentName = "Letter_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
+            Case Else
+                prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
+        End Select
+        ' The print dialog changes the settings of prtDocVorschau itself, including the
+        ' orientation checked in PrintPage.
+        dlgPrintBrief.Document = prtDocVorschau
+        If dlgPrintBrief.ShowDialog = Windows.Forms.DialogResult.OK Then
+            prtDocVorschau.Print()
         End If
     End Sub
 
@@ -396,7 +407,7 @@ Public Class frmAdressbuchBrief
         Dim i As Integer
         Dim StdFormVorlIndex As Integer
         Dim strTempZeile(0) As String
-        Dim LogoAufzeichnen As Boolean
+        Dim LogoAufzeichnen As Boolean = True
         Dim StrTemp As String
         Dim Adresse As String
 
@@ -1236,7 +1247,7 @@ Public Class frmAdressbuchBrief
                             Exit Sub
                         End If
                         TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntText).Height
-                        If TextPosition_Oben >= FussZeilen_Position Then
+                        If TextPosition_Oben >= FussZeilen_Position And i < UBound(DruckTextZeilen) Then
                             DruckZeilenRest = ""
                             DruckZeilenIndex = i + 1
                             SeitenNr = SeitenNr + 1
@@ -1249,6 +1260,8 @@ Public Class frmAdressbuchBrief
             DruckZeilenIndex = 0
             DruckZeilenRest = ""
             InhaltGedruckt = True
+            ' Letzte Seite: der nächste Druck beginnt wieder mit Seite eins
+            SeitenNr = 0
         End If
     End Sub
 

@@ -230,15 +230,14 @@ Public Class frmAdressbuchSerienBrief
     End Sub
 
     ''' <summary>
-    ''' The dialog result is not checked; the Font property is read after the dialog closes in
-    ''' either case.
+    ''' Cancel in the dialog keeps the current font.
     ''' </summary>
     Private Sub cmdSchrift_Click(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) _
                                  Handles cmdSchrift.Click
 
         ' Anzeigen des Auswahlfensters
-        dlgFontSerienBrief.ShowDialog()
+        If dlgFontSerienBrief.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
         ' Speicher die ausgewählten Werte in die globale Variable StandardEinstellungen
         StandardEinstellungen.SchriftArtText = dlgFontSerienBrief.Font.Name
@@ -418,7 +417,7 @@ Public Class frmAdressbuchSerienBrief
     ''' reached, so only one page is ever shown.
     ''' </summary>
     Private Sub Zeichne_Vorschau_SerienBrief()
-        Dim First As Boolean                               ' Wird gesetzt, solange der Text noch auf die Seite passt
+        Dim First As Boolean = True                        ' Wird gesetzt, solange der Text noch auf die Seite passt
         Dim RestText As String                             ' Enthält die restlichen auszugebenden Zeichen einer Zeile
         Dim Breiter As Single                              ' Breite des Bildes in mm
         Dim WFarbe As New SolidBrush(Color.White)

@@ -12,8 +12,8 @@ Public Class frmAdressbuchSerienEMail
                 cmbVerteiler.Items.Add(Verteiler(x).Name)
             Next x
 
-            ' The first list is preselected. With no lists the combo stays empty.
-            cmbVerteiler.SelectedIndex = 0
+            ' The default group from the options is preselected. With no lists the combo stays empty.
+            cmbVerteiler.SelectedIndex = StandardEinstellungen.StdVerteiler
         End If
     End Sub
 
@@ -24,14 +24,14 @@ Public Class frmAdressbuchSerienEMail
         NewVerteiler.ShowDialog()
 
         ' The lists may have been changed in the management dialog, so the combo is rebuilt, and
-        ' the selection goes back to the first list.
+        ' the selection goes back to the default group.
         cmbVerteiler.Items.Clear()
         If IsNothing(Verteiler) = False Then
             For x = 0 To UBound(Verteiler)
                 cmbVerteiler.Items.Add(Verteiler(x).Name)
             Next x
 
-            cmbVerteiler.SelectedIndex = 0
+            cmbVerteiler.SelectedIndex = StandardEinstellungen.StdVerteiler
         End If
     End Sub
 

@@ -94,9 +94,8 @@ Public Class frmAdressbuchSuchen
                     Case Else
                         MsgBox("Die Suche lieferte kein weiteres Ergebnis.", , MsgTitle)
                 End Select
-                ' Set to 0, not -1, after the last hit, so the next click goes on with the same
-                ' term instead of counting as a fresh search.
-                Index = 0
+                ' Set to -1 after the last hit, so the next click starts again at the first row.
+                Index = -1
             Else
                 ' Index counts rows of TabelleAdressbuch, not of the grid, so the grid row is
                 ' looked up separately. -1 means the row is not in the grid, and then nothing is

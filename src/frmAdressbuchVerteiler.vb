@@ -93,7 +93,7 @@ Public Class frmAdressbuchVerteiler
     Private Sub grdLinks_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdLinks.ColumnHeaderMouseClick
         'Spaltenwert in Index gleich Spaltenposition
         Dim Index As Integer
-        Index = grdLinks.HitTest(e.X, e.Y).ColumnIndex
+        Index = e.ColumnIndex
 
         'Wenn die erste Spalte geklickt wird, sortiere Tabelle nach ID-Nr.
         If Index = 0 Then
@@ -106,7 +106,7 @@ Public Class frmAdressbuchVerteiler
     Private Sub grdRechts_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdRechts.ColumnHeaderMouseClick
         'Spaltenwert in Index gleich Spaltenposition
         Dim Index As Integer
-        Index = grdRechts.HitTest(e.X, e.Y).ColumnIndex
+        Index = e.ColumnIndex
 
         'Wenn die erste Spalte geklickt wird, sortiere Tabelle nach ID-Nr.
         If Index = 0 Then
@@ -701,6 +701,9 @@ Public Class frmAdressbuchVerteiler
             ' therefore clears every group in Verteiler.
             Verteiler_1 = Nothing
         End If
+        ' A deleted default group must not leave its index past the end.
+        If IsNothing(Verteiler) OrElse StandardEinstellungen.StdVerteiler > UBound(Verteiler) Then StandardEinstellungen.StdVerteiler = 0
+        If IsNothing(Verteiler) OrElse TempStandardEinstellungen.StdVerteiler > UBound(Verteiler) Then TempStandardEinstellungen.StdVerteiler = 0
     End Sub
     '--------------------------------------------------------------------------------
     Private Sub Erneuern_TabellenVerteiler()

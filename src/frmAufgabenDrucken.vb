@@ -299,13 +299,13 @@ Public Class frmAufgabenDrucken
                         If Not IsNothing(Zeilen) Then
                             For i = 0 To UBound(Zeilen)
                                 Call Schreibe_TextMitUmbruch(Zeilen(i), e.Graphics, sLinkerRand, sRechterRand, sOberePosition, sUntererPos, DruckZeilenAbstand, sDruckschrift, Umbruch, Uberlauf)
-                                ' If Umbruch comes back False, the page ends at this line. An
-                                ' Lf/Cr pair is added to Uberlauf. Line i and the lines after it
-                                ' are carried over only when more than one line is left.
+                                ' If Umbruch comes back False, the page ends at this line. Uberlauf
+                                ' already holds the unprinted rest of line i, so an Lf/Cr pair and
+                                ' only the lines after i are carried over.
                                 If Umbruch = False Then
                                     Uberlauf = Uberlauf & ControlChars.Lf & ControlChars.Cr
                                     If UBound(Zeilen) > i Then
-                                        For j = i To UBound(Zeilen)
+                                        For j = i + 1 To UBound(Zeilen)
                                             Uberlauf = Uberlauf & Zeilen(j) & ControlChars.Lf & ControlChars.Cr
                                         Next
                                     End If
@@ -375,12 +375,12 @@ Public Class frmAufgabenDrucken
                         If Not IsNothing(Zeilen) Then
                             For i = 0 To UBound(Zeilen)
                                 Call Schreibe_TextMitUmbruch(Zeilen(i), e.Graphics, sLinkerRand, sRechterRand, sOberePosition, sUntererPos, DruckZeilenAbstand, sDruckschrift, Umbruch, Uberlauf)
-                                ' As with active tasks, False ends the page and carries line i
-                                ' onward into Uberlauf.
+                                ' As with active tasks, False ends the page and carries the rest
+                                ' of line i and the lines after it onward in Uberlauf.
                                 If Umbruch = False Then
                                     Uberlauf = Uberlauf & ControlChars.Lf & ControlChars.Cr
                                     If UBound(Zeilen) > i Then
-                                        For j = i To UBound(Zeilen)
+                                        For j = i + 1 To UBound(Zeilen)
                                             Uberlauf = Uberlauf & Zeilen(j) & ControlChars.Lf & ControlChars.Cr
                                         Next
                                     End If

@@ -75,13 +75,13 @@ Public Class frmOptionen
         End If
     End Sub
 
-    Private Sub lnkPersEMailWert_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkPersEMailWert_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPersEMailWert.LinkClicked
         If lnkPersEMailWert.Text <> "" Then
             System.Diagnostics.Process.Start("mailto:" & lnkPersEMailWert.Text)
         End If
     End Sub
 
-    Private Sub lnkPersInternetWert_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkPersInternetWert_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPersInternetWert.LinkClicked
         If lnkPersInternetWert.Text <> "" Then
             System.Diagnostics.Process.Start(lnkPersInternetWert.Text)
         End If

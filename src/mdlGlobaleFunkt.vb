@@ -140,7 +140,8 @@ Module mdlGlobaleFunkt
 
 
     ''' <summary>
-    ''' Splits the text into lines at each LF. A CR before the LF stays at the end of the line text.
+    ''' Splits the text into lines at each LF. Every CR is dropped, as libgdiplus would draw it as a
+    ''' line break.
     ''' The result always has at least one element: empty text or Nothing gives one empty string,
     ''' and a trailing LF gives a trailing empty element. Example: "a" &amp; vbLf &amp; "b" &amp;
     ''' vbLf gives {"a", "b", ""}.
@@ -166,7 +167,7 @@ Module mdlGlobaleFunkt
                 TextZeile = "" 'für die nächsten Eingabe reinitialisieren
                 ZeilenIndex = ZeilenIndex + 1 'nächste Zeile
 
-            Else
+            ElseIf TextFeld.Substring(i, 1) <> vbCr Then
                 TextZeile = TextZeile & TextFeld.Substring(i, 1)
             End If
         Next i
@@ -197,6 +198,9 @@ Module mdlGlobaleFunkt
         Dim ZeilenPosAktuell As Single
         Dim ZeilenAbstand As Single
         Dim IstNeueZeile As Boolean
+        ' Typographic measure that counts a trailing space, for the pen advance below.
+        Dim MitTrennzeichen As New StringFormat(StringFormat.GenericTypographic)
+        MitTrennzeichen.FormatFlags = MitTrennzeichen.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
 
         Zeile = ""
         ZeilenAbstand = ZeilenAbstandRel * Graph.MeasureString("X", DruckFont).Height
@@ -234,9 +238,11 @@ Module mdlGlobaleFunkt
                         ' the line already drawn exists only as the pen position ZeilenPosAktuell.
                         If ZeilenPosAktuell + Graph.MeasureString(Zeile, DruckFont).Width <= X_Ende Then 'Leerzeichen auch noch auf der Zeile
                             Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
-                            ' The pen advances by the word's width without its trailing separator
-                            ' character, measured with the same font used for drawing.
-                            ZeilenPosAktuell = ZeilenPosAktuell + Graph.MeasureString(Mid(Zeile, 1, Len(Zeile) - 1), DruckFont).Width
+                            ' The pen advances by the word's width at least, measured with the
+                            ' same font used for drawing. GDI+ on Windows pads that width, which
+                            ' leaves the gap; where the padding is missing (libgdiplus), the
+                            ' width of the word with its separator is taken instead.
+                            ZeilenPosAktuell = ZeilenPosAktuell + Math.Max(Graph.MeasureString(Mid(Zeile, 1, Len(Zeile) - 1), DruckFont).Width, Graph.MeasureString(Zeile, DruckFont, PointF.Empty, MitTrennzeichen).Width)
                             IstNeueZeile = False
                         Else 'Leerzeichen entfernt neue Zeile
                             ZeilenPosAktuell = X_Start
@@ -245,11 +251,12 @@ Module mdlGlobaleFunkt
                             ' line that continues to the right is never checked against Y_Ende.
                             If Y <= Y_Ende Then 'Wort passt noch in die Zeile
                                 Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
-                                ZeilenPosAktuell = ZeilenPosAktuell + Graph.MeasureString(Mid(Zeile, 1, Len(Zeile) - 1), DruckFont).Width
+                                ZeilenPosAktuell = ZeilenPosAktuell + Math.Max(Graph.MeasureString(Mid(Zeile, 1, Len(Zeile) - 1), DruckFont).Width, Graph.MeasureString(Zeile, DruckFont, PointF.Empty, MitTrennzeichen).Width)
                                 IstNeueZeile = False
                             Else 'Der Inhalt passt nicht mehr in den Druckrahmen -> Ende
                                 Abgeschlossen = False 'Der Text quillt aus dem Rahmen
-                                ZeilenRest = Mid(SchreibText, i, Len(SchreibText) - i)
+                                ' The rest starts with the word that did not fit, separator included.
+                                ZeilenRest = Zeile & Mid(SchreibText, i + 1)
                                 Exit Do
                             End If
                         End If
@@ -358,18 +365,18 @@ Module mdlGlobaleFunkt
         ' Substring, which throws ArgumentOutOfRangeException on an empty string. Because And does
         ' not short-circuit, both Substring calls always run.
         Dim i As Integer 'Zählindex
+        'Letzte Zeile bereits gefunden -> kein weiteres Ergebnis
+        If Index >= TabelleAdressbuch.Rows.Count - 1 Then Index = -1 : Exit Sub
         'Führende Jokerzeichen setzen
         If SuchText.Substring(0, 1) = "*" And Not (SuchText.Substring(Len(SuchText) - 1, 1) = "*") Then
             ' Only the leading "*" is removed, so "*Mann" becomes "mann".
             SuchText = SuchText.ToLower.Substring(1, Len(SuchText) - 1)
-            ' Only tables with more than one row are searched. With zero or one row, Index is
-            ' returned unchanged rather than set to -1, so a single-row table never reports a hit.
-            If TabelleAdressbuch.Rows.Count > 1 Then
+            If TabelleAdressbuch.Rows.Count > 0 Then
                 ' The search resumes after Index, so a caller can pass back the returned index to
                 ' step through successive matches. A match leaves the loop through Exit For before
                 ' the end-of-table check, so -1 is written only after the last row has been tested
-                ' without a match. If Index already points at the last row, the loop does not run
-                ' and Index stays as it was.
+                ' without a match. If Index already points at the last row, -1 is returned at the
+                ' start of the routine.
                 For i = Index + 1 To TabelleAdressbuch.Rows.Count - 1
                     Select Case Kategorie
                         ' Column 0 and columns 2 through 11 are tested in order, and column 1 is
@@ -599,7 +606,7 @@ Module mdlGlobaleFunkt
             ' Both wildcards are removed, so "*mann*" becomes "mann", and InStr finds it anywhere
             ' in the field.
             SuchText = SuchText.ToLower.Substring(1, Len(SuchText) - 2)
-            If TabelleAdressbuch.Rows.Count > 1 Then
+            If TabelleAdressbuch.Rows.Count > 0 Then
                 For i = Index + 1 To TabelleAdressbuch.Rows.Count - 1
                     Select Case Kategorie
                         Case "Alles"
@@ -697,7 +704,7 @@ Module mdlGlobaleFunkt
             ' Only the trailing "*" is removed, so "Hof*" becomes "hof", compared with the first
             ' Len(SuchText) characters of the field.
             SuchText = SuchText.ToLower.Substring(0, Len(SuchText) - 1)
-            If TabelleAdressbuch.Rows.Count > 1 Then
+            If TabelleAdressbuch.Rows.Count > 0 Then
                 For i = Index + 1 To TabelleAdressbuch.Rows.Count - 1
                     Select Case Kategorie
                         Case "Alles"
@@ -918,7 +925,7 @@ Module mdlGlobaleFunkt
         Else
             ' Without wildcards the whole field must equal the text, apart from case.
             SuchText = SuchText.ToLower
-            If TabelleAdressbuch.Rows.Count > 1 Then
+            If TabelleAdressbuch.Rows.Count > 0 Then
                 For i = Index + 1 To TabelleAdressbuch.Rows.Count - 1
                     Select Case Kategorie
                         Case "Alles"

@@ -1,0 +1,176 @@
+Public Class AufgabenTests
+
+    Private Haupt As frmHaupt = Starte()
+
+    ''' <summary>Opens the task window from the main menu and runs Aktion on it while it is shown.</summary>
+    Private Sub InAufgaben(ByVal Aktion As Action(Of frmAufgaben))
+        Beantworte(Fenster(Aktion))
+        Haupt.mnuAufgaben.PerformClick()
+        AlleBeantwortet()
+    End Sub
+
+    Private Sub NeueAufgabe(ByVal a As frmAufgaben, ByVal Thema As String, ByVal Beschreibung As String, ByVal Termin As Date, ByVal Erinnerung As Integer)
+        Beantworte(Fenster(Of frmAufgabenEintrag)(Sub(e)
+                                                      e.txtKurzBeschr.Text = Thema
+                                                      e.txtBeschr.Text = Beschreibung
+                                                      e.dtpAufgabeTermin.Value = Termin
+                                                      e.cmbErinnerung.SelectedIndex = Erinnerung
+                                                      e.cmdOK.PerformClick()
+                                                  End Sub))
+        a.cmdNeu.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub NeueAufgabe_ErscheintInDerListe()
+        Dim Liste As List(Of String) = Nothing
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Steuer", "Belege sammeln", #3/1/2027#, 2)
+                       Liste = Zeilen(a.grdAufgabenAktiv)
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Single(Liste)
+        Assert.StartsWith("1|", Liste(0))
+        Assert.Contains("|Steuer|", Liste(0))
+        Assert.Equal("Belege sammeln", TabelleAufgabenAktiv.Rows(0)("Beschreibung"))
+        Assert.Equal(#3/1/2027#, CDate(TabelleAufgabenAktiv.Rows(0)("Termin")).Date)
+        Assert.Equal("2", TabelleAufgabenAktiv.Rows(0)("Erinnerung"))
+        Assert.Equal("Steuer", CStr(Haupt.grdAufgaben.Rows(0).Cells(1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub NeueAufgabe_OhneThema_GibtMeldung()
+        InAufgaben(Sub(a)
+                       Beantworte(Fenster(Of frmAufgabenEintrag)(Sub(e) e.cmdOK.PerformClick()), Knopf(DialogResult.Cancel))
+                       a.cmdNeu.PerformClick()
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Equal({"Please enter a subject for the new task!"}, Meldungen)
+        Assert.Empty(TabelleAufgabenAktiv.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub Aendern_UeberschreibtDieWerte()
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Alt", "alte Beschreibung", #1/2/2027#, 0)
+                       NeueAufgabe(a, "Zweite", "", #1/3/2027#, 0)
+                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
+                       Beantworte(Fenster(Of frmAufgabenEintrag)(Sub(e)
+                                                                     Assert.Equal("Alt", e.txtKurzBeschr.Text)
+                                                                     e.txtKurzBeschr.Text = "Neu"
+                                                                     e.txtBeschr.Text = "neue Beschreibung"
+                                                                     e.dtpAufgabeTermin.Value = #2/5/2027#
+                                                                     e.cmbErinnerung.SelectedIndex = 3
+                                                                     e.cmdOK.PerformClick()
+                                                                 End Sub))
+                       a.cmdAendern.PerformClick()
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Equal(2, TabelleAufgabenAktiv.Rows.Count)
+        Dim Zeile As DataRow = TabelleAufgabenAktiv.Rows(0)
+        Assert.Equal({"1", "Neu", "neue Beschreibung", "3"}, {Zeile("ID"), Zeile("Thema"), Zeile("Beschreibung"), Zeile("Erinnerung")})
+        Assert.Equal(#2/5/2027#, CDate(Zeile("Termin")).Date)
+        Assert.Equal("Zweite", TabelleAufgabenAktiv.Rows(1)("Thema"))
+    End Sub
+
+    <Fact>
+    Public Sub Erledigt_VerschiebtInsArchiv()
+        Dim Archiv As List(Of String) = Nothing
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Bleibt", "", Today, 0)
+                       NeueAufgabe(a, "Fertig", "", Today, 0)
+                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(1).Cells(0)
+                       a.cmdErledigt.PerformClick()
+                       Archiv = Zeilen(a.grdAufgabenArchiv)
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Equal({"Bleibt"}, TabelleAufgabenAktiv.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Thema"))))
+        Assert.Single(Archiv)
+        Assert.Equal("Fertig", TabelleAufgabenArchiv.Rows(0)("Thema"))
+        Assert.Equal(Today, CDate(TabelleAufgabenArchiv.Rows(0)("DatumErledigt")))
+        ' Read_Aufgaben needs a date in the archive after a restart.
+        Haupt = Neustart(Haupt)
+        Assert.Equal(Today, CDate(TabelleAufgabenArchiv.Rows(0)("DatumErledigt")))
+    End Sub
+
+    <Theory>
+    <InlineData(DialogResult.Yes, 0)>
+    <InlineData(DialogResult.No, 1)>
+    Public Sub Loeschen_NurNachJa(ByVal Antwort As DialogResult, ByVal Bleiben As Integer)
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Weg", "", Today, 0)
+                       a.grdAufgabenAktiv.Rows(0).Selected = True
+                       Beantworte(Knopf(Antwort))
+                       a.cmdLoeschen.PerformClick()
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Equal(Bleiben, TabelleAufgabenAktiv.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Loeschen_ImArchiv()
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "A", "", Today, 0)
+                       NeueAufgabe(a, "B", "", Today, 0)
+                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
+                       a.cmdErledigt.PerformClick()
+                       a.tabAufgaben.SelectedIndex = 1
+                       a.grdAufgabenArchiv.Rows(0).Selected = True
+                       Beantworte(Knopf(DialogResult.Yes))
+                       a.cmdLoeschen.PerformClick()
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Empty(TabelleAufgabenArchiv.Rows)
+        Assert.Equal("B", TabelleAufgabenAktiv.Rows(0)("Thema"))
+    End Sub
+
+    <Fact>
+    Public Sub OK_BleibtNachNeustart_Abbrechen_Verwirft()
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Gespeichert", "Text", #6/7/2027#, 1)
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Verworfen", "", Today, 0)
+                       a.grdAufgabenAktiv.Rows(0).Selected = True
+                       a.grdAufgabenAktiv.Rows(1).Selected = False
+                       Beantworte(Knopf(DialogResult.Yes))
+                       a.cmdLoeschen.PerformClick()
+                       a.cmdAbbrechen.PerformClick()
+                   End Sub)
+        Haupt = Neustart(Haupt)
+        Assert.Equal(1, TabelleAufgabenAktiv.Rows.Count)
+        Assert.Equal({"Gespeichert", "Text", "1"}, {TabelleAufgabenAktiv.Rows(0)("Thema"), TabelleAufgabenAktiv.Rows(0)("Beschreibung"), TabelleAufgabenAktiv.Rows(0)("Erinnerung")})
+        Assert.Equal("Gespeichert", CStr(Haupt.grdAufgaben.Rows(0).Cells(1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Export_AktivUndArchiv()
+        Dim Aktiv As String = Path.Combine(NeuerOrdner(), "aktiv.csv")
+        Dim Archiv As String = Path.Combine(NeuerOrdner(), "archiv.csv")
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Eins", "Zeile1" & vbLf & "Zeile2", #4/4/2027#, 0)
+                       NeueAufgabe(a, "Zwei", "", #4/5/2027#, 0)
+                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(1).Cells(0)
+                       a.cmdErledigt.PerformClick()
+                       Beantworte(Fenster(Of frmAufgabenExport)(Sub(x) x.cmdOK.PerformClick()), Datei(Aktiv))
+                       a.cmdExport.PerformClick()
+                       Beantworte(Fenster(Of frmAufgabenExport)(Sub(x)
+                                                                    x.rdbAufgabenArchiv.Checked = True
+                                                                    x.cmdOK.PerformClick()
+                                                                End Sub), Datei(Archiv))
+                       a.cmdExport.PerformClick()
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Dim AktivZeilen() As String = File.ReadAllLines(Aktiv)
+        Assert.Equal(2, AktivZeilen.Length)
+        Assert.Equal("ID;Date;Subject;Description;Due-date", AktivZeilen(0))
+        Assert.StartsWith("1;", AktivZeilen(1))
+        Assert.Contains(";Eins;Zeile1 Zeile2;", AktivZeilen(1))
+        Dim ArchivZeilen() As String = File.ReadAllLines(Archiv)
+        Assert.Equal(2, ArchivZeilen.Length)
+        Assert.Equal("ID;Date;Subject;Description;Due-date; Date completed", ArchivZeilen(0))
+        Assert.Contains(";Zwei;;", ArchivZeilen(1))
+        Assert.Equal(Today, CDate(ArchivZeilen(1).Split(";"c)(5)))
+    End Sub
+
+End Class
