@@ -78,6 +78,8 @@ Public Class frmAdressbuch
             StandardEinstellungen.AdrSortierung = 0
             StandardEinstellungen.AdrSortierungRichtung = 1
         End Try
+        ' Mono keeps SortedColumn after the grid is rebuilt unsorted; the view's Sort is empty then.
+        If ViewTabelleAdressbuchAnzeige.Sort = "" Then StandardEinstellungen.AdrSortierung = 0
 
     End Sub
 

@@ -13,12 +13,16 @@ Friend Module Hilfen
     Friend Meldungen As New List(Of String)
     Private ReadOnly Fehler As New List(Of Exception)
     Private ReadOnly Antworten As New Queue(Of Action(Of Form))
-    Private ReadOnly Bekannt As New HashSet(Of Form)
+    Private ReadOnly Bekannt As New Dictionary(Of Form, DateTime)
     Private Uhr As Timer
 
     ''' <summary>Empties the global state, points the program at Ordner (a new folder when
     ''' Nothing) and opens the main window as the program starts it.</summary>
     Friend Function Starte(Optional ByVal Ordner As String = Nothing) As frmHaupt
+        ' Windows left from an earlier start are closed first, each writing to its own folder.
+        For Each Offen In Application.OpenForms.Cast(Of Form).ToArray()
+            Offen.Close()
+        Next
         If Ordner Is Nothing Then Ordner = NeuerOrdner()
         HomePfad = Ordner
         AdressKategorien = Nothing
@@ -28,15 +32,23 @@ Friend Module Hilfen
         AdressBuchAenderung = False
         Meldungen.Clear()
         Antworten.Clear()
+        If Environment.GetEnvironmentVariable("BO_DEBUG") <> "" Then Fehler.ForEach(Sub(x) Console.WriteLine("STALE " & x.ToString()))
         Fehler.Clear()
         If Uhr IsNot Nothing Then Uhr.Dispose()
         Uhr = New Timer With {.Interval = 50}
         AddHandler Uhr.Tick, AddressOf Uhr_Tick
         Uhr.Start()
+        ' Without a handler Mono ends every window on an exception in an event.
+        RemoveHandler Application.ThreadException, AddressOf Ausnahme
+        AddHandler Application.ThreadException, AddressOf Ausnahme
         Dim Haupt As New frmHaupt
         Haupt.Show()
         Return Haupt
     End Function
+
+    Private Sub Ausnahme(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        Fehler.Add(e.Exception)
+    End Sub
 
     Friend Function NeuerOrdner() As String
         Dim Ordner As String = Path.Combine(Path.GetTempPath(), "bo_" & Guid.NewGuid.ToString("N")) & "/"
@@ -63,12 +75,23 @@ Friend Module Hilfen
     End Sub
 
     Private Sub Uhr_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        If Environment.GetEnvironmentVariable("BO_DEBUG") <> "" Then Console.WriteLine("TICK " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & ":" & x.Modal & x.Visible & Bekannt.ContainsKey(x))) & " Q=" & Antworten.Count)
+        ' A dialog component shows the same window again on its next call.
+        For Each Zu In Bekannt.Keys.Where(Function(k) Not k.Visible).ToArray()
+            Bekannt.Remove(Zu)
+        Next
         For Each f In Application.OpenForms.Cast(Of Form).Reverse().ToArray()
-            If f.Modal AndAlso f.Visible AndAlso Bekannt.Add(f) Then
+            ' A modal window left open for a minute is closed, so a test fails instead of hanging.
+            If f.Modal AndAlso Bekannt.ContainsKey(f) AndAlso DateTime.Now - Bekannt(f) > TimeSpan.FromMinutes(1) Then
+                Fehler.Add(New TimeoutException(f.Text & " stayed open"))
+                f.Close()
+            End If
+            If f.Modal AndAlso f.Visible AndAlso Not Bekannt.ContainsKey(f) Then
+                Bekannt(f) = DateTime.Now
                 If f.GetType.Name = "MessageBoxForm" Then
                     Meldungen.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 End If
-                ' A window nobody expected is cancelled, so a test fails instead of hanging.
+                ' A window nobody expected is cancelled.
                 Dim Aktion As Action(Of Form) = If(Antworten.Count > 0, Antworten.Dequeue(), Knopf(DialogResult.Cancel))
                 f.BeginInvoke(Sub()
                                   Try
@@ -98,6 +121,11 @@ Friend Module Hilfen
         Return Sub(f)
                    Dim Alle = AlleSteuerelemente(f)
                    Alle.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Pfad
+                   ' Closing while Mono's file view still makes picture thumbnails can deadlock.
+                   For Warten As Integer = 1 To 10
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(100)
+                   Next
                    Alle.OfType(Of Button).First(Function(b) b.Text = "Open" Or b.Text = "Save").PerformClick()
                End Sub
     End Function
