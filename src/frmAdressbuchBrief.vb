@@ -1009,7 +1009,7 @@ Public Class frmAdressbuchBrief
                     Else
                         TextPosition_Oben = KopfZeilen_Position
                     End If
-                    e.Graphics.DrawString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText, Brushes.Black, (Breite - RandRechts) - e.Graphics.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width, TextPosition_Oben)
+                    Zeichne_Text(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), e.Graphics, fntText, (Breite - RandRechts) - e.Graphics.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width, TextPosition_Oben)
                 End If
                 ' The two-line gap is added even when the template has no date.
                 TextPosition_Oben = TextPosition_Oben + 2 * DruckZeilenAbstand * e.Graphics.MeasureString("X", fntText).Height

@@ -1703,8 +1703,8 @@ Public Class frmAdressbuchSerienBrief
                     End If
 
                     ' Ausgabe (immer Rechtsbündig)
-                    e.Graphics.DrawString(DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), _
-                                            FontText, Brushes.Black, Breite - RandRechts - _
+                    Zeichne_Text(DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), _
+                                            e.Graphics, FontText, Breite - RandRechts - _
                                             e.Graphics.MeasureString( _
                                             DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), _
                                             FontText).Width, YStelle)

@@ -183,6 +183,25 @@ Module mdlGlobaleFunkt
     End Sub
 
 
+    ''' <summary>
+    ''' Draws text in black at X, Y in the units of Graph. On a print page libgdiplus (Mono) draws
+    ''' text in points and ignores the page unit that shapes and images follow, so text printed
+    ''' in hundredths of an inch comes out 100/72 too large and too far right and down, past the
+    ''' page. Such a page reports an empty VisibleClipBounds; there the text is scaled back.
+    ''' Everywhere else this is a plain DrawString.
+    ''' </summary>
+    Public Sub Zeichne_Text(ByVal Text As String, ByVal Graph As Graphics, ByVal DruckFont As Font, ByVal X As Single, ByVal Y As Single)
+        If Graph.VisibleClipBounds.IsEmpty And Graph.PageUnit = GraphicsUnit.Display Then
+            Dim Zustand As Drawing2D.GraphicsState = Graph.Save()
+            Graph.ScaleTransform(0.72, 0.72)
+            Graph.DrawString(Text, DruckFont, Brushes.Black, X, Y)
+            Graph.Restore(Zustand)
+        Else
+            Graph.DrawString(Text, DruckFont, Brushes.Black, X, Y)
+        End If
+    End Sub
+
+
     'Die Funktion schreibt einen Text in den FEnsterbereich und belässt den ungeschriebenen Rest des Worts im Buffer
     Public Sub Schreibe_TextMitUmbruch(ByVal SchreibText As String, ByRef Graph As Graphics, ByVal X_Start As Single, _
                                        ByVal X_Ende As Single, ByRef Y As Single, ByVal Y_Ende As Single, _
@@ -217,14 +236,14 @@ Module mdlGlobaleFunkt
                 If i = Len(SchreibText) Then 'alle Buchstaben durchgeggangen -> Abbruchbedingung erreicht
                     Zeile = Zeile & Mid(SchreibText, i, 1)
                     If ZeilenPosAktuell + Graph.MeasureString(Zeile, DruckFont).Width < X_Ende Then 'letzte Zeile passt auf die Seite
-                        Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
+                        Zeichne_Text(Zeile, Graph, DruckFont, ZeilenPosAktuell, Y)
                     Else 'letzte Zeile passt nicht auf die Seite, wird daher als ZeilenRest im Buffer belassen
                         ZeilenPosAktuell = X_Start
                         If Not (IstNeueZeile) Then Y = Y + ZeilenAbstand 'neue Zeile nur anfangen, wenn vorhherige mit Text voll war
                         ' A line whose top lies exactly at Y_Ende is still drawn. The centered
                         ' variant stops at that position instead.
                         If Y <= Y_Ende Then
-                            Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
+                            Zeichne_Text(Zeile, Graph, DruckFont, ZeilenPosAktuell, Y)
                         Else
                             ZeilenRest = Zeile
                             Abgeschlossen = False
@@ -237,7 +256,7 @@ Module mdlGlobaleFunkt
                         ' Here Zeile holds only the current word and its separator. The part of
                         ' the line already drawn exists only as the pen position ZeilenPosAktuell.
                         If ZeilenPosAktuell + Graph.MeasureString(Zeile, DruckFont).Width <= X_Ende Then 'Leerzeichen auch noch auf der Zeile
-                            Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
+                            Zeichne_Text(Zeile, Graph, DruckFont, ZeilenPosAktuell, Y)
                             ' The pen advances by the word's width at least, measured with the
                             ' same font used for drawing. GDI+ on Windows pads that width, which
                             ' leaves the gap; where the padding is missing (libgdiplus), the
@@ -250,7 +269,7 @@ Module mdlGlobaleFunkt
                             ' Overflow is detected only when a word has to move to a new line. A
                             ' line that continues to the right is never checked against Y_Ende.
                             If Y <= Y_Ende Then 'Wort passt noch in die Zeile
-                                Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
+                                Zeichne_Text(Zeile, Graph, DruckFont, ZeilenPosAktuell, Y)
                                 ZeilenPosAktuell = ZeilenPosAktuell + Math.Max(Graph.MeasureString(Mid(Zeile, 1, Len(Zeile) - 1), DruckFont).Width, Graph.MeasureString(Zeile, DruckFont, PointF.Empty, MitTrennzeichen).Width)
                                 IstNeueZeile = False
                             Else 'Der Inhalt passt nicht mehr in den Druckrahmen -> Ende
@@ -270,7 +289,7 @@ Module mdlGlobaleFunkt
                     If Graph.MeasureString(Zeile, DruckFont).Width >= X_Ende - X_Start Then 'Wort zu breit für eine Zeile -> neue Zeile beginnen
                         ZeilenPosAktuell = X_Start
                         If Not (IstNeueZeile) Then Y = Y + ZeilenAbstand 'neue Zeile nur anfangen, wenn vorhherige mit Text voll war
-                        Graph.DrawString(Zeile, DruckFont, Brushes.Black, ZeilenPosAktuell, Y)
+                        Zeichne_Text(Zeile, Graph, DruckFont, ZeilenPosAktuell, Y)
                         Zeile = ""
                         Y = Y + ZeilenAbstand 'neue Zeile anfangen, da nur ein Wort parallel in die Zeile passt 
                         IstNeueZeile = True
@@ -310,9 +329,9 @@ Module mdlGlobaleFunkt
                     Wort = Wort & Mid(SchreibText, i, 1) 'letzten Buchstaben übernehmen
                     If Graph.MeasureString(Zeile & Wort, DruckFont).Width <= X_Ende - X_Start Then 'letzte Zeile passt auf die Seite
                         Zeile = Zeile & Wort
-                        Graph.DrawString(Zeile, DruckFont, Brushes.Black, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y)
+                        Zeichne_Text(Zeile, Graph, DruckFont, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y)
                     Else 'letzte Zeile passt nicht auf die Seite
-                        Graph.DrawString(Zeile, DruckFont, Brushes.Black, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y) 'zuerst die vorhergehende Zeile ausgeben
+                        Zeichne_Text(Zeile, Graph, DruckFont, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y) 'zuerst die vorhergehende Zeile ausgeben
                         Y = Y + ZeilenAbstand 'neue Zeile beginnen
                         ' Here a line whose top reaches Y_Ende is not drawn, which is stricter
                         ' than the check in Schreibe_TextMitUmbruch.
@@ -321,7 +340,7 @@ Module mdlGlobaleFunkt
                             Exit Do
                         Else 'es passt eine weitere Zeile auf die Seite -> Wort darin ausgeben
                             Zeile = Wort
-                            Graph.DrawString(Zeile, DruckFont, Brushes.Black, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y)
+                            Zeichne_Text(Zeile, Graph, DruckFont, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y)
                         End If
                     End If
                     Exit Do 'Abbruchbedingung erreicht
@@ -333,7 +352,7 @@ Module mdlGlobaleFunkt
                         If Graph.MeasureString(Zeile & Wort, DruckFont).Width <= X_Ende - X_Start Then 'Wort passt noch in die Zeile
                             Zeile = Zeile & Wort
                         Else
-                            Graph.DrawString(Zeile, DruckFont, Brushes.Black, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y)  'zuerst die vorhergehende Zeile schreiben
+                            Zeichne_Text(Zeile, Graph, DruckFont, X_Start + (X_Ende - X_Start) / 2 - Graph.MeasureString(Zeile, DruckFont).Width / 2, Y)  'zuerst die vorhergehende Zeile schreiben
                             Zeile = Wort
                             Y = Y + ZeilenAbstand
                             If Y >= Y_Ende Then

@@ -173,4 +173,63 @@ Public Class AufgabenTests
         Assert.Equal(Today, CDate(ArchivZeilen(1).Split(";"c)(5)))
     End Sub
 
+    ''' <summary>Prints from the task window with the given choice and returns the PDF's text.</summary>
+    Private Function Drucke(ByVal Wahl As Func(Of frmAufgabenDrucken, RadioButton), ByVal Vorher As Action(Of frmAufgaben)) As String
+        Dim Text As String = Nothing
+        InAufgaben(Sub(a)
+                       Vorher(a)
+                       Text = PdfText(Sub()
+                                          Beantworte(Fenster(Of frmAufgabenDrucken)(Sub(d)
+                                                                                        Wahl(d).Checked = True
+                                                                                        d.cmdDrucken.PerformClick()
+                                                                                    End Sub), Taste("OK"))
+                                          a.cmdDrucken.PerformClick()
+                                      End Sub)
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Return Text
+    End Function
+
+    Private Shared Function Woerter(ByVal Anzahl As Integer) As String
+        Return String.Join(" ", Enumerable.Range(1, Anzahl).Select(Function(i) "wort" & i)) & " ENDE."
+    End Function
+
+    <Fact>
+    Public Sub Drucken_AlleAktuellen_LangeBeschreibungOhneWiederholung()
+        Dim Text As String = Drucke(Function(d) d.rdbAufgAktiv, Sub(a)
+                                                                   NeueAufgabe(a, "Kurz", "erste Zeile" & vbLf & "zweite Zeile", #7/1/2027#, 0)
+                                                                   NeueAufgabe(a, "Lang", Woerter(900), #7/2/2027#, 0)
+                                                                   NeueAufgabe(a, "Danach", "letzte", #7/3/2027#, 0)
+                                                               End Sub)
+        Dim Zeilen As String() = Text.Split({vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(Function(z) z.Trim()).Where(Function(z) z <> "").ToArray()
+        ' Each label with its value on one line, in the order printed.
+        Dim Erste As DataRow = TabelleAufgabenAktiv.Rows(0)
+        Assert.Equal({"Created on: " & CStr(Erste("Datum")), "Due on: " & CStr(Erste("Termin")), "Subject: Kurz", "Description:", "erste Zeile", "zweite Zeile"}, Zeilen.Take(6))
+        Assert.Contains("Subject: Danach", Zeilen)
+        Assert.Equal("letzte", Zeilen.Last())
+        ' The long description runs onto page 2, every word once and in order.
+        Assert.True(Text.Split(vbFormFeed).Length >= 3)
+        Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.").ToArray()
+        Assert.Equal(Woerter(900).Split(" "c), Gedruckt)
+    End Sub
+
+    <Fact>
+    Public Sub Drucken_SelektierteUndArchiv()
+        Dim Text As String = Drucke(Function(d) d.rdbSelEintrag, Sub(a)
+                                                                     NeueAufgabe(a, "Erste", "eins", #7/1/2027#, 0)
+                                                                     NeueAufgabe(a, "Gewaehlt", "zwei", #7/2/2027#, 0)
+                                                                     a.grdAufgabenAktiv.ClearSelection()
+                                                                     a.grdAufgabenAktiv.Rows(1).Selected = True
+                                                                 End Sub)
+        Assert.Contains("Subject: Gewaehlt", Text)
+        Assert.DoesNotContain("Erste", Text)
+        Text = Drucke(Function(d) d.rdbAufgArchiv, Sub(a)
+                                                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
+                                                       a.cmdErledigt.PerformClick()
+                                                   End Sub)
+        Assert.Contains("Completed on: " & CStr(TabelleAufgabenArchiv.Rows(0)("DatumErledigt")), Text)
+        Assert.Contains("Subject: Erste", Text)
+        Assert.DoesNotContain("Gewaehlt", Text)
+    End Sub
+
 End Class

@@ -88,6 +88,7 @@ Friend Module Hilfen
             End If
             If f.Modal AndAlso f.Visible AndAlso Not Bekannt.ContainsKey(f) Then
                 Bekannt(f) = DateTime.Now
+                AddHandler f.VisibleChanged, Sub() If Not f.Visible Then Bekannt.Remove(f)
                 If f.GetType.Name = "MessageBoxForm" Then
                     Meldungen.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 End If
@@ -130,9 +131,11 @@ Friend Module Hilfen
                End Sub
     End Function
 
-    ''' <summary>Confirms the print dialog for the default printer.</summary>
-    Friend Function Drucker() As Action(Of Form)
-        Return Sub(f) AlleSteuerelemente(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+    ''' <summary>Clicks the button with this caption, e.g. OK in the print dialog.</summary>
+    Friend Function Taste(ByVal Beschriftung As String) As Action(Of Form)
+        Return Sub(f)
+                   AlleSteuerelemente(f).OfType(Of Button).First(Function(b) b.Text = Beschriftung).PerformClick()
+               End Sub
     End Function
 
     Friend Function AlleSteuerelemente(ByVal c As Control) As List(Of Control)

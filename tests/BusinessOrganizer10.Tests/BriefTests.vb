@@ -1,0 +1,170 @@
+Imports System.Drawing
+Imports System.Drawing.Printing
+
+Public Class BriefTests
+
+    Private Haupt As frmHaupt = Starte()
+
+    Public Sub New()
+        AdressbuchTests.Kontakt("Muster", "Max", "max@muster.de")
+        FormatVorlagen = {OptionenTests.Vorlage("Schlicht")}
+    End Sub
+
+    ''' <summary>Opens the letter from the address book with the first contact selected.</summary>
+    Private Sub InBrief(ByVal Aktion As Action(Of frmAdressbuchBrief))
+        Beantworte(Fenster(Of frmAdressbuch)(Sub(a)
+                                                 Beantworte(Fenster(Aktion))
+                                                 a.mnuBrief.PerformClick()
+                                                 a.cmdOK.PerformClick()
+                                             End Sub))
+        Haupt.mnuAdressbuch.PerformClick()
+        AlleBeantwortet()
+    End Sub
+
+    ''' <summary>Dark pixels the preview box shows on the screen.</summary>
+    Private Shared Function Vorschau(ByVal Bild As Control) As Integer
+        Application.DoEvents()
+        Dim Ecke As Point = Bild.PointToScreen(Point.Empty)
+        Using b As New Bitmap(Bild.Width, Bild.Height)
+            Using g As Graphics = Graphics.FromImage(b)
+                g.CopyFromScreen(Ecke, Point.Empty, Bild.Size)
+            End Using
+            Dim Anzahl As Integer = 0
+            For x As Integer = 0 To b.Width - 1
+                For y As Integer = 0 To b.Height - 1
+                    If b.GetPixel(x, y).GetBrightness() < 0.95 And b.GetPixel(x, y).GetBrightness() > 0.7 Then Anzahl += 1
+                Next
+            Next
+            Return Anzahl
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Vorschau_FolgtAnredeUndLeerzeileImEmpfaenger()
+        Dim Leer, Voll, AndereAnrede, MitLeerzeile As Integer
+        InBrief(Sub(b)
+                    Leer = Vorschau(b.picVorschau)
+                    b.txtBetreff.Text = "Angebot"
+                    b.txtInhalt.Text = "Ein Text"
+                    Voll = Vorschau(b.picVorschau)
+                    b.cmbAnrede.SelectedIndex = 4
+                    AndereAnrede = Vorschau(b.picVorschau)
+                    b.txtEmpf.Text = vbLf & b.txtEmpf.Text
+                    MitLeerzeile = Vorschau(b.picVorschau)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.True(Voll > Leer + 10, Leer & " " & Voll)
+        Assert.NotEqual(Voll, AndereAnrede)
+        Assert.InRange(MitLeerzeile, AndereAnrede - 3, AndereAnrede + 3)
+    End Sub
+
+    ''' <summary>Prints the open letter on the PDF printer and returns the PDF's text.</summary>
+    Private Shared Function Drucke(ByVal b As frmAdressbuchBrief) As String
+        Return PdfText(Sub()
+                           Beantworte(Taste("OK"))
+                           b.cmdDrucken.PerformClick()
+                       End Sub)
+    End Function
+
+    Private Shared Function Zeilen(ByVal Text As String) As String()
+        Return Text.Split({vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(Function(z) z.Trim()).Where(Function(z) z <> "").ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Brief_EmpfaengerAusAdressbuch_OeffnenSpeichernDrucken_ZweimalDrucken()
+        AdressbuchTests.Kontakt("Zweite", "Zoe")
+        Dim Ordner As String = NeuerOrdner()
+        File.WriteAllText(Ordner & "text.txt", "Erste Zeile" & vbLf & "Zweite Zeile" & vbLf)
+        Dim Erster As String = Nothing
+        Dim Zweiter As String = Nothing
+        InBrief(Sub(b)
+                    Beantworte(Fenster(Of frmAdressbuchBriefEmpf)(Sub(r)
+                                                                      r.txtName.Text = "zw"
+                                                                      r.cmdOK.PerformClick()
+                                                                  End Sub))
+                    b.cmdAdressbuch.PerformClick()
+                    b.cmbAnrede.SelectedIndex = 4
+                    b.txtBetreff.Text = "Angebot"
+                    Beantworte(Datei(Ordner & "text.txt"))
+                    b.mnuOeffnen.PerformClick()
+                    Beantworte(Datei(Ordner & "kopie.txt"))
+                    b.mnuSpeichernUnter.PerformClick()
+                    Erster = Drucke(b)
+                    Zweiter = Drucke(b)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.Equal({"Erste Zeile", "Zweite Zeile", ""}, File.ReadAllLines(Ordner & "kopie.txt"))
+        Assert.Equal({"Zoe Zweite", "Weg 1", "12345 Ort", "Angebot", "Dear Zoe Zweite,", "Erste Zeile", "Zweite Zeile"}, Zeilen(Erster))
+        Assert.Equal(Zeilen(Erster), Zeilen(Zweiter))
+    End Sub
+
+    <Fact>
+    Public Sub Brief_DruckNachSerienMailFenster()
+        Dim Serie As New frmAdressbuchSerienEMail
+        Serie.Show()
+        Serie.Close()
+        Dim Text As String = Nothing
+        InBrief(Sub(b)
+                    b.txtInhalt.Text = "Nach der Serienmail"
+                    Text = Drucke(b)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.Contains("Nach der Serienmail", Text)
+    End Sub
+
+    <Fact>
+    Public Sub Brief_UeberZweiSeiten_JedesWortEinmal()
+        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 1200).Select(Function(i) "wort" & i)) & " ENDE."
+        Dim Text As String = Nothing
+        InBrief(Sub(b)
+                    b.txtInhalt.Text = "Dies ist ein Beispieltext" & vbLf & Woerter
+                    Text = Drucke(b)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.True(Text.Split(vbFormFeed).Length >= 3)
+        Assert.Contains("Dies ist ein Beispieltext", Zeilen(Text))
+        Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.")
+        Assert.Equal(Woerter.Split(" "c), Gedruckt)
+    End Sub
+
+    <Fact>
+    Public Sub Brief_LetzteZeileAmSeitenende_KeineLeereSeite()
+        ' More and more body lines until the letter needs a second page; that page holds text.
+        InBrief(Sub(b)
+                    b.txtEmpf.Text = ""
+                    For Anzahl As Integer = 20 To 120
+                        b.prtDocVorschau.PrintController = New PreviewPrintController
+                        b.txtInhalt.Text = String.Join(vbLf, Enumerable.Range(1, Anzahl).Select(Function(i) "Zeile " & i))
+                        b.prtDocVorschau.Print()
+                        Dim Seiten() As PreviewPageInfo = DirectCast(b.prtDocVorschau.PrintController, PreviewPrintController).GetPreviewPageInfo()
+                        If Seiten.Length > 1 Then
+                            Dim Seite2 As Bitmap = DirectCast(Seiten(1).Image, Bitmap)
+                            Dim Tinte As Boolean = False
+                            For x As Integer = 0 To Seite2.Width - 1 Step 4
+                                For y As Integer = 0 To Seite2.Height - 1 Step 4
+                                    If Seite2.GetPixel(x, y).GetBrightness() < 0.5 Then Tinte = True
+                                Next
+                            Next
+                            Assert.True(Tinte, "page 2 is empty at " & Anzahl & " lines")
+                            Exit For
+                        End If
+                    Next
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Schriftart_AbbrechenBehaeltSchrift()
+        StandardEinstellungen.SchriftGradText = 13
+        InBrief(Sub(b)
+                    Beantworte(Taste("Cancel"))
+                    b.cmdSchrift.PerformClick()
+                    Assert.Equal(13.0!, StandardEinstellungen.SchriftGradText)
+                    Beantworte(Taste("OK"))
+                    b.cmdSchrift.PerformClick()
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.NotEqual(13.0!, StandardEinstellungen.SchriftGradText)
+    End Sub
+
+End Class
