@@ -236,4 +236,39 @@ Public Class AdressbuchTests
         Assert.Equal({"Zorn", "Zorn", "Meier", "Meier"}, Ergebnis)
     End Sub
 
+    <Fact>
+    Public Sub Drucken_SelektierterEintragUndGanzesBuch()
+        Kontakt("Eins", "Anna", "anna@eins.de", "0228 1")
+        Kontakt("Zwei", "Bert", "bert@zwei.de", "0228 2")
+        TabelleAdressbuch.Rows(1)("Kategorie") = "Kunde"
+        TabelleAdressbuch.Rows(1)("Bemerkungen") = "Notiz"
+        Dim a As New frmAdressbuch
+        a.Show()
+        a.grdAdressen.ClearSelection()
+        a.grdAdressen.Rows(1).Selected = True
+        Dim Druck = Sub(Ganz As Boolean) Beantworte(Fenster(Of frmAdressbuchDrucken)(Sub(d)
+                                                                                       If Ganz Then d.rdbGesAdrbDrucken.Checked = True
+                                                                                       d.cmdDrucken.PerformClick()
+                                                                                   End Sub), Taste("OK"))
+        ' Printing is for the full version; the test opens the print window directly.
+        Dim Einer As String = PdfText(Sub()
+                                          Druck(False)
+                                          Call New frmAdressbuchDrucken().ShowDialog()
+                                      End Sub)
+        Dim Alle As String = PdfText(Sub()
+                                         Druck(True)
+                                         Call New frmAdressbuchDrucken().ShowDialog()
+                                     End Sub)
+        a.Close()
+        AlleBeantwortet()
+        Dim Zeilen As String() = BriefTests.Zeilen(Einer)
+        Assert.Equal({"Bert Zwei", "Weg 1", "12345 Ort", "Category: Kunde", "Remarks:", "Notiz"}, Zeilen.Select(Function(z) z.Split({"   "}, StringSplitOptions.None)(0).Trim()))
+        Assert.Contains("Tel.: 0228 2", Einer)
+        Assert.Contains("E-Mail: bert@zwei.de", Einer)
+        Assert.DoesNotContain("Anna", Einer)
+        For Each Teil In {"Anna Eins", "Bert Zwei", "Tel.: 0228 1", "Tel.: 0228 2", "E-Mail: anna@eins.de", "E-Mail: bert@zwei.de"}
+            Assert.Contains(Teil, Alle)
+        Next
+    End Sub
+
 End Class

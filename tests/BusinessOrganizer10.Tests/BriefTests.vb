@@ -22,7 +22,7 @@ Public Class BriefTests
     End Sub
 
     ''' <summary>Dark pixels the preview box shows on the screen.</summary>
-    Private Shared Function Vorschau(ByVal Bild As Control) As Integer
+    Friend Shared Function Vorschau(ByVal Bild As Control) As Integer
         Application.DoEvents()
         Dim Ecke As Point = Bild.PointToScreen(Point.Empty)
         Using b As New Bitmap(Bild.Width, Bild.Height)
@@ -66,7 +66,7 @@ Public Class BriefTests
                        End Sub)
     End Function
 
-    Private Shared Function Zeilen(ByVal Text As String) As String()
+    Friend Shared Function Zeilen(ByVal Text As String) As String()
         Return Text.Split({vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(Function(z) z.Trim()).Where(Function(z) z <> "").ToArray()
     End Function
 
