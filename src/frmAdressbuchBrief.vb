@@ -253,21 +253,21 @@ Public Class frmAdressbuchBrief
             End Select
         End If
 
-        Select Case StandardEinstellungen.Sprache
-            Case "Deutsch"
-                ' The job name is "Brief_" followed by the date as yyyyMMdd.
-                prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
-            Case "English"
-                prtDocVorschau.DocumentName = "Letter_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
-            Case Else
-                prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
-        End Select
-        ' The print dialog changes the settings of prtDocVorschau itself, including the
-        ' orientation checked in PrintPage.
-        dlgPrintBrief.Document = prtDocVorschau
-        If dlgPrintBrief.ShowDialog = Windows.Forms.DialogResult.OK Then
-            prtDocVorschau.Print()
-        End If
+            Select Case StandardEinstellungen.Sprache
+                Case "Deutsch"
+                    ' The job name is "Brief_" followed by the date as yyyyMMdd.
+                    prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
+                Case "English"
+                    prtDocVorschau.DocumentName = "Letter_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
+                Case Else
+                    prtDocVorschau.DocumentName = "Brief_" & Today.Year & Format(Today.Month, "00") & Format(Today.Day, "00")
+            End Select
+            ' The print dialog changes the settings of prtDocVorschau itself, including the
+            ' orientation checked in PrintPage.
+            dlgPrintBrief.Document = prtDocVorschau
+            If dlgPrintBrief.ShowDialog = Windows.Forms.DialogResult.OK Then
+                prtDocVorschau.Print()
+            End If
     End Sub
 
     Private Sub Sprache_Einst_AdressbuchBrief()

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class AdressbuchTests
 
     Private Haupt As frmHaupt = Starte()
@@ -104,9 +102,11 @@ Public Class AdressbuchTests
         InAdressbuch(Sub(a)
                          Loesche(a, 2, DialogResult.No)
                          Assert.Equal(3, TabelleAdressbuch.Rows.Count)
-                         ' The only member of "Solo": the group goes, "Team" stays.
+                         ' The only member of "Solo", the default group: the group goes, "Team" stays.
+                         StandardEinstellungen.StdVerteiler = 1
                          Loesche(a, 2, DialogResult.Yes)
                          Assert.Equal({"Team"}, Verteiler.Select(Function(v) v.Name))
+                         Assert.Equal(0, StandardEinstellungen.StdVerteiler)
                          Loesche(a, 1, DialogResult.Yes)
                          Assert.Equal({1}, Verteiler(0).IDNummern)
                          ' The only member of the only group.
@@ -128,6 +128,7 @@ Public Class AdressbuchTests
                                  "Alt;Anna;;;;;;anna@alt.de;;;doppelt nein",
                                  "Alt;Anna;;;;;;anna@alt.de;;;abbrechen",
                                  "Nie;Nora;;;;;;;;;"})
+        Haupt = Neustart(Haupt)
         InAdressbuch(Sub(a)
                          Beantworte(Datei(Csv), Knopf(DialogResult.OK), Knopf(DialogResult.Yes), Knopf(DialogResult.No), Knopf(DialogResult.Cancel))
                          a.mnuImport.PerformClick()

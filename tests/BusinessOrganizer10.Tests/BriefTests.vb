@@ -1,6 +1,3 @@
-Imports System.Drawing
-Imports System.Drawing.Printing
-
 Public Class BriefTests
 
     Private Haupt As frmHaupt = Starte()
@@ -71,12 +68,11 @@ Public Class BriefTests
     End Function
 
     <Fact>
-    Public Sub Brief_EmpfaengerAusAdressbuch_OeffnenSpeichernDrucken_ZweimalDrucken()
+    Public Sub Brief_EmpfaengerAusAdressbuch_OeffnenSpeichernDrucken()
         AdressbuchTests.Kontakt("Zweite", "Zoe")
         Dim Ordner As String = NeuerOrdner()
         File.WriteAllText(Ordner & "text.txt", "Erste Zeile" & vbLf & "Zweite Zeile" & vbLf)
         Dim Erster As String = Nothing
-        Dim Zweiter As String = Nothing
         InBrief(Sub(b)
                     Beantworte(Fenster(Of frmAdressbuchBriefEmpf)(Sub(r)
                                                                       r.txtName.Text = "zw"
@@ -90,12 +86,10 @@ Public Class BriefTests
                     Beantworte(Datei(Ordner & "kopie.txt"))
                     b.mnuSpeichernUnter.PerformClick()
                     Erster = Drucke(b)
-                    Zweiter = Drucke(b)
                     b.cmdAbbrechen.PerformClick()
                 End Sub)
         Assert.Equal({"Erste Zeile", "Zweite Zeile", ""}, File.ReadAllLines(Ordner & "kopie.txt"))
         Assert.Equal({"Zoe Zweite", "Weg 1", "12345 Ort", "Angebot", "Dear Zoe Zweite,", "Erste Zeile", "Zweite Zeile"}, Zeilen(Erster))
-        Assert.Equal(Zeilen(Erster), Zeilen(Zweiter))
     End Sub
 
     <Fact>
@@ -113,14 +107,17 @@ Public Class BriefTests
     End Sub
 
     <Fact>
-    Public Sub Brief_UeberZweiSeiten_JedesWortEinmal()
+    Public Sub Brief_UeberZweiSeiten_JedesWortEinmal_AuchBeimZweitenDruck()
         Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 1200).Select(Function(i) "wort" & i)) & " ENDE."
         Dim Text As String = Nothing
+        Dim Zweiter As String = Nothing
         InBrief(Sub(b)
                     b.txtInhalt.Text = "Dies ist ein Beispieltext" & vbLf & Woerter
                     Text = Drucke(b)
+                    Zweiter = Drucke(b)
                     b.cmdAbbrechen.PerformClick()
                 End Sub)
+        Assert.Equal(Zeilen(Text), Zeilen(Zweiter))
         Assert.True(Text.Split(vbFormFeed).Length >= 3)
         Assert.Contains("Dies ist ein Beispieltext", Zeilen(Text))
         Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.")

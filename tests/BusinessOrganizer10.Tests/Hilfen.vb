@@ -1,6 +1,3 @@
-Imports System.Diagnostics
-Imports System.Reflection
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -32,7 +29,6 @@ Friend Module Hilfen
         AdressBuchAenderung = False
         Meldungen.Clear()
         Antworten.Clear()
-        If Environment.GetEnvironmentVariable("BO_DEBUG") <> "" Then Fehler.ForEach(Sub(x) Console.WriteLine("STALE " & x.ToString()))
         Fehler.Clear()
         If Uhr IsNot Nothing Then Uhr.Dispose()
         Uhr = New Timer With {.Interval = 50}
@@ -75,7 +71,6 @@ Friend Module Hilfen
     End Sub
 
     Private Sub Uhr_Tick(ByVal sender As Object, ByVal e As EventArgs)
-        If Environment.GetEnvironmentVariable("BO_DEBUG") <> "" Then Console.WriteLine("TICK " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.GetType.Name & ":" & x.Modal & x.Visible & Bekannt.ContainsKey(x))) & " Q=" & Antworten.Count)
         ' A dialog component shows the same window again on its next call.
         For Each Zu In Bekannt.Keys.Where(Function(k) Not k.Visible).ToArray()
             Bekannt.Remove(Zu)

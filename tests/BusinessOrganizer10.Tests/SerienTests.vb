@@ -97,6 +97,7 @@ Public Class SerienTests
         Dim Vorlage As FormatVorl = OptionenTests.Vorlage("Kopf")
         Vorlage.KopfFussZeile = True
         FormatVorlagen = {Vorlage}
+        StandardEinstellungen.SchriftGradText = 13
         Verteiler = {New Vert With {.Name = "Drei", .IDNummern = {1, 2, 3}}}
         Dim Ohne, Mit As Integer
         Dim Serie As New frmAdressbuchSerienEMail
@@ -106,12 +107,15 @@ Public Class SerienTests
                                                             b.txtBetreff.Text = "Einladung"
                                                             b.txtInhalt.Text = "Wir laden ein."
                                                             Mit = BriefTests.Vorschau(b.picVorschau)
+                                                            Beantworte(Taste("Cancel"))
+                                                            b.cmdSchrift.PerformClick()
                                                             b.cmdAbbrechen.PerformClick()
                                                         End Sub))
         Serie.cmdSerienBrief.PerformClick()
         Serie.Close()
         AlleBeantwortet()
         Assert.True(Mit > Ohne + 10, Ohne & " " & Mit)
+        Assert.Equal(13.0!, StandardEinstellungen.SchriftGradText)
     End Sub
 
 End Class

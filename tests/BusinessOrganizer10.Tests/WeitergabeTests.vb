@@ -1,7 +1,3 @@
-Imports System.Diagnostics
-Imports System.Reflection
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' Mono cannot hand mailto:, http:// or a help page on to another program, so each job runs in a
 ''' child process under mono's call trace, which prints the string given to Process.Start.
