@@ -52,51 +52,32 @@ Public Class frmHaupt
     End Sub
 
     Private Sub mnuAdressbuch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAdressbuch.Click
-        ' ================================================
         ' ==== Menü "Adressbuch"
-        ' ================================================
-        Dim frmAdressBuchAnzeige As New frmAdressbuch
-
-        frmAdressBuchAnzeige.ShowDialog()
-
-        Sortierung_Speichern()
-        Erneuern_Anzeige()
-
+        Fenster_Anzeigen(New frmAdressbuch)
     End Sub
 
     Private Sub mnuAufgaben_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAufgaben.Click
-        ' ================================================
         ' ==== Menü "Aufgaben"
-        ' ================================================
-        Dim frmAufgabenAnzeige As New frmAufgaben
-
-        frmAufgabenAnzeige.ShowDialog()
-
-        Sortierung_Speichern()
-        Erneuern_Anzeige()
-
+        Fenster_Anzeigen(New frmAufgaben)
     End Sub
 
     Private Sub mnuOptionen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuOptionen.Click
-        ' ================================================
         ' ==== Menü "Optionen"
-        ' ================================================
-        Dim frmOptionenAnzeige As New frmOptionen
-
-        frmOptionenAnzeige.ShowDialog()
-
-        Sortierung_Speichern()
-        Erneuern_Anzeige()
-
+        Fenster_Anzeigen(New frmOptionen)
     End Sub
 
     Private Sub mnuAnsicht_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAnsicht.Click
-        ' ================================================
         ' ==== Menü "Ansicht anpassen"
-        ' ================================================
-        Dim frmAnsichtAnzeige As New frmAnsicht
+        Fenster_Anzeigen(New frmAnsicht)
+    End Sub
 
-        frmAnsichtAnzeige.ShowDialog()
+    ''' <summary>
+    ''' Shows a window modally. Any of them may change data, settings, the sides or the language,
+    ''' so the overviews, the sides and the captions are rebuilt once it closes.
+    ''' </summary>
+    Private Sub Fenster_Anzeigen(ByVal Fenster As Form)
+
+        Fenster.ShowDialog()
 
         Sortierung_Speichern()
         Erneuern_Anzeige()
