@@ -147,19 +147,22 @@ Public Class frmHaupt
         Erneuern_Uebersicht_Adressbuch()
         Erneuern_Uebersicht_Aufgaben()
 
-        ' Column 0 cannot be sorted, so the stored value 0 means no saved sort.
-        If StandardEinstellungen.AdrHauptSortierung > 0 Then
-            If StandardEinstellungen.AdrHauptSortierungRichtung = 1 Then
-                grdAdressBuch.Sort(grdAdressBuch.Columns(StandardEinstellungen.AdrHauptSortierung), System.ComponentModel.ListSortDirection.Ascending)
+        Sortierung_Anwenden(grdAdressBuch, StandardEinstellungen.AdrHauptSortierung, StandardEinstellungen.AdrHauptSortierungRichtung)
+        Sortierung_Anwenden(grdAufgaben, StandardEinstellungen.AufgHauptSortierung, StandardEinstellungen.AufgHauptSortierungRichtung)
+
+    End Sub
+
+    ''' <summary>
+    ''' Column 0 cannot be sorted, so the stored value 0 means no saved sort. A direction of 1
+    ''' matches SortOrder.Ascending.
+    ''' </summary>
+    Private Sub Sortierung_Anwenden(ByVal Grid As DataGridView, ByVal Spalte As Integer, ByVal Richtung As Integer)
+
+        If Spalte > 0 Then
+            If Richtung = 1 Then
+                Grid.Sort(Grid.Columns(Spalte), System.ComponentModel.ListSortDirection.Ascending)
             Else
-                grdAdressBuch.Sort(grdAdressBuch.Columns(StandardEinstellungen.AdrHauptSortierung), System.ComponentModel.ListSortDirection.Descending)
-            End If
-        End If
-        If StandardEinstellungen.AufgHauptSortierung > 0 Then
-            If StandardEinstellungen.AufgHauptSortierungRichtung = 1 Then
-                grdAufgaben.Sort(grdAufgaben.Columns(StandardEinstellungen.AufgHauptSortierung), System.ComponentModel.ListSortDirection.Ascending)
-            Else
-                grdAufgaben.Sort(grdAufgaben.Columns(StandardEinstellungen.AufgHauptSortierung), System.ComponentModel.ListSortDirection.Descending)
+                Grid.Sort(Grid.Columns(Spalte), System.ComponentModel.ListSortDirection.Descending)
             End If
         End If
 
