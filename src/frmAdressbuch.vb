@@ -837,7 +837,7 @@ Public Class frmAdressbuch
                                             If UBound(Verteiler(j).IDNummern) = 0 Then
                                                 ' === Löschen des gesamten Verteilers
                                                 Call Entferne_Verteiler(j, Verteiler)
-                                                If IsNothing(Verteiler) OrElse StandardEinstellungen.StdVerteiler > UBound(Verteiler) Then StandardEinstellungen.StdVerteiler = 0
+                                                Call Pruefe_StandardIndizes()
                                             Else
                                                 ' === Löschen des Eintrages
                                                 Call Entferne_VektorKomponente(Verteiler(j).IDNummern, k)

@@ -702,8 +702,7 @@ Public Class frmAdressbuchVerteiler
             Verteiler_1 = Nothing
         End If
         ' A deleted default group must not leave its index past the end.
-        If IsNothing(Verteiler) OrElse StandardEinstellungen.StdVerteiler > UBound(Verteiler) Then StandardEinstellungen.StdVerteiler = 0
-        If IsNothing(Verteiler) OrElse TempStandardEinstellungen.StdVerteiler > UBound(Verteiler) Then TempStandardEinstellungen.StdVerteiler = 0
+        Pruefe_StandardIndizes()
     End Sub
     '--------------------------------------------------------------------------------
     Private Sub Erneuern_TabellenVerteiler()

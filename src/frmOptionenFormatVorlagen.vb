@@ -1233,8 +1233,7 @@ Public Class frmOptionenFormatVorlagen
         End If
 
         ' A deleted default template must not leave its index past the end.
-        If IsNothing(FormatVorlagen) OrElse StandardEinstellungen.StdFormVorl > UBound(FormatVorlagen) Then StandardEinstellungen.StdFormVorl = 0
-        If IsNothing(FormatVorlagen) OrElse TempStandardEinstellungen.StdFormVorl > UBound(FormatVorlagen) Then TempStandardEinstellungen.StdFormVorl = 0
+        Pruefe_StandardIndizes()
 
     End Sub
 

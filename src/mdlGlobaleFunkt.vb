@@ -1041,6 +1041,19 @@ Module mdlGlobaleFunkt
 
 
     ''' <summary>
+    ''' Keeps the default template and the default group valid indices once templates or groups
+    ''' are deleted: a default past the end falls back to the first entry. The Options dialog may be
+    ''' open, so its Temp copy is checked too.
+    ''' </summary>
+    Public Sub Pruefe_StandardIndizes()
+        If IsNothing(FormatVorlagen) OrElse StandardEinstellungen.StdFormVorl > UBound(FormatVorlagen) Then StandardEinstellungen.StdFormVorl = 0
+        If IsNothing(FormatVorlagen) OrElse TempStandardEinstellungen.StdFormVorl > UBound(FormatVorlagen) Then TempStandardEinstellungen.StdFormVorl = 0
+        If IsNothing(Verteiler) OrElse StandardEinstellungen.StdVerteiler > UBound(Verteiler) Then StandardEinstellungen.StdVerteiler = 0
+        If IsNothing(Verteiler) OrElse TempStandardEinstellungen.StdVerteiler > UBound(Verteiler) Then TempStandardEinstellungen.StdVerteiler = 0
+    End Sub
+
+
+    ''' <summary>
     ''' Removes the element at Index by moving later elements one place left and shrinking the array
     ''' by one. Example: {5, 7, 9} with Index 1 becomes {5, 9}. A Nothing array or an Index above
     ''' UBound leaves the array unchanged.
