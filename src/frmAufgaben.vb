@@ -22,27 +22,15 @@ Public Class frmAufgaben
         ' Tabellenanzeige erneuern
         Erneuern_TabellenAnzeige()
 
-        ' Column 0 cannot be sorted, so the stored value 0 means no saved sort.
-        If StandardEinstellungen.AufgSortierung > 0 Then
-            If StandardEinstellungen.AufgSortierungRichtung = 1 Then
-                grdAufgabenAktiv.Sort(grdAufgabenAktiv.Columns(StandardEinstellungen.AufgSortierung), System.ComponentModel.ListSortDirection.Ascending)
-            Else
-                grdAufgabenAktiv.Sort(grdAufgabenAktiv.Columns(StandardEinstellungen.AufgSortierung), System.ComponentModel.ListSortDirection.Descending)
-            End If
-        End If
+        ' Gespeicherte Sortierung wiederherstellen
+        Sortierung_Anwenden(grdAufgabenAktiv, StandardEinstellungen.AufgSortierung, StandardEinstellungen.AufgSortierungRichtung)
 
     End Sub
 
     Private Sub frmAufgaben_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         '=== Sortierung des Gridview
-        Try
-            StandardEinstellungen.AufgSortierung = grdAufgabenAktiv.SortedColumn.Index
-            StandardEinstellungen.AufgSortierungRichtung = grdAufgabenAktiv.SortOrder
-        Catch ex As Exception
-            StandardEinstellungen.AufgSortierung = 0
-            StandardEinstellungen.AufgSortierungRichtung = 1
-        End Try
+        Sortierung_Lesen(grdAufgabenAktiv, StandardEinstellungen.AufgSortierung, StandardEinstellungen.AufgSortierungRichtung)
 
     End Sub
 

@@ -153,22 +153,6 @@ Public Class frmHaupt
     End Sub
 
     ''' <summary>
-    ''' Column 0 cannot be sorted, so the stored value 0 means no saved sort. A direction of 1
-    ''' matches SortOrder.Ascending.
-    ''' </summary>
-    Private Sub Sortierung_Anwenden(ByVal Grid As DataGridView, ByVal Spalte As Integer, ByVal Richtung As Integer)
-
-        If Spalte > 0 Then
-            If Richtung = 1 Then
-                Grid.Sort(Grid.Columns(Spalte), System.ComponentModel.ListSortDirection.Ascending)
-            Else
-                Grid.Sort(Grid.Columns(Spalte), System.ComponentModel.ListSortDirection.Descending)
-            End If
-        End If
-
-    End Sub
-
-    ''' <summary>
     ''' Keys as set by frmAnsicht. "Uebersicht" and "EinAus" leave the side empty, and any other
     ''' value shows the address book, as frmAnsicht treats it.
     ''' </summary>
@@ -187,26 +171,11 @@ Public Class frmHaupt
 
     End Sub
 
-    ''' <summary>
-    ''' Stores the sort of both overviews. An unsorted grid has no SortedColumn, so the catch then
-    ''' stores column 0 and ascending, which means no sort.
-    ''' </summary>
     Private Sub Sortierung_Speichern()
 
-        Try
-            StandardEinstellungen.AdrHauptSortierung = grdAdressBuch.SortedColumn.Index
-            StandardEinstellungen.AdrHauptSortierungRichtung = grdAdressBuch.SortOrder
-        Catch ex As Exception
-            StandardEinstellungen.AdrHauptSortierung = 0
-            StandardEinstellungen.AdrHauptSortierungRichtung = 1
-        End Try
-        Try
-            StandardEinstellungen.AufgHauptSortierung = grdAufgaben.SortedColumn.Index
-            StandardEinstellungen.AufgHauptSortierungRichtung = grdAufgaben.SortOrder
-        Catch ex As Exception
-            StandardEinstellungen.AufgHauptSortierung = 0
-            StandardEinstellungen.AufgHauptSortierungRichtung = 1
-        End Try
+        '=== Sortierung beider Übersichten merken
+        Sortierung_Lesen(grdAdressBuch, StandardEinstellungen.AdrHauptSortierung, StandardEinstellungen.AdrHauptSortierungRichtung)
+        Sortierung_Lesen(grdAufgaben, StandardEinstellungen.AufgHauptSortierung, StandardEinstellungen.AufgHauptSortierungRichtung)
 
     End Sub
 

@@ -1041,6 +1041,36 @@ Module mdlGlobaleFunkt
 
 
     ''' <summary>
+    ''' Applies a stored grid sort. Column 0 cannot be sorted, so the stored value 0 means no saved
+    ''' sort. A direction of 1 matches SortOrder.Ascending.
+    ''' </summary>
+    Public Sub Sortierung_Anwenden(ByVal Grid As DataGridView, ByVal Spalte As Integer, ByVal Richtung As Integer)
+        If Spalte > 0 Then
+            If Richtung = 1 Then
+                Grid.Sort(Grid.Columns(Spalte), System.ComponentModel.ListSortDirection.Ascending)
+            Else
+                Grid.Sort(Grid.Columns(Spalte), System.ComponentModel.ListSortDirection.Descending)
+            End If
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Reads the sort of a grid into Spalte and Richtung. An unsorted grid has no SortedColumn, so
+    ''' the catch then stores column 0 and ascending, which means no sort.
+    ''' </summary>
+    Public Sub Sortierung_Lesen(ByVal Grid As DataGridView, ByRef Spalte As Integer, ByRef Richtung As Integer)
+        Try
+            Spalte = Grid.SortedColumn.Index
+            Richtung = Grid.SortOrder
+        Catch ex As Exception
+            Spalte = 0
+            Richtung = 1
+        End Try
+    End Sub
+
+
+    ''' <summary>
     ''' Keeps the default template and the default group valid indices once templates or groups
     ''' are deleted: a default past the end falls back to the first entry. The Options dialog may be
     ''' open, so its Temp copy is checked too.
