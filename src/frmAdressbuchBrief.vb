@@ -76,8 +76,8 @@ Public Class frmAdressbuchBrief
                 If TabelleAdressbuch.Rows(SelAdresse)(4) <> "" Then
                     Adresse = TabelleAdressbuch.Rows(SelAdresse)(4) & Chr(10)
                 End If
-                ' Column 4 becomes the first line only when it is not empty. The first line of the
-                ' recipient is what the printed salutation takes the names from.
+                ' Column 4 becomes the first line only when it is not empty. The printed salutation
+                ' takes the names from the line below it.
                 Adresse = Adresse & TabelleAdressbuch.Rows(SelAdresse)(3) & " " & TabelleAdressbuch.Rows(SelAdresse)(2) & Chr(10)
                 Adresse = Adresse & TabelleAdressbuch.Rows(SelAdresse)(5)
                 ' Setting the text raises TextChanged, which redraws the preview.
@@ -1119,6 +1119,10 @@ Public Class frmAdressbuchBrief
                 ' including its sample name. The preview always shows it that way.
                 If txtEmpf.Text <> "" Then
                     Entferne_ZeilenUmbruch_Matrix(txtEmpf.Text, DruckTextZeilen)
+                    ' The company of the chosen address stands above the name line, which gives the names.
+                    If SelAdresse > -1 And SelAdresse < TabelleAdressbuch.Rows.Count And UBound(DruckTextZeilen) > 0 Then
+                        If TabelleAdressbuch.Rows(SelAdresse)(4) <> "" And DruckTextZeilen(0) = TabelleAdressbuch.Rows(SelAdresse)(4) Then DruckTextZeilen(0) = DruckTextZeilen(1)
+                    End If
                     If Not IsNothing(DruckTextZeilen) Then
                         If DruckTextZeilen(0) <> "" Then
                             i = 0

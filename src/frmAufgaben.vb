@@ -55,8 +55,8 @@ Public Class frmAufgaben
         ' ================================================
         Dim frmAufgabeAendern As New frmAufgabenEintrag
 
-        ' frmAufgabenEintrag reads the current row of grdAufgabenAktiv itself.
-        If IsNothing(grdAufgabenAktiv.CurrentRow) = False Then
+        ' frmAufgabenEintrag reads the current row of grdAufgabenAktiv itself, so only the current tasks can be changed.
+        If IsNothing(grdAufgabenAktiv.CurrentRow) = False And tabAufgaben.SelectedIndex = 0 Then
 
             AufgabeEintrNeu = False
 
@@ -81,7 +81,8 @@ Public Class frmAufgaben
             Index_TabArray = -1
         End Try
 
-        If Index_TabArray > -1 Then
+        ' Nur eine angezeigte aktuelle Aufgabe wird erledigt
+        If Index_TabArray > -1 And tabAufgaben.SelectedIndex = 0 Then
             ' The archive numbers its rows on its own, one above its last ID, like the active list.
             ArchivZeile = TempTabelleAufgabenArchiv.NewRow
             If TempTabelleAufgabenArchiv.Rows.Count > 0 Then
@@ -240,28 +241,28 @@ Public Class frmAufgaben
         TabelleAufgabenArchivAnzeige = New DataTable
         ViewTabelleAufgabenArchivAnzeige = New DataView(TabelleAufgabenArchivAnzeige)
 
-        '=== Erstellung der Spalten
+        '=== Erstellung der Spalten, die Datumsspalten als Datum, damit sie nach Datum sortieren
         Select Case StandardEinstellungen.Sprache
             Case "English"
                 TabelleAufgabenAktivAnzeige.Columns.Add("ID-No.")
-                TabelleAufgabenAktivAnzeige.Columns.Add("Created on")
+                TabelleAufgabenAktivAnzeige.Columns.Add("Created on", GetType(Date))
                 TabelleAufgabenAktivAnzeige.Columns.Add("Subject")
-                TabelleAufgabenAktivAnzeige.Columns.Add("Due on")
+                TabelleAufgabenAktivAnzeige.Columns.Add("Due on", GetType(Date))
                 TabelleAufgabenArchivAnzeige.Columns.Add("ID-No.")
-                TabelleAufgabenArchivAnzeige.Columns.Add("Created on")
+                TabelleAufgabenArchivAnzeige.Columns.Add("Created on", GetType(Date))
                 TabelleAufgabenArchivAnzeige.Columns.Add("Subject")
-                TabelleAufgabenArchivAnzeige.Columns.Add("Due on")
-                TabelleAufgabenArchivAnzeige.Columns.Add("Completed on")
+                TabelleAufgabenArchivAnzeige.Columns.Add("Due on", GetType(Date))
+                TabelleAufgabenArchivAnzeige.Columns.Add("Completed on", GetType(Date))
             Case Else
                 TabelleAufgabenAktivAnzeige.Columns.Add("ID-Nr.")
-                TabelleAufgabenAktivAnzeige.Columns.Add("Eingestellt am")
+                TabelleAufgabenAktivAnzeige.Columns.Add("Eingestellt am", GetType(Date))
                 TabelleAufgabenAktivAnzeige.Columns.Add("Thema")
-                TabelleAufgabenAktivAnzeige.Columns.Add("Zu erledigen bis")
+                TabelleAufgabenAktivAnzeige.Columns.Add("Zu erledigen bis", GetType(Date))
                 TabelleAufgabenArchivAnzeige.Columns.Add("ID-Nr.")
-                TabelleAufgabenArchivAnzeige.Columns.Add("Eingestellt am")
+                TabelleAufgabenArchivAnzeige.Columns.Add("Eingestellt am", GetType(Date))
                 TabelleAufgabenArchivAnzeige.Columns.Add("Thema")
-                TabelleAufgabenArchivAnzeige.Columns.Add("Zu erledigen bis")
-                TabelleAufgabenArchivAnzeige.Columns.Add("Erledigt am")
+                TabelleAufgabenArchivAnzeige.Columns.Add("Zu erledigen bis", GetType(Date))
+                TabelleAufgabenArchivAnzeige.Columns.Add("Erledigt am", GetType(Date))
         End Select
 
         For i As Integer = 0 To TempTabelleAufgabenAktiv.Rows.Count - 1

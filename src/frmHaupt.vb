@@ -233,11 +233,11 @@ Public Class frmHaupt
             Case "English"
                 TabelleAufgabenAktivAnzeigeUebers.Columns.Add("ID-No.")
                 TabelleAufgabenAktivAnzeigeUebers.Columns.Add("Subject")
-                TabelleAufgabenAktivAnzeigeUebers.Columns.Add("Due on")
+                TabelleAufgabenAktivAnzeigeUebers.Columns.Add("Due on", GetType(Date))
             Case Else
                 TabelleAufgabenAktivAnzeigeUebers.Columns.Add("ID-Nr.")
                 TabelleAufgabenAktivAnzeigeUebers.Columns.Add("Thema")
-                TabelleAufgabenAktivAnzeigeUebers.Columns.Add("Zu erledigen bis")
+                TabelleAufgabenAktivAnzeigeUebers.Columns.Add("Zu erledigen bis", GetType(Date))
         End Select
 
         For i As Integer = 0 To TabelleAufgabenAktiv.Rows.Count - 1

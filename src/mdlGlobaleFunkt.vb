@@ -76,7 +76,7 @@ Module mdlGlobaleFunkt
     'Hier wird die Höhe des Textfeldes ermittelt um den notwendigen Platz auf dem Ausdruck zu reservieren
     Function Ermittle_HoeheTextFeld(ByVal SchreibText As String, ByVal Graph As Graphics, ByVal DruckFont As Font, ByVal ZeilenAbstandRel As Single, ByVal X_Start As Single, ByVal X_Ende As Single) As Single
         ' Returns the vertical space the wrapped text will take, so room can be reserved before
-        ' printing. Breaks fall after a space or a hyphen, and a word as wide as the frame is
+        ' printing. Breaks fall after a space or a word's hyphen, and a word as wide as the frame is
         ' split, following the same loop as Schreibe_TextMitUmbruch. A change to the breaking
         ' rules there changes the reserved height only if it is made here too. Empty text needs 0,
         ' and any other text at least one line.
@@ -104,7 +104,7 @@ Module mdlGlobaleFunkt
                 If i = Len(SchreibText) Then 'alle Buchstaben durchgeggangen -> Abbruchbedingung erreicht
                     If Graph.MeasureString(Zeile & Wort, DruckFont).Width >= (X_Ende - X_Start) * 0.95 Then Ermittle_HoeheTextFeld = Ermittle_HoeheTextFeld + ZeilenAbstand 'letzte Zeile passt nicht -> neue Zeile
                     Exit Do 'Abbruchbedingung erreicht
-                ElseIf Mid(SchreibText, i, 1) = " " Or Mid(SchreibText, i, 1) = "-" Then 'Trennpunkt erreicht
+                ElseIf Mid(SchreibText, i, 1) = " " Or (Mid(SchreibText, i, 1) = "-" And Wort <> "") Then 'Trennpunkt erreicht, ein "-" ohne Wort davor ist Text
                     If Wort <> "" Then 'ein Wort wurde erkannt -> ausdrucken
                         ' The separator stays with its word, so a line may end in a hyphen, and
                         ' the hyphen's width counts toward the line.
@@ -209,7 +209,7 @@ Module mdlGlobaleFunkt
                                        ByRef Abgeschlossen As Boolean, ByRef ZeilenRest As String)
         'Die Funktion gibt einen String innerhalb eines Rahmens mit Umbruch aus und trägt den Rest aus, falls der Rahmen überzogen wird
         Dim i As Integer 'Buchstabenindex in der Textbox
-        ' Draws SchreibText from X_Start at Y, wrapping after spaces and hyphens so no line runs
+        ' Draws SchreibText from X_Start at Y, wrapping after spaces and words' hyphens so no line runs
         ' past X_Ende. Y is moved down in place as lines are started, so the caller can continue
         ' below the text. When the frame height Y_Ende is exceeded, drawing stops, Abgeschlossen
         ' becomes False, and ZeilenRest receives text for the next page.
@@ -250,7 +250,7 @@ Module mdlGlobaleFunkt
                         End If
                     End If
                     Exit Do 'Abbruchbedingung erreicht
-                ElseIf Mid(SchreibText, i, 1) = " " Or Mid(SchreibText, i, 1) = "-" Then 'Trennpunkt erreicht
+                ElseIf Mid(SchreibText, i, 1) = " " Or (Mid(SchreibText, i, 1) = "-" And Zeile <> "") Then 'Trennpunkt erreicht, ein "-" ohne Wort davor ist Text
                     If Zeile <> "" Then 'ein Wort wurde erkannt -> ausdrucken
                         Zeile = Zeile & Mid(SchreibText, i, 1) 'wird benötigt um zu vermeiden, dass Platz am Ende übrig bleibt
                         ' Here Zeile holds only the current word and its separator. The part of
@@ -344,7 +344,7 @@ Module mdlGlobaleFunkt
                         End If
                     End If
                     Exit Do 'Abbruchbedingung erreicht
-                ElseIf Mid(SchreibText, i, 1) = " " Or Mid(SchreibText, i, 1) = "-" Then 'Trennpunkt erreicht
+                ElseIf Mid(SchreibText, i, 1) = " " Or (Mid(SchreibText, i, 1) = "-" And Wort <> "") Then 'Trennpunkt erreicht, ein "-" ohne Wort davor ist Text
                     If Wort <> "" Then 'ein Wort wurde erkannt -> ausdrucken
                         Wort = Wort & Mid(SchreibText, i, 1) 'wird benötigt um zu vermeiden, dass Platz am Ende übrig bleibt
                         ' A line is drawn only when the next word no longer fits, or at the end of

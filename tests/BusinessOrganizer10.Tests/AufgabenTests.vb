@@ -232,4 +232,48 @@ Public Class AufgabenTests
         Assert.DoesNotContain("Gewaehlt", Text)
     End Sub
 
+    <Fact>
+    Public Sub AendernUndErledigt_NichtImArchiv()
+        Dim Geoeffnet As New List(Of String)
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "Alt", "", Today, 0)
+                       NeueAufgabe(a, "Beta job", "", Today, 0)
+                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
+                       a.cmdErledigt.PerformClick()
+                       a.tabAufgaben.SelectedIndex = 1
+                       ' The answer goes to the first entry window that opens: Change here, else New below.
+                       Beantworte(Fenster(Of frmAufgabenEintrag)(Sub(e)
+                                                                     Geoeffnet.Add(e.txtKurzBeschr.Text)
+                                                                     e.Close()
+                                                                 End Sub))
+                       a.cmdAendern.PerformClick()
+                       a.cmdErledigt.PerformClick()
+                       a.cmdNeu.PerformClick()
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Assert.Equal({""}, Geoeffnet)
+        Assert.Equal("Beta job", TabelleAufgabenAktiv.Rows(0)("Thema"))
+        Assert.Equal({"Alt"}, TabelleAufgabenArchiv.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Thema"))))
+    End Sub
+
+    <Fact>
+    Public Sub Faelligkeit_SortiertNachDatum()
+        Dim Themen = Function(Grid As DataGridView) String.Concat(Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Subject").Value)))
+        Dim Sortiert As New List(Of String)
+        InAufgaben(Sub(a)
+                       NeueAufgabe(a, "A", "", #12/10/2029#, 0)
+                       NeueAufgabe(a, "B", "", #1/11/2030#, 0)
+                       NeueAufgabe(a, "C", "", #3/15/2031#, 0)
+                       NeueAufgabe(a, "D", "", #6/14/2030#, 0)
+                       a.grdAufgabenAktiv.Sort(a.grdAufgabenAktiv.Columns("Due on"), ComponentModel.ListSortDirection.Ascending)
+                       Sortiert.Add(Themen(a.grdAufgabenAktiv))
+                       a.grdAufgabenAktiv.Sort(a.grdAufgabenAktiv.Columns("Due on"), ComponentModel.ListSortDirection.Descending)
+                       Sortiert.Add(Themen(a.grdAufgabenAktiv))
+                       a.cmdOK.PerformClick()
+                   End Sub)
+        Haupt.grdAufgaben.Sort(Haupt.grdAufgaben.Columns("Due on"), ComponentModel.ListSortDirection.Ascending)
+        Sortiert.Add(Themen(Haupt.grdAufgaben))
+        Assert.Equal({"ABDC", "CDBA", "ABDC"}, Sortiert)
+    End Sub
+
 End Class

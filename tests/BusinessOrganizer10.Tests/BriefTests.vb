@@ -63,6 +63,15 @@ Public Class BriefTests
                        End Sub)
     End Function
 
+    ''' <summary>Chooses the recipient with the Addressbook... button, found by its name.</summary>
+    Private Shared Sub WaehleEmpfaenger(ByVal b As frmAdressbuchBrief, ByVal Name As String)
+        Beantworte(Fenster(Of frmAdressbuchBriefEmpf)(Sub(r)
+                                                          r.txtName.Text = Name
+                                                          r.cmdOK.PerformClick()
+                                                      End Sub))
+        b.cmdAdressbuch.PerformClick()
+    End Sub
+
     Friend Shared Function Zeilen(ByVal Text As String) As String()
         Return Text.Split({vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(Function(z) z.Trim()).Where(Function(z) z <> "").ToArray()
     End Function
@@ -74,11 +83,7 @@ Public Class BriefTests
         File.WriteAllText(Ordner & "text.txt", "Erste Zeile" & vbLf & "Zweite Zeile" & vbLf)
         Dim Erster As String = Nothing
         InBrief(Sub(b)
-                    Beantworte(Fenster(Of frmAdressbuchBriefEmpf)(Sub(r)
-                                                                      r.txtName.Text = "zw"
-                                                                      r.cmdOK.PerformClick()
-                                                                  End Sub))
-                    b.cmdAdressbuch.PerformClick()
+                    WaehleEmpfaenger(b, "zw")
                     b.cmbAnrede.SelectedIndex = 4
                     b.txtBetreff.Text = "Angebot"
                     Beantworte(Datei(Ordner & "text.txt"))
@@ -162,6 +167,35 @@ Public Class BriefTests
                     b.cmdAbbrechen.PerformClick()
                 End Sub)
         Assert.NotEqual(13.0!, StandardEinstellungen.SchriftGradText)
+    End Sub
+
+    <Fact>
+    Public Sub Brief_StrichZwischenLeerzeichenWirdGedruckt()
+        FormatVorlagen(0).KopfFussZeile = True
+        FormatVorlagen(0).FussZeile = True
+        FormatVorlagen(0).KopfFussZeileInhalt = "Kowalski Consulting - Lindenweg 7 - 20095 Hamburg"
+        Dim Text As String = Nothing
+        InBrief(Sub(b)
+                    b.txtInhalt.Text = "Open from 3 - 6 pm. Baden-Baden"
+                    Text = Drucke(b)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.Contains("Open from 3 - 6 pm. Baden-Baden", Zeilen(Text))
+        Assert.Contains("Kowalski Consulting - Lindenweg 7 - 20095 Hamburg", Zeilen(Text))
+    End Sub
+
+    <Fact>
+    Public Sub Brief_AnredeAnFirmenadresse_AusDerNamenszeile()
+        AdressbuchTests.Kontakt("Brenner", "Tobias")
+        TabelleAdressbuch.Rows(1)(4) = "Brenner und Soehne GmbH"
+        Dim Text As String = Nothing
+        InBrief(Sub(b)
+                    WaehleEmpfaenger(b, "bren")
+                    b.cmbAnrede.SelectedIndex = 1
+                    Text = Drucke(b)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.Equal({"Brenner und Soehne GmbH", "Tobias Brenner", "Weg 1", "12345 Ort", "Dear Mr./Mrs. Brenner,"}, Zeilen(Text))
     End Sub
 
 End Class
