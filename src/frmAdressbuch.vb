@@ -404,9 +404,10 @@ Public Class frmAdressbuch
 
                     Exit Sub
 
+                Finally
+                    ' Closing the reader also closes fs, on every Exit Sub above as well.
+                    sr.Close()
                 End Try
-                ' Closing the reader also closes fs.
-                sr.Close()
 
             Catch ex As Exception
 

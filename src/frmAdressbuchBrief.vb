@@ -34,8 +34,8 @@ Public Class frmAdressbuchBrief
         Dim ex As System.Exception
         Call Sprache_Einst_AdressbuchBrief()
 
-        ' Indices 0 to 3 are always present. A template's DatumFormat selects one of them, so it
-        ' must stay inside this array.
+        ' Indices 0 to 3 are always present. A template's DatumFormat selects one of them through
+        ' DatumsFormat_Text, which takes format 0 for an index past the end.
         ReDim DatumsFormate(3)
         DatumsFormate(0) = Format(Today.Date.Day, "00") & "." & _
                             Format(Today.Date.Month, "00") & "." & _
@@ -158,6 +158,19 @@ Public Class frmAdressbuchBrief
                 End If
                 Datei_W.Close()
             Catch ex
+                ' The file is let go of even when its last write failed.
+                Try
+                    If Not IsNothing(Datei) Then Datei.Close()
+                Catch
+                End Try
+                Select Case StandardEinstellungen.Sprache
+                    Case "Deutsch"
+                        MsgBox("Datei konnte nicht gespeichert werden!", MsgBoxStyle.OkOnly, MsgTitle)
+                    Case "English"
+                        MsgBox("File cannot be saved!", MsgBoxStyle.OkOnly, MsgTitle)
+                    Case Else
+                        MsgBox("Datei konnte nicht gespeichert werden!", MsgBoxStyle.OkOnly, MsgTitle)
+                End Select
             End Try
         End If
     End Sub
@@ -496,6 +509,7 @@ Public Class frmAdressbuchBrief
                         ' The logo is 0.95 of KopfBreite wide and a third of that high: 17.1 x
                         ' about 5.69 units here.
                         grafVorschau.DrawImage(LogoBild, TextPosition_Links, TextPosition_Oben, CType(KopfBreite * kLogoFaktor, Single), CType((KopfBreite * kLogoFaktor * 0.333), Single))
+                        LogoBild.Dispose()
                     Catch ex As Exception
 
                     End Try
@@ -620,7 +634,7 @@ Public Class frmAdressbuchBrief
                     If FormatVorlagen(StdFormVorlIndex).Datum Then
                         ' If the template has a date, the sender block is narrowed by 1.2 times
                         ' the date width so the date fits beside it with a small gap.
-                        TextPosition_Rechts = (90 - RandRechts_Mm) - (grafVorschau.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width * 1.2)
+                        TextPosition_Rechts = (90 - RandRechts_Mm) - (grafVorschau.MeasureString(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width * 1.2)
                     Else
                         TextPosition_Rechts = 90 - RandRechts_Mm
                     End If
@@ -652,7 +666,7 @@ Public Class frmAdressbuchBrief
                     TextPosition_Oben = KopfZeilen_Position
                 End If
                 If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
-                grafVorschau.DrawString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText, Brushes.Black, (90 - RandRechts_Mm) - grafVorschau.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width, TextPosition_Oben)
+                grafVorschau.DrawString(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText, Brushes.Black, (90 - RandRechts_Mm) - grafVorschau.MeasureString(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width, TextPosition_Oben)
                 ' Two lines of space follow the date.
                 TextPosition_Oben = TextPosition_Oben + 2 * DruckZeilenAbstand * grafVorschau.MeasureString("X", fntText).Height
                 If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
@@ -831,6 +845,7 @@ Public Class frmAdressbuchBrief
                     Try
                         Dim LogoBild As New Bitmap(FormatVorlagen(StdFormVorlIndex).Logo_Pfad)
                         e.Graphics.DrawImage(LogoBild, TextPosition_Links, TextPosition_Oben, CType(KopfBreite * kLogoFaktor, Single), CType((KopfBreite * kLogoFaktor * 0.333), Single))
+                        LogoBild.Dispose()
                     Catch ex As Exception
 
                     End Try
@@ -944,7 +959,7 @@ Public Class frmAdressbuchBrief
                         Entferne_ZeilenUmbruch_Matrix(FormatVorlagen(StdFormVorlIndex).AbsAdressKopfInhalt, DruckTextZeilen)
                         TextPosition_Links = RandLinks
                         If FormatVorlagen(StdFormVorlIndex).Datum Then
-                            TextPosition_Rechts = (Breite - RandRechts) - CType((e.Graphics.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width * 1.2), Single)
+                            TextPosition_Rechts = (Breite - RandRechts) - CType((e.Graphics.MeasureString(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width * 1.2), Single)
                         Else
                             TextPosition_Rechts = Breite - RandRechts
                         End If
@@ -1009,7 +1024,7 @@ Public Class frmAdressbuchBrief
                     Else
                         TextPosition_Oben = KopfZeilen_Position
                     End If
-                    Zeichne_Text(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), e.Graphics, fntText, (Breite - RandRechts) - e.Graphics.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width, TextPosition_Oben)
+                    Zeichne_Text(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), e.Graphics, fntText, (Breite - RandRechts) - e.Graphics.MeasureString(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width, TextPosition_Oben)
                 End If
                 ' The two-line gap is added even when the template has no date.
                 TextPosition_Oben = TextPosition_Oben + 2 * DruckZeilenAbstand * e.Graphics.MeasureString("X", fntText).Height
@@ -1036,7 +1051,7 @@ Public Class frmAdressbuchBrief
                 ' The recipient is narrowed by the date width in the same way as the sender block.
                 If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
                     If FormatVorlagen(StdFormVorlIndex).Datum Then
-                        TextPosition_Rechts = (Breite - RandRechts) - CType((e.Graphics.MeasureString(DatumsFormate(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width * 1.2), Single)
+                        TextPosition_Rechts = (Breite - RandRechts) - CType((e.Graphics.MeasureString(DatumsFormat_Text(FormatVorlagen(StdFormVorlIndex).DatumFormat), fntText).Width * 1.2), Single)
                     Else
                         TextPosition_Rechts = Breite - RandRechts
                     End If
@@ -1069,6 +1084,9 @@ Public Class frmAdressbuchBrief
                 If TextPosition_Oben >= FussZeilen_Position Then
                     e.HasMorePages = True
                     SeitenNr = SeitenNr + 1
+                    DruckZeilenIndex = 0
+                    DruckZeilenRest = ""
+                    EmpfaengerGedruckt = True
                     Exit Sub
                 End If
             End If
@@ -1266,6 +1284,13 @@ Public Class frmAdressbuchBrief
             InhaltGedruckt = True
             ' Letzte Seite: der nächste Druck beginnt wieder mit Seite eins
             SeitenNr = 0
+            ' Width and height are swapped back, so the preview and the next job start from the
+            ' paper size again.
+            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
+                Tausch = Breite
+                Breite = Hoehe
+                Hoehe = Tausch
+            End If
         End If
     End Sub
 

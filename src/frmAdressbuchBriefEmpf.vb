@@ -9,10 +9,6 @@ Public Class frmAdressbuchBriefEmpf
 
         Sprache_Einst_BriefEmpfaenger()
 
-        ' Starts from the current pick, so OK without touching the list keeps the previous
-        ' recipient.
-        TempSelAdresse = SelAdresse
-
 
         TabelleEmpfaenger = New DataTable
         TabelleEmpfaenger.Columns.Add("ID-Nr.")
@@ -33,6 +29,10 @@ Public Class frmAdressbuchBriefEmpf
             Next
         End If
         Erneuern_TabelleEmpfaenger()
+
+        ' Starts from the current pick, so OK without touching the list keeps the previous
+        ' recipient. Binding and sorting above already raised SelectionChanged.
+        TempSelAdresse = SelAdresse
 
     End Sub
 

@@ -192,16 +192,16 @@ Public Class frmAdressbuchDrucken
         'Y-Position
         sngDefinierterY = sngOBRand
 
-        'Unterer Rand
-        sngUntererRand = sngHoehePapier - sngUBRand - DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
-
         'turning printer
         If prtDocDruckenAdrBuch.DefaultPageSettings.Landscape = True Then
-            ' In landscape, width and height are swapped for the column layout.
+            ' In landscape, width and height are swapped for the column layout and the bottom.
             sngLen = sngBreitePapier
             sngBreitePapier = sngHoehePapier
             sngHoehePapier = sngLen
         End If
+
+        'Unterer Rand
+        sngUntererRand = sngHoehePapier - sngUBRand - DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
 
         'Prüfen, welche Radio-Button aktiviert ist
         If rdbSelEintrDrucken.Checked = True Then
@@ -587,8 +587,9 @@ Public Class frmAdressbuchDrucken
                                     ' The columns advance separately, so the break is taken when
                                     ' either one passes the bottom. Only the rows after the
                                     ' current one are carried, since this row is fully printed.
-                                    ' blnRestBlaettern stays False and intEintrag already equals
-                                    ' the loop index, so the next page resumes this entry's block.
+                                    ' intEintrag already equals the loop index. With rows carried,
+                                    ' blnRestBlaettern stays False and the next page resumes this
+                                    ' entry's block; after its last row the block is done.
                                     If sngHilfvar2 > sngUntererRand Or sngHilfvar3 > sngUntererRand Then
                                         'Variablen füllen, damit gestellt "wo" man weiter schreiben muss...
                                         If IsNothing(strAufgeteilt1) = False Then
@@ -621,7 +622,7 @@ Public Class frmAdressbuchDrucken
 
                                         'Seitenumbruch, da kein Platz mehr zum Schreiben 
                                         e.HasMorePages = True
-                                        blnRestBlaettern = False
+                                        blnRestBlaettern = (intInhaltSchleife >= intMax)
                                         Exit Sub
                                     Else
                                         'Listen-Variable löschen
@@ -645,8 +646,8 @@ Public Class frmAdressbuchDrucken
                     'Spalte 1
                     sngSpalte1Beginn = sngABRand
                     ' In whole-book printing the remarks run across both columns, from the left
-                    ' margin to sngBreitePapier.
-                    sngSpalte1Ende = (sngBreitePapier)
+                    ' margin to the right margin.
+                    sngSpalte1Ende = (sngBreitePapier - sngRBRand)
                     ' A non-empty strUeberlaufText at this point holds remarks lines carried from
                     ' a break in the remarks part. They are printed and the remarks are not
                     ' rebuilt.
@@ -730,7 +731,7 @@ Public Class frmAdressbuchDrucken
                                 sngDefinierterY = sngDefinierterY + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
                                 ' The check runs after each fully printed remarks line. If lines
                                 ' remain, they are carried and the same entry continues. If none
-                                ' remain, intEintrag moves on to the next entry.
+                                ' remain, intEintrag moves on to the next entry, block first.
                                 If sngDefinierterY > sngUntererRand Then
 
                                     'Variable füllen, damit gestellt "wo" man weitersch
@@ -751,6 +752,8 @@ Public Class frmAdressbuchDrucken
                                         'Hier wird das Hochsetzen erzwungen. Ansonsten
                                         'geht noch der gleiche Eintrag zum Schluss verloren 
                                         intEintrag = intAdressbuchSchleife + 1
+                                        ' The next entry starts with its block.
+                                        blnRestBlaettern = False
                                     End If
                                     intSeitenZaehler = intSeitenZaehler + 1
 
@@ -953,9 +956,9 @@ Public Class frmAdressbuchDrucken
                             sngDefinierterY = sngHilfvar3
                         End If
                         sngSpalte1Beginn = sngABRand
-                        ' The remarks are measured across the full paper width, as in whole-book
-                        ' printing.
-                        sngSpalte1Ende = sngBreitePapier
+                        ' The remarks are measured across both columns up to the right margin, as
+                        ' in whole-book printing.
+                        sngSpalte1Ende = sngBreitePapier - sngRBRand
                         ' One line pitch goes before the remarks, and another after the entry
                         ' below, matching PrintPage's whole-book layout.
                         sngDefinierterY = sngDefinierterY + DruckZeilenAbstand * tmpgrafik.MeasureString("X", fntDruckText).Height
@@ -1011,6 +1014,9 @@ Public Class frmAdressbuchDrucken
         ' intSeiten is the total height divided by (page height − top margin − bottom margin − one
         ' text line height), rounded up. Example: 5000 / (1169 − 100 − 100 − 15) = 5000 / 954 ≈
         ' 5.24, which gives 6 pages.
+        tmpgrafik.Dispose()
+        p.Dispose()
+        fntDruckText.Dispose()
         Return intSeiten
     End Function
 End Class

@@ -35,8 +35,8 @@ Public Class frmAdressbuchSerienBrief
         DatumsFormate(3) = Today.Date.ToLongDateString
         If PersoenlicheDaten.Ort <> "" Then
             ' Index 4, the place followed by the short date, exists only when
-            ' PersoenlicheDaten.Ort is not empty. A template with DatumFormat 4 needs a place to
-            ' be set.
+            ' PersoenlicheDaten.Ort is not empty. Without a place, a template with DatumFormat 4
+            ' shows the date of format 0.
             ReDim Preserve DatumsFormate(UBound(DatumsFormate) + 1)
             DatumsFormate(UBound(DatumsFormate)) = PersoenlicheDaten.Ort & ", " & DatumsFormate(0)
         End If
@@ -48,7 +48,7 @@ Public Class frmAdressbuchSerienBrief
         Breite = prtDocVorschau.PrinterSettings.DefaultPageSettings.PaperSize.Width
         ' PaperSize and Margins are in hundredths of an inch, the unit the print routine works in.
         ' They are copied only once here; afterwards only the landscape swap in
-        ' prtDocVorschau_PrintPage changes them.
+        ' prtDocVorschau_PrintPage changes them for the pages of a job.
         Hoehe = prtDocVorschau.PrinterSettings.DefaultPageSettings.PaperSize.Height
         RandLinks = prtDocVorschau.PrinterSettings.DefaultPageSettings.Margins.Left
         RandRechts = prtDocVorschau.PrinterSettings.DefaultPageSettings.Margins.Right
@@ -155,6 +155,19 @@ Public Class frmAdressbuchSerienBrief
                 DateiSchreiber.Close()
 
             Catch Ausnahme As Exception
+                ' The file is let go of even when its last write failed.
+                Try
+                    If Not IsNothing(Datei) Then Datei.Close()
+                Catch
+                End Try
+                Select Case StandardEinstellungen.Sprache
+                    Case "Deutsch"
+                        MsgBox("Datei konnte nicht gespeichert werden!", , MsgTitle)
+                    Case "English"
+                        MsgBox("File cannot be saved!", , MsgTitle)
+                    Case Else
+                        MsgBox("Datei konnte nicht gespeichert werden!", , MsgTitle)
+                End Select
             End Try
         End If
     End Sub
@@ -553,8 +566,8 @@ Public Class frmAdressbuchSerienBrief
 
         XRechts = 90 - MargRechts
 
-        ' Index der Adresse feststellen
-        ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
+        ' Index der Adresse feststellen (nur bei gewähltem Verteiler)
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
 
         ' Falls ein Design/Format gewählt worden ist
         If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
@@ -581,6 +594,7 @@ Public Class frmAdressbuchSerienBrief
                         GDI.DrawImage(BildObjekt, XStelle, YStelle, _
                                       CSng(LogoGroesse * 0.95), _
                                       CSng(LogoGroesse * 0.95 * 0.333))
+                        BildObjekt.Dispose()
                     Catch Fehler As Exception
                     End Try
                 End If
@@ -761,7 +775,7 @@ Public Class frmAdressbuchSerienBrief
                     If FormatVorlagen(formvorlindex).Datum = True Then
                         ' Narrowed by 1.2 times the date width, so the right-aligned date on the
                         ' header's last line does not overlap the header.
-                        XRechts = 90 - MargRechts - GDI.MeasureString(DatumsFormate( _
+                        XRechts = 90 - MargRechts - GDI.MeasureString(DatumsFormat_Text( _
                                         FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
                     Else
                         XRechts = 90 - MargRechts
@@ -812,9 +826,9 @@ Public Class frmAdressbuchSerienBrief
                 If YStelle >= UntererRand Then Exit Sub
 
                 ' Ausgabe (immer Rechtsbündig)
-                GDI.DrawString(DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), _
+                GDI.DrawString(DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), _
                                FontText, Brushes.Black, 90 - MargRechts - GDI.MeasureString( _
-                               DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width, YStelle)
+                               DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width, YStelle)
 
                 ' Bestimmen der neuen Zeilenposition (insgesamt 2 Zeilen weiter)
                 YStelle = YStelle + 2 * DruckZeilenAbstand * _
@@ -825,8 +839,8 @@ Public Class frmAdressbuchSerienBrief
             End If
         End If
 
-        ' Falls ein Verteiler-Adressat zugewiesen worden ist
-        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then
+        ' Falls ein Verteiler-Adressat zugewiesen worden ist, der im Adressbuch steht
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) And ak > -1 Then
 
             ' Anschrift der Adresse zusammensetzen
             If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
@@ -978,8 +992,8 @@ Public Class frmAdressbuchSerienBrief
         Dim UntererRand As Single = Hoehe - RandUnten
         MargRechts = Breite - RandRechts
 
-        ' Index der Adresse feststellen
-        ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
+        ' Index der Adresse feststellen (nur bei gewähltem Verteiler)
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
 
         ' Verfügbare Höhe einer Seite
         YStelle = Hoehe - RandOben - RandUnten - GDI_Temp.MeasureString("X", FontText).Height * DruckZeilenAbstand
@@ -1129,7 +1143,7 @@ Public Class frmAdressbuchSerienBrief
 
                     XStelle = RandLinks
                     If FormatVorlagen(formvorlindex).Datum = True Then
-                        MargRechts = Breite - RandRechts - GDI_Temp.MeasureString(DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
+                        MargRechts = Breite - RandRechts - GDI_Temp.MeasureString(DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
                     Else
                         MargRechts = Breite - RandRechts
                     End If
@@ -1155,8 +1169,8 @@ Public Class frmAdressbuchSerienBrief
             End If
         End If
 
-        ' Falls ein Verteiler-Adressat zugewiesen worden ist
-        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then
+        ' Falls ein Verteiler-Adressat zugewiesen worden ist, der im Adressbuch steht
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) And ak > -1 Then
             ' Anschrift der Adresse zusammensetzen
             If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
                 bstrIDString = TabelleAdressbuch.Rows(ak).Item(4) & _
@@ -1245,6 +1259,9 @@ Public Class frmAdressbuchSerienBrief
             End If
         End If
 
+        GDI_Temp.Dispose()
+        TempPicBox.Dispose()
+
     End Function
 
     ''' <summary>
@@ -1302,8 +1319,9 @@ Public Class frmAdressbuchSerienBrief
         ' Seite is 0 only on the first page of a job, because the last page of the previous job
         ' sets it back to 0.
         If Seite = 0 Then
-            ' Breite and Hoehe are form fields, so the exchanged values stay in place after this
-            ' call. They are also what the preview and AnzSeiten use from then on.
+            ' Breite and Hoehe are form fields, so the exchanged values stay in place for the pages
+            ' of this job. The last page swaps them back for the preview, AnzSeiten and the next
+            ' job.
             If prtDocVorschau.DefaultPageSettings.Landscape = True Then
                 ' Seite so ausrichten, wie sie gedruckt wird
                 Temp = Breite
@@ -1378,6 +1396,19 @@ Public Class frmAdressbuchSerienBrief
             Next
         End If
 
+        ' No ID of the list has a row in the address book, so the job ends without a letter.
+        If ak = -1 Then
+            e.HasMorePages = False
+            AdressIndex = 0
+            Seite = 0
+            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
+                Temp = Breite
+                Breite = Hoehe
+                Hoehe = Temp
+            End If
+            Exit Sub
+        End If
+
         ' Falls ein Design/Format gewählt worden ist
         If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
 
@@ -1402,6 +1433,7 @@ Public Class frmAdressbuchSerienBrief
                         e.Graphics.DrawImage(BildObjekt, XStelle, YStelle, _
                                       CSng(STempW * 0.95), _
                                       CSng(STempW * 0.95 * 0.333))
+                        BildObjekt.Dispose()
                     Catch EingabeKopieFehler As Exception
                     End Try
                 End If
@@ -1603,7 +1635,7 @@ Public Class frmAdressbuchSerienBrief
                             ' right-aligned date on the header's last line does not run into it.
                             ' Example: a date 200 units wide moves the header's right edge 240
                             ' units left of the right margin.
-                            XRechts = Breite - RandRechts - e.Graphics.MeasureString(DatumsFormate( _
+                            XRechts = Breite - RandRechts - e.Graphics.MeasureString(DatumsFormat_Text( _
                                             FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
                         Else
                             XRechts = Breite - RandRechts
@@ -1703,10 +1735,10 @@ Public Class frmAdressbuchSerienBrief
                     End If
 
                     ' Ausgabe (immer Rechtsbündig)
-                    Zeichne_Text(DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), _
+                    Zeichne_Text(DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), _
                                             e.Graphics, FontText, Breite - RandRechts - _
                                             e.Graphics.MeasureString( _
-                                            DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), _
+                                            DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), _
                                             FontText).Width, YStelle)
                 End If
 
@@ -1767,7 +1799,7 @@ Public Class frmAdressbuchSerienBrief
                 If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
                     If FormatVorlagen(formvorlindex).Datum = True Then
                         XRechts = Breite - RandRechts - _
-                                  e.Graphics.MeasureString(DatumsFormate(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
+                                  e.Graphics.MeasureString(DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
                     Else
                         XRechts = Breite - RandRechts
                     End If
@@ -1819,6 +1851,9 @@ Public Class frmAdressbuchSerienBrief
                 If YStelle >= UntererRand Then
                     e.HasMorePages = True
                     Seite = Seite + 1
+                    DruckZeilenIndex = 0
+                    DruckZeilenRest = ""
+                    AdressverteilerGedruckt = True
                     Exit Sub
                 End If
             End If
@@ -2064,7 +2099,11 @@ Public Class frmAdressbuchSerienBrief
         ' AdressIndex >= UBound means the letter just finished belongs to the last list entry.
         ' Example: three IDs give UBound 2 and letters for AdressIndex 0, 1 and 2. Setting
         ' AdressIndex and Seite back to 0 here lets the next print job start with the first
-        ' recipient.
+        ' recipient. Following IDs without a row in TabelleAdressbuch get no letter, so they are
+        ' passed over first.
+        Do While AdressIndex < UBound(Verteiler(SelVerteiler).IDNummern) AndAlso TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(AdressIndex + 1), TabelleAdressbuch) = -1
+            AdressIndex = AdressIndex + 1
+        Loop
         If AdressIndex >= UBound(Verteiler(SelVerteiler).IDNummern) Then
             ' Alle Briefe sind gedruckt: Zustand zurücksetzen
             AbsAdressGedruckt = False
@@ -2077,6 +2116,12 @@ Public Class frmAdressbuchSerienBrief
             e.HasMorePages = False
             AdressIndex = 0
             Seite = 0
+            ' Breite und Hoehe wieder wie vor dem Druck
+            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
+                Temp = Breite
+                Breite = Hoehe
+                Hoehe = Temp
+            End If
         Else
             ' Der nächste Brief beginnt auf einer neuen Seite
             AbsAdressGedruckt = False

@@ -1,6 +1,7 @@
 Public Class frmAnsicht
     Private TempAnsLinks As String
     Private TempAnsRechts As String
+    Private blnEinstellen As Boolean
 
     ''' <summary>
     ''' Works on copies of the settings, so Abbrechen can discard every change.
@@ -92,10 +93,12 @@ Public Class frmAnsicht
     ''' <summary>
     ''' Enables every option, then disables the view taken by the other side, so each side can never
     ''' pick the view already shown on the opposite side. Setting Checked here raises
-    ''' CheckedChanged, which re-enters this method through the handlers. The recursion stops
-    ''' because setting Checked to its current value raises no event.
+    ''' CheckedChanged, whose handlers update the copies but do not re-enter this method, so two
+    ''' sides stored with the same view cannot check and clear each other without end.
     ''' </summary>
     Private Sub Einstellen_Fenster_Ansicht()
+        If blnEinstellen Then Exit Sub
+        blnEinstellen = True
         rdbAdressBuchLinks.Enabled = True
         rdbAdressBuchRechts.Enabled = True
         rdbAufgabenLinks.Enabled = True
@@ -156,6 +159,7 @@ Public Class frmAnsicht
                 rdbAdressBuchLinks.Checked = False
                 rdbAdressBuchLinks.Enabled = False
         End Select
+        blnEinstellen = False
     End Sub
 
     Private Sub Sprache_Einst_Ansicht()

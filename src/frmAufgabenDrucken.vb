@@ -160,7 +160,6 @@ Public Class frmAufgabenDrucken
         sRandUnten = prtDocDruckenAufgaben.PrinterSettings.DefaultPageSettings.Margins.Bottom
 
         sOberePosition = sRandOben
-        sUntererPos = sPapierhoehe - sRandUnten
 
         ' prüfen ob quer oder hoch
         If prtDocDruckenAufgaben.DefaultPageSettings.Landscape Then
@@ -168,6 +167,8 @@ Public Class frmAufgabenDrucken
             sPapierbreite = sPapierhoehe
             sPapierhoehe = quer
         End If
+        ' The bottom follows the orientation, so it is set after the swap.
+        sUntererPos = sPapierhoehe - sRandUnten
 
         'Festlegen der Spracheinstellung für die Druckbezeichnungen der
         'zu druckenden Items
@@ -318,10 +319,11 @@ Public Class frmAufgabenDrucken
                                 Else
                                     ' After a line is written in full, the carry-over is cleared.
                                     ' If the next line would start at or below the bottom margin,
-                                    ' only the lines after i are carried to the next page.
+                                    ' only the lines after i are carried to the next page. After
+                                    ' the last line of the last task no page follows.
                                     Uberlauf = ""
                                     sOberePosition = sOberePosition + DruckZeilenAbstand * e.Graphics.MeasureString("X", sDruckschrift).Height
-                                    If sOberePosition >= sUntererPos Then
+                                    If sOberePosition >= sUntererPos And (i < UBound(Zeilen) Or SelEintrag < TempTabelleAufgabenAktiv.Rows.Count - 1) Then
                                         If UBound(Zeilen) > i Then
                                             For j = i + 1 To UBound(Zeilen)
                                                 Uberlauf = Uberlauf & Zeilen(j) & ControlChars.Lf & ControlChars.Cr
@@ -392,8 +394,8 @@ Public Class frmAufgabenDrucken
                                     Uberlauf = ""
                                     sOberePosition = sOberePosition + DruckZeilenAbstand * e.Graphics.MeasureString("X", sDruckschrift).Height
                                     ' Page-full check after a fully written line. Only lines after
-                                    ' i are carried over.
-                                    If sOberePosition >= sUntererPos Then
+                                    ' i are carried over, and none after the last task's last line.
+                                    If sOberePosition >= sUntererPos And (i < UBound(Zeilen) Or SelEintrag < TempTabelleAufgabenArchiv.Rows.Count - 1) Then
                                         If UBound(Zeilen) > i Then
                                             For j = i + 1 To UBound(Zeilen)
                                                 Uberlauf = Uberlauf & Zeilen(j) & ControlChars.Lf & ControlChars.Cr

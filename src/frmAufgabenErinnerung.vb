@@ -43,7 +43,7 @@ Public Class frmAufgabenErinnerung
                             End If
                         Case 3
                             '   erinneren am Datum
-                            If CDate(mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5)) = Today.Date Then
+                            If CDate(mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5)).Date = Today.Date Then
                                 Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
                                 Zeile = Zeile + 1
                                 mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(7) = True

@@ -51,10 +51,11 @@ Public Class frmAufgabenExport
                     FileStr = savAufgaben.FileName
 
                     'Aktuelle Tabelle mit aktiven Aufgaben durchgehen
+                    Dim newFileStream As System.IO.FileStream = Nothing
                     Try
                         ' FileMode.Create replaces the content of an existing file instead of
                         ' appending to it.
-                        Dim newFileStream As New System.IO.FileStream(FileStr, IO.FileMode.Create, IO.FileAccess.Write)
+                        newFileStream = New System.IO.FileStream(FileStr, IO.FileMode.Create, IO.FileAccess.Write)
                         Dim newWriter As New System.IO.StreamWriter(newFileStream)
 
                         Select Case mdlDateiInOut.StandardEinstellungen.Sprache          'Zieilsprache abhängige Kopfzeilen aufbereiten
@@ -78,9 +79,10 @@ Public Class frmAufgabenExport
                             End If
 
                             ' Column 4 is not exported. The fields are columns 0, 1, 2, 3 and 5,
-                            ' e.g. "ID;Datum;Thema;Beschreibung;Termin".
+                            ' e.g. "ID;Datum;Thema;Beschreibung;Termin". Subject and description
+                            ' are free text and go through CSV_Feld.
                             newWriter.WriteLine(TempTabelleAufgabenAktiv.Rows(i)(0) & ";" & TempTabelleAufgabenAktiv.Rows(i)(1) & _
-                                                ";" & TempTabelleAufgabenAktiv.Rows(i)(2) & ";" & DateiLoeschung & ";" & _
+                                                ";" & CSV_Feld(Entferne_ZeilenUmbruch(TempTabelleAufgabenAktiv.Rows(i)(2))) & ";" & CSV_Feld(DateiLoeschung) & ";" & _
                                                 TempTabelleAufgabenAktiv.Rows(i)(5))
                         Next
 
@@ -89,6 +91,11 @@ Public Class frmAufgabenExport
                         newWriter.Close()
 
                     Catch p As Exception
+                        ' The file is let go of even when its last write failed.
+                        Try
+                            If Not IsNothing(newFileStream) Then newFileStream.Close()
+                        Catch
+                        End Try
                         Select Case mdlDateiInOut.StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 MsgBox("Der Dateizugriff wurde verweigert. Bitte stellen Sie sicher, dass die Datei nicht von einer anderen Anwendung genutzt wird!", , MsgTitle)
@@ -105,8 +112,9 @@ Public Class frmAufgabenExport
                 If savAufgaben.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     FileStr = savAufgaben.FileName
 
+                    Dim newFileStream As System.IO.FileStream = Nothing
                     Try
-                        Dim newFileStream As New System.IO.FileStream(FileStr, IO.FileMode.Create, IO.FileAccess.Write)
+                        newFileStream = New System.IO.FileStream(FileStr, IO.FileMode.Create, IO.FileAccess.Write)
                         Dim newWriter As New System.IO.StreamWriter(newFileStream)
                         Select Case mdlDateiInOut.StandardEinstellungen.Sprache          'Zieilsprache abhängige Kopfzeilen aufbereiten
                             Case "Deutsch"
@@ -126,13 +134,18 @@ Public Class frmAufgabenExport
                             ' Archive rows add column 6 as a sixth field, matching the six-name
                             ' header.
                             newWriter.WriteLine(TempTabelleAufgabenArchiv.Rows(i)(0) & ";" & TempTabelleAufgabenArchiv.Rows(i)(1) & _
-                                                ";" & TempTabelleAufgabenArchiv.Rows(i)(2) & ";" & DateiLoeschung & ";" & _
+                                                ";" & CSV_Feld(Entferne_ZeilenUmbruch(TempTabelleAufgabenArchiv.Rows(i)(2))) & ";" & CSV_Feld(DateiLoeschung) & ";" & _
                                                 TempTabelleAufgabenArchiv.Rows(i)(5) & ";" & TempTabelleAufgabenArchiv.Rows(i)(6))
                         Next
 
                         newWriter.Close()
 
                     Catch p As Exception
+                        ' The file is let go of even when its last write failed.
+                        Try
+                            If Not IsNothing(newFileStream) Then newFileStream.Close()
+                        Catch
+                        End Try
                         Select Case mdlDateiInOut.StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 MsgBox("Der Dateizugriff wurde verweigert. Bitte stellen Sie sicher, dass die Datei nicht von einer anderen Anwendung genutzt wird!", , MsgTitle)
@@ -150,6 +163,15 @@ Public Class frmAufgabenExport
         ' or an error.
         Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' A field that holds a semicolon or a quote is put in quotes with its quotes doubled, so it
+    ''' stays one column. Line breaks are removed before, as each task is one line of the file.
+    ''' </summary>
+    Private Function CSV_Feld(ByVal Feld As String) As String
+        If InStr(Feld, ";") > 0 Or InStr(Feld, Chr(34)) > 0 Then Return Chr(34) & Replace(Feld, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+        Return Feld
+    End Function
 
     ''' <summary>
     ''' Only the cancel button and the two options are translated. The designer sets "OK" and

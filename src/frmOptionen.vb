@@ -226,6 +226,8 @@ NoChange:
                 tabOptionen.TabPages(2).Text = "Adressbuch"
                 chkAdrKategSpeichern.Text = "Kategorien automatisch speichern"
                 cmdAdrKategLoeschen.Text = "Historie löschen"
+                lblAdrVerteiler.Text = "Verteiler"
+                cmdAdrVerteiler.Text = "Verwalten..."
 
                 cmdAbbrechen.Text = "Abbrechen"
         End Select

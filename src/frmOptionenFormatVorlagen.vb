@@ -494,6 +494,7 @@ Public Class frmOptionenFormatVorlagen
 
         'Anzeigen des frmMiscTextInhalt!
         FormTextInhalt.ShowDialog()
+        FormTextInhalt.Dispose()
 
         If rdbBestFormatVorl.Checked = True Then
 
@@ -673,7 +674,14 @@ Public Class frmOptionenFormatVorlagen
             ' holen des Dateinamens - adresse
             Dim FilePfad As String = opnFormVorl.FileName
 
-            If (FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "jpg" And FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "gif" And FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "bmp" And FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "tif") Then
+            ' A file that cannot be read as a picture is refused like one with another ending.
+            Dim LogoFile As Bitmap = Nothing
+            Try
+                LogoFile = New Bitmap(FilePfad)
+            Catch ex As Exception
+            End Try
+
+            If IsNothing(LogoFile) Or (FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "jpg" And FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "gif" And FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "bmp" And FilePfad.Substring(Len(FilePfad) - 3, 3).ToLower <> "tif") Then
 
                 Select Case StandardEinstellungen.Sprache
 
@@ -691,6 +699,7 @@ Public Class frmOptionenFormatVorlagen
 
                 End Select
 
+                If Not IsNothing(LogoFile) Then LogoFile.Dispose()
                 Exit Sub
             End If
 
@@ -701,8 +710,9 @@ Public Class frmOptionenFormatVorlagen
 
                 Logo_Pfad_Neu = FilePfad
 
-                ' A Bitmap built from a path keeps that file open until the Bitmap is disposed.
-                Dim LogoFile As New Bitmap(Logo_Pfad_Neu)
+                ' A Bitmap built from a path keeps that file open until the Bitmap is disposed, so
+                ' the picture shown before is disposed.
+                If Not IsNothing(pnlLogo.BackgroundImage) Then pnlLogo.BackgroundImage.Dispose()
 
                 pnlLogo.BackgroundImage = LogoFile
 
@@ -715,7 +725,7 @@ Public Class frmOptionenFormatVorlagen
 
                     TempFormatVorlagen(i).Logo_Pfad = FilePfad
 
-                    Dim LogoFile As New Bitmap(TempFormatVorlagen(i).Logo_Pfad)
+                    If Not IsNothing(pnlLogo.BackgroundImage) Then pnlLogo.BackgroundImage.Dispose()
 
                     pnlLogo.BackgroundImage = LogoFile
 
@@ -771,6 +781,7 @@ Public Class frmOptionenFormatVorlagen
 
         'Anzeigen des frmMiscTextInhalt!
         FormTextInhalt.ShowDialog()
+        FormTextInhalt.Dispose()
 
         If rdbBestFormatVorl.Checked = True Then
 
@@ -1066,6 +1077,7 @@ Public Class frmOptionenFormatVorlagen
                 lblKopfFussZeileInhalt.Text = TempFormatVorlagen(i).KopfFussZeileInhalt
 
                 'Logo einstellen
+                If Not IsNothing(pnlLogo.BackgroundImage) Then pnlLogo.BackgroundImage.Dispose()
                 pnlLogo.BackgroundImage = Nothing
 
                 ' The panel image was cleared above, so a template without a logo, or with a
@@ -1132,9 +1144,9 @@ Public Class frmOptionenFormatVorlagen
                 lblAbsAdressKopfInhalt.Text = TempFormatVorlagen(i).AbsAdressKopfInhalt
 
                 chkDatum.Checked = TempFormatVorlagen(i).Datum
-                ' Must follow the refill of cmbDatum above. An index beyond the list raises an
-                ' ArgumentOutOfRangeException.
-                cmbDatum.SelectedIndex = TempFormatVorlagen(i).DatumFormat
+                ' Must follow the refill of cmbDatum above. Format 4 is listed only while a place is
+                ' set; without one the plain date of format 0 is shown.
+                cmbDatum.SelectedIndex = If(TempFormatVorlagen(i).DatumFormat > UBound(DatumsFormate), 0, TempFormatVorlagen(i).DatumFormat)
 
 
                 chkKopfFussZeile_CheckedChanged(sender, e)
@@ -1624,6 +1636,7 @@ Public Class frmOptionenFormatVorlagen
 
                         'Resize des Bildes erfolgt hier - das LogoFile wird um 5% verkleinert und mit einem Seitenverhältnis von 3:1 in das Grafikobjekt hineingezeichnet!
                         Grafik.DrawImage(LogoFile, X_Links, Oben_LogoKopfSchreibt, CSng(LogoBreite * 0.95), CSng(LogoBreite * 0.95 * 0.333))
+                        LogoFile.Dispose()
 
                     Catch ex As Exception
 
@@ -1840,6 +1853,15 @@ Public Class frmOptionenFormatVorlagen
             Grafik.DrawString(cmbDatum.Text, FontText, Brushes.Black, 90 - RandRechtsVorschau - Grafik.MeasureString(cmbDatum.Text, FontText).Width, Oben_LogoKopfSchreibt)
 
         End If
+
+        ' The GDI objects of this redraw are freed.
+        Grafik.Dispose()
+        WhiteBrush.Dispose()
+        GrayBrush.Dispose()
+        BlackBrush.Dispose()
+        PenAdresseHeaderFooter.Dispose()
+        FontKopfFuss.Dispose()
+        FontText.Dispose()
 
     End Sub
 

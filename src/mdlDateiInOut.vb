@@ -180,7 +180,7 @@ Module mdlDateiInOut
     Public TabelleAdressbuchAnzeige As New DataTable("AdressbuchAnzeige")
     Public ViewTabelleAdressbuchAnzeige As New DataView(TabelleAdressbuchAnzeige)
     Public TabelleAdressbuchAnzeigeUebers As New DataTable("AdressbuchAnzeige")
-    Public ViewTabelleAdressbuchAnzeigeUebers As New DataView(TabelleAdressbuchAnzeige)
+    Public ViewTabelleAdressbuchAnzeigeUebers As New DataView(TabelleAdressbuchAnzeigeUebers)
     ''' <summary>
     ''' Replaces TabelleAdressbuch with a new instance, so anything still bound to the previous
     ''' table keeps the old rows. All columns are added without a type and hold strings.
@@ -355,8 +355,8 @@ Module mdlDateiInOut
                 Do While True
                     strEingabe = sr.ReadLine
                     ' A list with no IDs goes straight to "$" and keeps IDNummern as Nothing,
-                    ' which Write_Verteiler accepts.
-                    If strEingabe = "$" Then Exit Do
+                    ' which Write_Verteiler accepts. The end of the file also ends the list.
+                    If strEingabe = "$" Or IsNothing(strEingabe) Then Exit Do
                     If j = 0 Then
                         ReDim Verteiler(i).IDNummern(0)
                     Else

@@ -623,8 +623,8 @@ Module mdlGlobaleFunkt
             'Führende und nachfolgende Jokerzeichen setzen
         ElseIf SuchText.Substring(0, 1) = "*" And SuchText.Substring(Len(SuchText) - 1, 1) = "*" Then
             ' Both wildcards are removed, so "*mann*" becomes "mann", and InStr finds it anywhere
-            ' in the field.
-            SuchText = SuchText.ToLower.Substring(1, Len(SuchText) - 2)
+            ' in the field. A lone "*" leaves "", which every filled field contains.
+            SuchText = SuchText.ToLower.Substring(1, Math.Max(Len(SuchText) - 2, 0))
             If TabelleAdressbuch.Rows.Count > 0 Then
                 For i = Index + 1 To TabelleAdressbuch.Rows.Count - 1
                     Select Case Kategorie
@@ -1081,6 +1081,16 @@ Module mdlGlobaleFunkt
         If IsNothing(Verteiler) OrElse StandardEinstellungen.StdVerteiler > UBound(Verteiler) Then StandardEinstellungen.StdVerteiler = 0
         If IsNothing(Verteiler) OrElse TempStandardEinstellungen.StdVerteiler > UBound(Verteiler) Then TempStandardEinstellungen.StdVerteiler = 0
     End Sub
+
+
+    ''' <summary>
+    ''' The date as a template's DatumFormat shows it. Format 4, the place before the date, is in
+    ''' DatumsFormate only while a place is set; without one the plain date of format 0 is used.
+    ''' </summary>
+    Public Function DatumsFormat_Text(ByVal DatumFormat As Integer) As String
+        If DatumFormat > UBound(DatumsFormate) Then DatumFormat = 0
+        Return DatumsFormate(DatumFormat)
+    End Function
 
 
     ''' <summary>

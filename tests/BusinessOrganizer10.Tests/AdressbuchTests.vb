@@ -135,6 +135,8 @@ Public Class AdressbuchTests
                          a.cmdOK.PerformClick()
                      End Sub)
         Assert.Equal(4, Meldungen.Count)
+        ' Cancel also lets go of the file.
+        File.Open(Csv, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
         Assert.StartsWith("At least one entry does not contain a name.", Meldungen(0))
         Assert.Equal("There is already a contact 'Anna Alt' with the same telephone number or e-mail address. Do you want to add the new entry anyways?", Meldungen(1))
         ' Cancel stops the import; what was read before it stays and is stored.
@@ -203,6 +205,7 @@ Public Class AdressbuchTests
         Assert.Equal({"Meier", "Schmeier", "-", "Meier"}, Suche("*ei*", "Surname", 4))
         Assert.Equal({"Maier", "-"}, Suche("dora", "Given name", 2))
         Assert.Equal({"-"}, Suche("meier", "Given name", 1))
+        Assert.Equal({"Meier", "Huber"}, Suche("*", "Surname", 2))
     End Sub
 
     <Fact>
@@ -270,6 +273,68 @@ Public Class AdressbuchTests
         For Each Teil In {"Anna Eins", "Bert Zwei", "Tel.: 0228 1", "Tel.: 0228 2", "E-Mail: anna@eins.de", "E-Mail: bert@zwei.de"}
             Assert.Contains(Teil, Alle)
         Next
+    End Sub
+
+    ''' <summary>Prints the whole address book from its print window and returns the PDF's text.</summary>
+    Private Shared Function DruckeAlle(Optional ByVal Quer As Boolean = False, Optional ByVal Art As String = "-layout") As String
+        Dim a As New frmAdressbuch
+        a.Show()
+        Dim Text As String = PdfText(Sub()
+                                         Beantworte(Fenster(Of frmAdressbuchDrucken)(Sub(d)
+                                                                                       d.rdbGesAdrbDrucken.Checked = True
+                                                                                       d.prtDocDruckenAdrBuch.DefaultPageSettings.Landscape = Quer
+                                                                                       d.cmdDrucken.PerformClick()
+                                                                                   End Sub), Taste("OK"))
+                                         Call New frmAdressbuchDrucken().ShowDialog()
+                                     End Sub, Art)
+        a.Close()
+        AlleBeantwortet()
+        Return Text
+    End Function
+
+    ''' <summary>Lines Praefix & 1 to Praefix & Anzahl, joined by line breaks.</summary>
+    Private Shared Function Nummern(ByVal Praefix As String, ByVal Anzahl As Integer) As String
+        Return String.Join(vbLf, Enumerable.Range(1, Anzahl).Select(Function(i) Praefix & i))
+    End Function
+
+    <Fact>
+    Public Sub Drucken_GanzesBuch_SeitenwechselAmEndeEinesEintrags()
+        Kontakt("Lang", "Anna")
+        Kontakt("Zwei", "Bert")
+        Dim AufSeite1 = Function(Druck As String, Praefix As String) Regex.Matches(Druck.Split(vbFormFeed)(0), "\b" & Praefix & "\d+\b").Count
+        ' How many address lines fit on page 1 below the name; the last of them crosses the margin.
+        TabelleAdressbuch.Rows(0)("Adresse") = Nummern("A", 80)
+        Dim Zeilen As Integer = AufSeite1(DruckeAlle(), "A")
+        ' The block ends exactly with that line: it is printed once.
+        TabelleAdressbuch.Rows(0)("Adresse") = Nummern("A", Zeilen)
+        Dim Text As String = DruckeAlle()
+        Assert.Equal(1, Regex.Matches(Text, "Anna Lang").Count)
+        Assert.Equal(Zeilen, Regex.Matches(Text, "\bA\d+\b").Count)
+        Assert.Contains("Bert Zwei", Text)
+        ' The remarks end with the line that crosses the margin: the next entry follows whole.
+        TabelleAdressbuch.Rows(0)("Adresse") = "Weg 1"
+        TabelleAdressbuch.Rows(0)("Bemerkungen") = Nummern("R", 80)
+        Zeilen = AufSeite1(DruckeAlle(), "R")
+        TabelleAdressbuch.Rows(0)("Bemerkungen") = Nummern("R", Zeilen - 1)
+        Text = DruckeAlle()
+        Assert.Contains("Bert Zwei", Text)
+        Assert.Contains("12345 Ort", Text)
+    End Sub
+
+    <Fact>
+    Public Sub Drucken_GanzesBuch_BemerkungenInnerhalbDerRaender_AuchImQuerformat()
+        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 900).Select(Function(i) "wort" & i))
+        Kontakt("Eins", "Anna")
+        TabelleAdressbuch.Rows(0)("Bemerkungen") = Woerter
+        Dim Boxen = Regex.Matches(DruckeAlle(False, "-bbox"), "<word xMin=""[\d.]+"" yMin=""[\d.]+"" xMax=""([\d.]+)"" yMax=""[\d.]+"">([^<]*)</word>").Cast(Of Match)()
+        ' Every word, once and in order, and none past the right margin: 100 of 827 hundredths of
+        ' an inch, in points.
+        Assert.Equal(Woerter.Split(" "c), Boxen.Select(Function(m) m.Groups(2).Value).Where(Function(w) w.StartsWith("wort")))
+        Assert.InRange(Boxen.Max(Function(m) CDbl(m.Groups(1).Value)), 0, (827 - 100) * 0.72 + 1)
+        ' Landscape pages end at their own bottom margin, so no line is lost below the sheet.
+        ' (Lines are short: Mono clips landscape drawing at the portrait width.)
+        TabelleAdressbuch.Rows(0)("Bemerkungen") = Nummern("R", 60)
+        Assert.Equal(60, Regex.Matches(DruckeAlle(True), "\bR\d+\b").Count)
     End Sub
 
 End Class

@@ -148,8 +148,8 @@ Public Class AufgabenTests
         Dim Aktiv As String = Path.Combine(NeuerOrdner(), "aktiv.csv")
         Dim Archiv As String = Path.Combine(NeuerOrdner(), "archiv.csv")
         InAufgaben(Sub(a)
-                       NeueAufgabe(a, "Eins", "Zeile1" & vbLf & "Zeile2", #4/4/2027#, 0)
-                       NeueAufgabe(a, "Zwei", "", #4/5/2027#, 0)
+                       NeueAufgabe(a, "Eins", "Zeile1" & vbLf & "Zeile2; mit ""Zitat""", #4/4/2027#, 0)
+                       NeueAufgabe(a, "Zwei; B", "", #4/5/2027#, 0)
                        a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(1).Cells(0)
                        a.cmdErledigt.PerformClick()
                        Beantworte(Fenster(Of frmAufgabenExport)(Sub(x) x.cmdOK.PerformClick()), Datei(Aktiv))
@@ -165,22 +165,24 @@ Public Class AufgabenTests
         Assert.Equal(2, AktivZeilen.Length)
         Assert.Equal("ID;Date;Subject;Description;Due-date", AktivZeilen(0))
         Assert.StartsWith("1;", AktivZeilen(1))
-        Assert.Contains(";Eins;Zeile1 Zeile2;", AktivZeilen(1))
+        ' A field with a semicolon or a quote is quoted.
+        Assert.Contains(";Eins;""Zeile1 Zeile2; mit """"Zitat"""""";", AktivZeilen(1))
         Dim ArchivZeilen() As String = File.ReadAllLines(Archiv)
         Assert.Equal(2, ArchivZeilen.Length)
         Assert.Equal("ID;Date;Subject;Description;Due-date; Date completed", ArchivZeilen(0))
-        Assert.Contains(";Zwei;;", ArchivZeilen(1))
-        Assert.Equal(Today, CDate(ArchivZeilen(1).Split(";"c)(5)))
+        Assert.Contains(";""Zwei; B"";;", ArchivZeilen(1))
+        Assert.Equal(Today, CDate(ArchivZeilen(1).Split(";"c)(6)))
     End Sub
 
     ''' <summary>Prints from the task window with the given choice and returns the PDF's text.</summary>
-    Private Function Drucke(ByVal Wahl As Func(Of frmAufgabenDrucken, RadioButton), ByVal Vorher As Action(Of frmAufgaben)) As String
+    Private Function Drucke(ByVal Wahl As Func(Of frmAufgabenDrucken, RadioButton), ByVal Vorher As Action(Of frmAufgaben), Optional ByVal Quer As Boolean = False) As String
         Dim Text As String = Nothing
         InAufgaben(Sub(a)
                        Vorher(a)
                        Text = PdfText(Sub()
                                           Beantworte(Fenster(Of frmAufgabenDrucken)(Sub(d)
                                                                                         Wahl(d).Checked = True
+                                                                                        d.prtDocDruckenAufgaben.DefaultPageSettings.Landscape = Quer
                                                                                         d.cmdDrucken.PerformClick()
                                                                                     End Sub), Taste("OK"))
                                           a.cmdDrucken.PerformClick()
@@ -214,9 +216,21 @@ Public Class AufgabenTests
     End Sub
 
     <Fact>
+    Public Sub Drucken_Querformat_JedeZeileAufDerSeite()
+        ' Short lines: Mono clips landscape drawing at the portrait width.
+        Dim Zeilen As String = String.Join(vbLf, Enumerable.Range(1, 60).Select(Function(i) "Z" & i))
+        Dim Text As String = Drucke(Function(d) d.rdbAufgAktiv, Sub(a)
+                                                                   NeueAufgabe(a, "Lang", Zeilen, #7/2/2027#, 0)
+                                                                   NeueAufgabe(a, "Danach", "letzte", #7/3/2027#, 0)
+                                                               End Sub, True)
+        Assert.Equal(Zeilen.Split(vbLf), Regex.Matches(Text, "\bZ\d+\b").Cast(Of Match).Select(Function(m) m.Value))
+        Assert.Contains("letzte", Text)
+    End Sub
+
+    <Fact>
     Public Sub Drucken_SelektierteUndArchiv()
         Dim Text As String = Drucke(Function(d) d.rdbSelEintrag, Sub(a)
-                                                                     NeueAufgabe(a, "Erste", "eins", #7/1/2027#, 0)
+                                                                     NeueAufgabe(a, "Erste", "eins " & Woerter(900), #7/1/2027#, 0)
                                                                      NeueAufgabe(a, "Gewaehlt", "zwei", #7/2/2027#, 0)
                                                                      a.grdAufgabenAktiv.ClearSelection()
                                                                      a.grdAufgabenAktiv.Rows(1).Selected = True
@@ -230,6 +244,9 @@ Public Class AufgabenTests
         Assert.Contains("Completed on: " & CStr(TabelleAufgabenArchiv.Rows(0)("DatumErledigt")), Text)
         Assert.Contains("Subject: Erste", Text)
         Assert.DoesNotContain("Gewaehlt", Text)
+        ' The long description runs onto page 2, every word once and in order.
+        Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.").ToArray()
+        Assert.Equal(Woerter(900).Split(" "c), Gedruckt)
     End Sub
 
     <Fact>

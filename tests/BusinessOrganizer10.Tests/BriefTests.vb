@@ -84,17 +84,43 @@ Public Class BriefTests
         Dim Erster As String = Nothing
         InBrief(Sub(b)
                     WaehleEmpfaenger(b, "zw")
+                    ' OK without touching the list keeps the recipient.
+                    Beantworte(Fenster(Of frmAdressbuchBriefEmpf)(Sub(r) r.cmdOK.PerformClick()))
+                    b.cmdAdressbuch.PerformClick()
                     b.cmbAnrede.SelectedIndex = 4
                     b.txtBetreff.Text = "Angebot"
                     Beantworte(Datei(Ordner & "text.txt"))
                     b.mnuOeffnen.PerformClick()
                     Beantworte(Datei(Ordner & "kopie.txt"))
                     b.mnuSpeichernUnter.PerformClick()
+                    ' A file that cannot be written gives a message.
+                    Beantworte(Datei("/proc/brief.txt"), Knopf(DialogResult.OK))
+                    b.mnuSpeichernUnter.PerformClick()
                     Erster = Drucke(b)
                     b.cmdAbbrechen.PerformClick()
                 End Sub)
         Assert.Equal({"Erste Zeile", "Zweite Zeile", ""}, File.ReadAllLines(Ordner & "kopie.txt"))
+        Assert.Equal("File cannot be saved!", Meldungen.Last())
         Assert.Equal({"Zoe Zweite", "Weg 1", "12345 Ort", "Angebot", "Dear Zoe Zweite,", "Erste Zeile", "Zweite Zeile"}, Zeilen(Erster))
+    End Sub
+
+    <Fact>
+    Public Sub Brief_Querformat_ZweiterDruckUndVorschauWieZuvor()
+        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 300).Select(Function(i) "wort" & i))
+        Dim Erster, Zweiter As String
+        Dim Vorher, Nachher As Integer
+        InBrief(Sub(b)
+                    b.txtInhalt.Text = Woerter
+                    Vorher = Vorschau(b.picVorschau)
+                    b.prtDocVorschau.DefaultPageSettings.Landscape = True
+                    Erster = Drucke(b)
+                    Zweiter = Drucke(b)
+                    b.Refresh()
+                    Nachher = Vorschau(b.picVorschau)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Assert.Equal(Zeilen(Erster), Zeilen(Zweiter))
+        Assert.Equal(Vorher, Nachher)
     End Sub
 
     <Fact>

@@ -41,12 +41,14 @@ Public Class HauptTests
     <Fact>
     Public Sub Erinnerung_FaelligeAufgabeNurEinmal()
         Aufgabe("Heute", 3, Today)
+        Aufgabe("Mittags", 3, Today.AddHours(12))
         Aufgabe("Morgen", 2, Today.AddDays(1))
         Aufgabe("Spaeter", 1, Today.AddDays(30))
         Aufgabe("Keine", 0, Today)
         Haupt = Neustart(Haupt)
         Dim Text As String = Erinnerung().txtAufgaben.Text
         Assert.Contains("Heute", Text)
+        Assert.Contains("Mittags", Text)
         Assert.Contains("Morgen", Text)
         Assert.DoesNotContain("Spaeter", Text)
         Assert.DoesNotContain("Keine", Text)
@@ -69,6 +71,19 @@ Public Class HauptTests
         Assert.Same(Haupt.splHaupt.Panel1, Haupt.grdAufgaben.Parent)
         Assert.Same(Haupt.splHaupt.Panel2, Haupt.grdAdressBuch.Parent)
         Assert.True(Haupt.grdAufgaben.Visible And Haupt.grdAdressBuch.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AnsichtAnpassen_ZweimalDieselbeSeite()
+        StandardEinstellungen.AnsLinks = "Aufgaben"
+        StandardEinstellungen.AnsRechts = "Aufgaben"
+        Beantworte(Fenster(Of frmAnsicht)(Sub(v)
+                                              v.rdbAdressBuchLinks.PerformClick()
+                                              v.cmdOK.PerformClick()
+                                          End Sub))
+        Haupt.mnuAnsicht.PerformClick()
+        AlleBeantwortet()
+        Assert.Equal({"Adressbuch", "Aufgaben"}, {StandardEinstellungen.AnsLinks, StandardEinstellungen.AnsRechts})
     End Sub
 
     <Fact>

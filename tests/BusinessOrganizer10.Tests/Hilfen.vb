@@ -147,8 +147,9 @@ Friend Module Hilfen
         Return Grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)))).ToList()
     End Function
 
-    ''' <summary>Runs a print job and returns the text of the PDF the cups-pdf queue writes.</summary>
-    Friend Function PdfText(ByVal Druck As Action) As String
+    ''' <summary>Runs a print job and returns the text of the PDF the cups-pdf queue writes, as
+    ''' pdftotext gives it with the option Art (-bbox: each word with its place in points).</summary>
+    Friend Function PdfText(ByVal Druck As Action, Optional ByVal Art As String = "-layout") As String
         Dim Ausgabe As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
         Dim Beginn As DateTime = DateTime.Now.AddSeconds(-1)
         Druck()
@@ -157,7 +158,7 @@ Friend Module Hilfen
             If Directory.Exists(Ausgabe) Then
                 Dim Neu = New DirectoryInfo(Ausgabe).GetFiles("*.pdf").Where(Function(d) d.LastWriteTime >= Beginn).OrderBy(Function(d) d.LastWriteTime).LastOrDefault()
                 If Neu IsNot Nothing AndAlso Neu.Length > 0 AndAlso DateTime.Now - Neu.LastWriteTime > TimeSpan.FromSeconds(1) Then
-                    Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Neu.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", Art & " """ & Neu.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
                     Dim Text As String = p.StandardOutput.ReadToEnd()
                     p.WaitForExit()
                     Return Text

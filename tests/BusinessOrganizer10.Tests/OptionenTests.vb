@@ -75,6 +75,8 @@ Public Class OptionenTests
         PersoenlicheDaten.Strasse = "Weg 1"
         Dim Png As String = Bild("logo.png", Drawing.Imaging.ImageFormat.Png)
         Dim Jpg As String = Bild("logo.jpg", Drawing.Imaging.ImageFormat.Jpeg)
+        Dim KeinBild As String = Path.Combine(NeuerOrdner(), "kein.jpg")
+        File.WriteAllText(KeinBild, "kein Bild")
         InOptionen(Sub(o)
                        Beantworte(Fenster(Of frmOptionenFormatVorlagen)(
                            Sub(v)
@@ -97,6 +99,8 @@ Public Class OptionenTests
                                v.rdbLogoLinks.Checked = True
                                Beantworte(Datei(Png), Knopf(DialogResult.OK))
                                v.cmdLogoLoad.PerformClick()
+                               Beantworte(Datei(KeinBild), Knopf(DialogResult.OK))
+                               v.cmdLogoLoad.PerformClick()
                                Beantworte(Datei(Jpg))
                                v.cmdLogoLoad.PerformClick()
                                v.cmdHinzufuegen.PerformClick()
@@ -112,7 +116,8 @@ Public Class OptionenTests
                        o.cmdAllgFormatVerw.PerformClick()
                        o.cmdOK.PerformClick()
                    End Sub)
-        Assert.Equal({"Please enter a name for the new style template!", "The selected file cannot be read. Please select a picture with one of the following file-endings: *.jpg, *.gif, *.bmp, *.tif!"}, Meldungen)
+        Dim Lesefehler As String = "The selected file cannot be read. Please select a picture with one of the following file-endings: *.jpg, *.gif, *.bmp, *.tif!"
+        Assert.Equal({"Please enter a name for the new style template!", Lesefehler, Lesefehler}, Meldungen)
         Haupt = Neustart(Haupt)
         Assert.Equal(2, FormatVorlagen.Length)
         Dim f As FormatVorl = FormatVorlagen(0)
@@ -122,6 +127,51 @@ Public Class OptionenTests
         Assert.Equal({"Muster GmbH", "Max Muster", "Weg 1"}, f.AbsAdressKopfInhalt.Split({vbCrLf, vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Take(3))
         Assert.Equal("Privat", FormatVorlagen(1).Name)
         Assert.Equal("Fuss Text", FormatVorlagen(1).KopfFussZeileInhalt)
+    End Sub
+
+    <Fact>
+    Public Sub Ortsdatum_OhneOrt_DatumInVerwaltungBriefUndSerienbrief()
+        ' The template took the place and date while a place was set; the place was cleared since.
+        Dim f As FormatVorl = Vorlage("Ort")
+        f.Datum = True
+        f.DatumFormat = 4
+        FormatVorlagen = {f}
+        PersoenlicheDaten.Ort = ""
+        AdressbuchTests.Kontakt("Muster", "Max")
+        Verteiler = {New Vert With {.Name = "Eins", .IDNummern = {1}}}
+        Dim Datum As String = Format(Today, "dd.MM.yyyy")
+        Dim Gewaehlt As Integer = -1
+        Beantworte(Fenster(Of frmOptionenFormatVorlagen)(Sub(v)
+                                                             Gewaehlt = v.cmbDatum.SelectedIndex
+                                                             v.cmdAbbrechen.PerformClick()
+                                                         End Sub))
+        Call New frmOptionenFormatVorlagen().ShowDialog()
+        Dim Texte As New List(Of String)
+        Dim b As New frmAdressbuchBrief
+        b.Show()
+        b.txtEmpf.Text = "Max Muster"
+        Texte.Add(PdfText(Sub()
+                              Beantworte(Taste("OK"))
+                              b.cmdDrucken.PerformClick()
+                          End Sub))
+        b.Close()
+        Dim m As New frmAdressbuchSerienEMail
+        m.Show()
+        Beantworte(Fenster(Of frmAdressbuchSerienBrief)(Sub(s)
+                                                            Texte.Add(PdfText(Sub()
+                                                                                  Beantworte(Taste("OK"))
+                                                                                  s.cmdDrucken.PerformClick()
+                                                                              End Sub))
+                                                            s.cmdAbbrechen.PerformClick()
+                                                        End Sub))
+        m.cmdSerienBrief.PerformClick()
+        m.Close()
+        AlleBeantwortet()
+        Assert.Equal(0, Gewaehlt)
+        Assert.Equal(2, Texte.Count)
+        For Each Druck In Texte
+            Assert.Contains(Datum, Druck)
+        Next
     End Sub
 
     <Fact>

@@ -64,6 +64,87 @@ Public Class SerienTests
         Haupt = Neustart(Haupt)
         Assert.Equal({"Alle", "1", "3", "4", "$"}, File.ReadAllLines(HomePfad & "Contacts/Verteiler.bo"))
         Assert.Equal({"Alle:1,3,4"}, Verteiler.Select(Function(g) g.Name & ":" & String.Join(",", g.IDNummern)))
+        ' A file that ends before the last group's "$" keeps what it holds.
+        Haupt.Close()
+        File.WriteAllLines(HomePfad & "Contacts/Verteiler.bo", {"Alle", "1", "3", "$", "Rest", "4"})
+        Haupt = Starte(HomePfad)
+        Assert.Equal({"Alle:1,3", "Rest:4"}, Verteiler.Select(Function(g) g.Name & ":" & String.Join(",", g.IDNummern)))
+    End Sub
+
+    ''' <summary>Opens the serial letter from the serial mail window for the default group.</summary>
+    Private Shared Sub InSerienbrief(ByVal Aktion As Action(Of frmAdressbuchSerienBrief))
+        Dim Serie As New frmAdressbuchSerienEMail
+        Serie.Show()
+        Beantworte(Fenster(Aktion))
+        Serie.cmdSerienBrief.PerformClick()
+        Serie.Close()
+        AlleBeantwortet()
+    End Sub
+
+    Private Shared Function Drucke(ByVal b As frmAdressbuchSerienBrief) As String
+        Return PdfText(Sub()
+                           Beantworte(Taste("OK"))
+                           b.cmdDrucken.PerformClick()
+                       End Sub)
+    End Function
+
+    <Fact>
+    Public Sub Serienbrief_MitgliederOhneAdresse_BriefeNurFuerVorhandene()
+        Dim DruckeFuer = Function(IDs As Integer()) As String
+                              Dim Text As String = Nothing
+                              Verteiler = {New Vert With {.Name = "Luecken", .IDNummern = IDs}}
+                              InSerienbrief(Sub(b)
+                                                b.cmbAnrede.SelectedIndex = 4
+                                                b.txtInhalt.Text = "Wir laden ein."
+                                                Text = Drucke(b)
+                                                b.cmdAbbrechen.PerformClick()
+                                            End Sub)
+                              Return Text
+                          End Function
+        Dim Seiten() As String = DruckeFuer({99, 2, 98}).Split(vbFormFeed).Where(Function(s) s.Trim() <> "").ToArray()
+        Assert.Equal({"Bert Zwei", "Weg 1", "12345 Ort", "Dear Bert Zwei,", "Wir laden ein."}, BriefTests.Zeilen(Seiten.Single()))
+        ' No member in the address book: no letter.
+        Assert.Empty(BriefTests.Zeilen(DruckeFuer({99})))
+    End Sub
+
+    <Fact>
+    Public Sub Serienbrief_Querformat_ZweiterDruckWieDerErste()
+        Verteiler = {New Vert With {.Name = "Zwei", .IDNummern = {1, 2}}}
+        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 300).Select(Function(i) "wort" & i))
+        Dim Erster As String = Nothing
+        Dim Zweiter As String = Nothing
+        InSerienbrief(Sub(b)
+                          b.txtInhalt.Text = Woerter
+                          b.prtDocVorschau.DefaultPageSettings.Landscape = True
+                          Erster = Drucke(b)
+                          Zweiter = Drucke(b)
+                          b.cmdAbbrechen.PerformClick()
+                      End Sub)
+        Assert.Equal(BriefTests.Zeilen(Erster), BriefTests.Zeilen(Zweiter))
+    End Sub
+
+    <Fact>
+    Public Sub Serienbrief_OhneGewaehltenVerteiler_NullSeiten()
+        Verteiler = {New Vert With {.Name = "Drei", .IDNummern = {1, 2, 3}}}
+        SelVerteiler = -1
+        Dim b As New frmAdressbuchSerienBrief
+        b.Show()
+        b.txtInhalt.Text = "Text"
+        Dim Seiten As String = b.lblAnzSeitenWert.Text
+        b.Close()
+        Assert.Equal("0", Seiten)
+    End Sub
+
+    <Fact>
+    Public Sub Serienbrief_SpeichernInNichtSchreibbareDatei_GibtMeldung()
+        Verteiler = {New Vert With {.Name = "Eins", .IDNummern = {1}}}
+        InSerienbrief(Sub(b)
+                          b.txtInhalt.Text = "Wir laden ein."
+                          Beantworte(Datei("/proc/brief.txt"), Knopf(DialogResult.OK))
+                          b.mnuSpeichernUnter.PerformClick()
+                          b.cmdAbbrechen.PerformClick()
+                      End Sub)
+        Assert.Equal("File cannot be saved!", Meldungen.Last())
     End Sub
 
     <Fact>
