@@ -107,7 +107,8 @@ Public Class BriefTests
     <Fact>
     Public Sub Brief_Querformat_ZweiterDruckUndVorschauWieZuvor()
         Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 300).Select(Function(i) "wort" & i))
-        Dim Erster, Zweiter As String
+        Dim Erster As String = Nothing
+        Dim Zweiter As String = Nothing
         Dim Vorher, Nachher As Integer
         InBrief(Sub(b)
                     b.txtInhalt.Text = Woerter
