@@ -158,11 +158,7 @@ Public Class frmAdressbuchBrief
                 End If
                 Datei_W.Close()
             Catch ex
-                ' The file is let go of even when its last write failed.
-                Try
-                    If Not IsNothing(Datei) Then Datei.Close()
-                Catch
-                End Try
+                Schliesse_Datei(Datei)
                 Select Case StandardEinstellungen.Sprache
                     Case "Deutsch"
                         MsgBox("Datei konnte nicht gespeichert werden!", MsgBoxStyle.OkOnly, MsgTitle)

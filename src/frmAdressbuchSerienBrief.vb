@@ -155,11 +155,7 @@ Public Class frmAdressbuchSerienBrief
                 DateiSchreiber.Close()
 
             Catch Ausnahme As Exception
-                ' The file is let go of even when its last write failed.
-                Try
-                    If Not IsNothing(Datei) Then Datei.Close()
-                Catch
-                End Try
+                Schliesse_Datei(Datei)
                 Select Case StandardEinstellungen.Sprache
                     Case "Deutsch"
                         MsgBox("Datei konnte nicht gespeichert werden!", , MsgTitle)
@@ -865,10 +861,8 @@ Public Class frmAdressbuchSerienBrief
             bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(5)
 
             XStelle = 10 + MargLinks
-            If ak > -1 Then
-                ' Anschrift nur bei vorhandener Adresse ausgeben
-                Call Entferne_ZeilenUmbruch_Matrix(bstrIDString, TextZeilen)
-            End If
+            ' Anschrift nur bei vorhandener Adresse ausgeben
+            Call Entferne_ZeilenUmbruch_Matrix(bstrIDString, TextZeilen)
 
             ' Falls Zeilen vorliegen, eintragen
             If Not IsNothing(TextZeilen) Then

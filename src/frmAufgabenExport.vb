@@ -91,11 +91,7 @@ Public Class frmAufgabenExport
                         newWriter.Close()
 
                     Catch p As Exception
-                        ' The file is let go of even when its last write failed.
-                        Try
-                            If Not IsNothing(newFileStream) Then newFileStream.Close()
-                        Catch
-                        End Try
+                        Schliesse_Datei(newFileStream)
                         Select Case mdlDateiInOut.StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 MsgBox("Der Dateizugriff wurde verweigert. Bitte stellen Sie sicher, dass die Datei nicht von einer anderen Anwendung genutzt wird!", , MsgTitle)
@@ -141,11 +137,7 @@ Public Class frmAufgabenExport
                         newWriter.Close()
 
                     Catch p As Exception
-                        ' The file is let go of even when its last write failed.
-                        Try
-                            If Not IsNothing(newFileStream) Then newFileStream.Close()
-                        Catch
-                        End Try
+                        Schliesse_Datei(newFileStream)
                         Select Case mdlDateiInOut.StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 MsgBox("Der Dateizugriff wurde verweigert. Bitte stellen Sie sicher, dass die Datei nicht von einer anderen Anwendung genutzt wird!", , MsgTitle)

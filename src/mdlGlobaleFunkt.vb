@@ -1084,6 +1084,18 @@ Module mdlGlobaleFunkt
 
 
     ''' <summary>
+    ''' Lets go of a file after a failed write. Close writes the buffer once more, which can fail
+    ''' again; the file is closed either way. A stream that was never opened is Nothing.
+    ''' </summary>
+    Public Sub Schliesse_Datei(ByVal Datei As IO.Stream)
+        Try
+            If Not IsNothing(Datei) Then Datei.Close()
+        Catch
+        End Try
+    End Sub
+
+
+    ''' <summary>
     ''' The date as a template's DatumFormat shows it. Format 4, the place before the date, is in
     ''' DatumsFormate only while a place is set; without one the plain date of format 0 is used.
     ''' </summary>

@@ -293,7 +293,7 @@ Public Class AdressbuchTests
     End Function
 
     ''' <summary>Lines Praefix & 1 to Praefix & Anzahl, joined by line breaks.</summary>
-    Private Shared Function Nummern(ByVal Praefix As String, ByVal Anzahl As Integer) As String
+    Friend Shared Function Nummern(ByVal Praefix As String, ByVal Anzahl As Integer) As String
         Return String.Join(vbLf, Enumerable.Range(1, Anzahl).Select(Function(i) Praefix & i))
     End Function
 

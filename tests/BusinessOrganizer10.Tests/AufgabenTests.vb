@@ -192,8 +192,13 @@ Public Class AufgabenTests
         Return Text
     End Function
 
-    Private Shared Function Woerter(ByVal Anzahl As Integer) As String
+    Friend Shared Function Woerter(ByVal Anzahl As Integer) As String
         Return String.Join(" ", Enumerable.Range(1, Anzahl).Select(Function(i) "wort" & i)) & " ENDE."
+    End Function
+
+    ''' <summary>The words of Woerter found in a printed text, in their order.</summary>
+    Friend Shared Function GedruckteWoerter(ByVal Text As String) As String()
+        Return Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.").ToArray()
     End Function
 
     <Fact>
@@ -211,14 +216,14 @@ Public Class AufgabenTests
         Assert.Equal("letzte", Zeilen.Last())
         ' The long description runs onto page 2, every word once and in order.
         Assert.True(Text.Split(vbFormFeed).Length >= 3)
-        Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.").ToArray()
+        Dim Gedruckt = GedruckteWoerter(Text)
         Assert.Equal(Woerter(900).Split(" "c), Gedruckt)
     End Sub
 
     <Fact>
     Public Sub Drucken_Querformat_JedeZeileAufDerSeite()
         ' Short lines: Mono clips landscape drawing at the portrait width.
-        Dim Zeilen As String = String.Join(vbLf, Enumerable.Range(1, 60).Select(Function(i) "Z" & i))
+        Dim Zeilen As String = AdressbuchTests.Nummern("Z", 60)
         Dim Text As String = Drucke(Function(d) d.rdbAufgAktiv, Sub(a)
                                                                    NeueAufgabe(a, "Lang", Zeilen, #7/2/2027#, 0)
                                                                    NeueAufgabe(a, "Danach", "letzte", #7/3/2027#, 0)
@@ -245,7 +250,7 @@ Public Class AufgabenTests
         Assert.Contains("Subject: Erste", Text)
         Assert.DoesNotContain("Gewaehlt", Text)
         ' The long description runs onto page 2, every word once and in order.
-        Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.").ToArray()
+        Dim Gedruckt = GedruckteWoerter(Text)
         Assert.Equal(Woerter(900).Split(" "c), Gedruckt)
     End Sub
 

@@ -56,7 +56,7 @@ Public Class BriefTests
     End Sub
 
     ''' <summary>Prints the open letter on the PDF printer and returns the PDF's text.</summary>
-    Private Shared Function Drucke(ByVal b As frmAdressbuchBrief) As String
+    Friend Shared Function Drucke(ByVal b As frmAdressbuchBrief) As String
         Return PdfText(Sub()
                            Beantworte(Taste("OK"))
                            b.cmdDrucken.PerformClick()
@@ -106,7 +106,7 @@ Public Class BriefTests
 
     <Fact>
     Public Sub Brief_Querformat_ZweiterDruckUndVorschauWieZuvor()
-        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 300).Select(Function(i) "wort" & i))
+        Dim Woerter As String = AufgabenTests.Woerter(300)
         Dim Erster As String = Nothing
         Dim Zweiter As String = Nothing
         Dim Vorher, Nachher As Integer
@@ -140,7 +140,7 @@ Public Class BriefTests
 
     <Fact>
     Public Sub Brief_UeberZweiSeiten_JedesWortEinmal_AuchBeimZweitenDruck()
-        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 1200).Select(Function(i) "wort" & i)) & " ENDE."
+        Dim Woerter As String = AufgabenTests.Woerter(1200)
         Dim Text As String = Nothing
         Dim Zweiter As String = Nothing
         InBrief(Sub(b)
@@ -152,8 +152,7 @@ Public Class BriefTests
         Assert.Equal(Zeilen(Text), Zeilen(Zweiter))
         Assert.True(Text.Split(vbFormFeed).Length >= 3)
         Assert.Contains("Dies ist ein Beispieltext", Zeilen(Text))
-        Dim Gedruckt = Text.Split({" "c, vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Where(Function(w) w.StartsWith("wort") Or w = "ENDE.")
-        Assert.Equal(Woerter.Split(" "c), Gedruckt)
+        Assert.Equal(Woerter.Split(" "c), AufgabenTests.GedruckteWoerter(Text))
     End Sub
 
     <Fact>

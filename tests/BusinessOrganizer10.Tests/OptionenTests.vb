@@ -150,23 +150,12 @@ Public Class OptionenTests
         Dim b As New frmAdressbuchBrief
         b.Show()
         b.txtEmpf.Text = "Max Muster"
-        Texte.Add(PdfText(Sub()
-                              Beantworte(Taste("OK"))
-                              b.cmdDrucken.PerformClick()
-                          End Sub))
+        Texte.Add(BriefTests.Drucke(b))
         b.Close()
-        Dim m As New frmAdressbuchSerienEMail
-        m.Show()
-        Beantworte(Fenster(Of frmAdressbuchSerienBrief)(Sub(s)
-                                                            Texte.Add(PdfText(Sub()
-                                                                                  Beantworte(Taste("OK"))
-                                                                                  s.cmdDrucken.PerformClick()
-                                                                              End Sub))
-                                                            s.cmdAbbrechen.PerformClick()
-                                                        End Sub))
-        m.cmdSerienBrief.PerformClick()
-        m.Close()
-        AlleBeantwortet()
+        SerienTests.InSerienbrief(Sub(s)
+                                      Texte.Add(SerienTests.Drucke(s))
+                                      s.cmdAbbrechen.PerformClick()
+                                  End Sub)
         Assert.Equal(0, Gewaehlt)
         Assert.Equal(2, Texte.Count)
         For Each Druck In Texte

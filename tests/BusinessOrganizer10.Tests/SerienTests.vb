@@ -72,7 +72,7 @@ Public Class SerienTests
     End Sub
 
     ''' <summary>Opens the serial letter from the serial mail window for the default group.</summary>
-    Private Shared Sub InSerienbrief(ByVal Aktion As Action(Of frmAdressbuchSerienBrief))
+    Friend Shared Sub InSerienbrief(ByVal Aktion As Action(Of frmAdressbuchSerienBrief))
         Dim Serie As New frmAdressbuchSerienEMail
         Serie.Show()
         Beantworte(Fenster(Aktion))
@@ -81,7 +81,7 @@ Public Class SerienTests
         AlleBeantwortet()
     End Sub
 
-    Private Shared Function Drucke(ByVal b As frmAdressbuchSerienBrief) As String
+    Friend Shared Function Drucke(ByVal b As frmAdressbuchSerienBrief) As String
         Return PdfText(Sub()
                            Beantworte(Taste("OK"))
                            b.cmdDrucken.PerformClick()
@@ -110,7 +110,7 @@ Public Class SerienTests
     <Fact>
     Public Sub Serienbrief_Querformat_ZweiterDruckWieDerErste()
         Verteiler = {New Vert With {.Name = "Zwei", .IDNummern = {1, 2}}}
-        Dim Woerter As String = String.Join(" ", Enumerable.Range(1, 300).Select(Function(i) "wort" & i))
+        Dim Woerter As String = AufgabenTests.Woerter(300)
         Dim Erster As String = Nothing
         Dim Zweiter As String = Nothing
         InSerienbrief(Sub(b)
@@ -151,21 +151,13 @@ Public Class SerienTests
     Public Sub Serienbrief_EinBriefJeMitglied()
         Verteiler = {New Vert With {.Name = "Drei", .IDNummern = {1, 2, 3}}}
         Dim Text As String = Nothing
-        Dim Serie As New frmAdressbuchSerienEMail
-        Serie.Show()
-        Beantworte(Fenster(Of frmAdressbuchSerienBrief)(Sub(b)
-                                                            b.cmbAnrede.SelectedIndex = 4
-                                                            b.txtBetreff.Text = "Einladung"
-                                                            b.txtInhalt.Text = "Wir laden ein."
-                                                            Text = PdfText(Sub()
-                                                                               Beantworte(Taste("OK"))
-                                                                               b.cmdDrucken.PerformClick()
-                                                                           End Sub)
-                                                            b.cmdAbbrechen.PerformClick()
-                                                        End Sub))
-        Serie.cmdSerienBrief.PerformClick()
-        Serie.Close()
-        AlleBeantwortet()
+        InSerienbrief(Sub(b)
+                          b.cmbAnrede.SelectedIndex = 4
+                          b.txtBetreff.Text = "Einladung"
+                          b.txtInhalt.Text = "Wir laden ein."
+                          Text = Drucke(b)
+                          b.cmdAbbrechen.PerformClick()
+                      End Sub)
         Dim Seiten() As String = Text.Split(vbFormFeed).Where(Function(s) s.Trim() <> "").ToArray()
         Assert.Equal(3, Seiten.Length)
         For Each Paar In {({"Anna Eins", "Dear Anna Eins,"}), ({"Bert Zwei", "Dear Bert Zwei,"}), ({"Carl Drei", "Dear Carl Drei,"})}.Select(Function(p, i) New With {.Seite = Seiten(i), .Name = p(0), .Anrede = p(1)})
@@ -181,20 +173,15 @@ Public Class SerienTests
         StandardEinstellungen.SchriftGradText = 13
         Verteiler = {New Vert With {.Name = "Drei", .IDNummern = {1, 2, 3}}}
         Dim Ohne, Mit As Integer
-        Dim Serie As New frmAdressbuchSerienEMail
-        Serie.Show()
-        Beantworte(Fenster(Of frmAdressbuchSerienBrief)(Sub(b)
-                                                            Ohne = BriefTests.Vorschau(b.picVorschau)
-                                                            b.txtBetreff.Text = "Einladung"
-                                                            b.txtInhalt.Text = "Wir laden ein."
-                                                            Mit = BriefTests.Vorschau(b.picVorschau)
-                                                            Beantworte(Taste("Cancel"))
-                                                            b.cmdSchrift.PerformClick()
-                                                            b.cmdAbbrechen.PerformClick()
-                                                        End Sub))
-        Serie.cmdSerienBrief.PerformClick()
-        Serie.Close()
-        AlleBeantwortet()
+        InSerienbrief(Sub(b)
+                          Ohne = BriefTests.Vorschau(b.picVorschau)
+                          b.txtBetreff.Text = "Einladung"
+                          b.txtInhalt.Text = "Wir laden ein."
+                          Mit = BriefTests.Vorschau(b.picVorschau)
+                          Beantworte(Taste("Cancel"))
+                          b.cmdSchrift.PerformClick()
+                          b.cmdAbbrechen.PerformClick()
+                      End Sub)
         Assert.True(Mit > Ohne + 10, Ohne & " " & Mit)
         Assert.Equal(13.0!, StandardEinstellungen.SchriftGradText)
     End Sub
