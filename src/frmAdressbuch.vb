@@ -141,7 +141,7 @@ Public Class frmAdressbuch
                 ' FileShare defaults to Read here, so a file that another program holds open for
                 ' writing fails to open and lands in the outer catch.
                 Dim fs As New System.IO.FileStream(AdressenDatei, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim sr As New System.IO.StreamReader(CType(fs, System.IO.Stream))
+                Dim sr As New System.IO.StreamReader(fs)
                 Try
 
                     '=== Lesen der Überschrift
@@ -467,7 +467,7 @@ Public Class frmAdressbuch
                 Try
                     ' FileMode.Create truncates an existing file.
                     Dim fs As New System.IO.FileStream(AdressenDatei, IO.FileMode.Create, IO.FileAccess.Write)
-                    Dim sw As New System.IO.StreamWriter(CType(fs, System.IO.Stream))
+                    Dim sw As New System.IO.StreamWriter(fs)
 
                     Select Case StandardEinstellungen.Sprache
                         Case "Deutsch"
@@ -1194,8 +1194,8 @@ Public Class frmAdressbuch
             ' single-field line is returned untrimmed, and tabs are always kept.
             If UBound(ZerlegteZeile) > 0 Then
                 For va As Integer = 0 To UBound(ZerlegteZeile)
-                    ZerlegteZeile(va) = ZerlegteZeile(va).TrimEnd(CType(" ", Char))
-                    ZerlegteZeile(va) = ZerlegteZeile(va).TrimStart(CType(" ", Char))
+                    ZerlegteZeile(va) = ZerlegteZeile(va).TrimEnd(" "c)
+                    ZerlegteZeile(va) = ZerlegteZeile(va).TrimStart(" "c)
                 Next va
             End If
 

@@ -453,7 +453,7 @@ Public Class frmAdressbuchBrief
             Case "Bold"
                 fntKopfFuss = New Font(fntKopfFuss, FontStyle.Bold)
             Case "Bold, Italic"
-                fntKopfFuss = New Font(fntKopfFuss, CType((FontStyle.Bold Or FontStyle.Italic), FontStyle))
+                fntKopfFuss = New Font(fntKopfFuss, FontStyle.Bold Or FontStyle.Italic)
             Case Else
                 fntKopfFuss = New Font(fntKopfFuss, FontStyle.Regular)
         End Select
@@ -465,7 +465,7 @@ Public Class frmAdressbuchBrief
             Case "Bold"
                 fntText = New Font(fntText, FontStyle.Bold)
             Case "Bold, Italic"
-                fntText = New Font(fntText, CType((FontStyle.Bold Or FontStyle.Italic), FontStyle))
+                fntText = New Font(fntText, FontStyle.Bold Or FontStyle.Italic)
             Case Else
                 fntText = New Font(fntText, FontStyle.Regular)
         End Select
@@ -797,7 +797,7 @@ Public Class frmAdressbuchBrief
             Case "Bold"
                 fntKopfFuss = New Font(fntKopfFuss, FontStyle.Bold)
             Case "Bold, Italic"
-                fntKopfFuss = New Font(fntKopfFuss, CType((FontStyle.Bold Or FontStyle.Italic), FontStyle))
+                fntKopfFuss = New Font(fntKopfFuss, FontStyle.Bold Or FontStyle.Italic)
             Case Else
                 fntKopfFuss = New Font(fntKopfFuss, FontStyle.Regular)
         End Select
@@ -809,7 +809,7 @@ Public Class frmAdressbuchBrief
             Case "Bold"
                 fntText = New Font(fntText, FontStyle.Bold)
             Case "Bold, Italic"
-                fntText = New Font(fntText, CType((FontStyle.Bold Or FontStyle.Italic), FontStyle))
+                fntText = New Font(fntText, FontStyle.Bold Or FontStyle.Italic)
             Case Else
                 fntText = New Font(fntText, FontStyle.Regular)
         End Select
@@ -848,7 +848,7 @@ Public Class frmAdressbuchBrief
                 End If
                 ' The first header line starts below the logo plus one line in the header/footer
                 ' font.
-                KopfZeilen_Position = KopfZeilen_Position + KopfBreite * kLogoFaktor * 0.333 + CType((DruckZeilenAbstand * e.Graphics.MeasureString("X", fntKopfFuss).Height), Single)
+                KopfZeilen_Position = KopfZeilen_Position + KopfBreite * kLogoFaktor * 0.333 + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntKopfFuss).Height
             End If
             If FormatVorlagen(StdFormVorlIndex).KopfFussZeile Then
                 'Einfügen einer Kopf- bzw. Fußzeile

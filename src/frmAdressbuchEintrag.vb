@@ -29,7 +29,7 @@ Public Class frmAdressbuchEintrag
     '---Name
     Private Sub txtName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtName.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Vorname "Focus"
             txtVorname.Focus()
         End If
@@ -37,7 +37,7 @@ Public Class frmAdressbuchEintrag
     '---Vorname
     Private Sub txtVorname_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtVorname.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Firma "Focus"
             txtFirma.Focus()
         End If
@@ -45,7 +45,7 @@ Public Class frmAdressbuchEintrag
     '---Firma
     Private Sub txtFirma_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFirma.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Adresse "Focus"
             txtAdresse.Focus()
         End If
@@ -53,7 +53,7 @@ Public Class frmAdressbuchEintrag
     '---Kategorie
     Private Sub cmbKategorie_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cmbKategorie.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Telefon "Focus"
             txtTelefon.Focus()
         End If
@@ -61,7 +61,7 @@ Public Class frmAdressbuchEintrag
     '---Telefon
     Private Sub txtTelefon_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTelefon.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Fax "Focus"
             txtFax.Focus()
         End If
@@ -69,7 +69,7 @@ Public Class frmAdressbuchEintrag
     '---Fax
     Private Sub txtFax_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFax.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Mobil "Focus"
             txtMobil.Focus()
         End If
@@ -77,7 +77,7 @@ Public Class frmAdressbuchEintrag
     '---Mobil
     Private Sub txtMobil_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMobil.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'E-Mail "Focus"
             txtEMail.Focus()
         End If
@@ -85,7 +85,7 @@ Public Class frmAdressbuchEintrag
     '---E-Mail
     Private Sub txtEMail_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEMail.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Internet "Focus"
             txtInternet.Focus()
         End If
@@ -93,7 +93,7 @@ Public Class frmAdressbuchEintrag
     '---Internet
     Private Sub txtInternet_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtInternet.KeyPress
         'Wenn "Enter"
-        If (e.KeyChar = CChar(ChrW(13))) Then
+        If (e.KeyChar = ControlChars.Cr) Then
             'Bemerkungen "Focus"
             txtBemerkungen.Focus()
         End If

@@ -1921,66 +1921,66 @@ Public Class frmAdressbuchSerienBrief
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Sehr geehrte(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Dear Mr./Mrs. " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Sehr geehrte(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                         End Select
                     Case 2
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Liebe(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Hello Mr./Mrs. " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Liebe(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                         End Select
                     Case 3
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Hallo Herr/Frau " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Hello " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Hallo Herr/Frau " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                         End Select
                     Case 4
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Hallo " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Dear " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Hallo " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                         End Select
                     Case 5
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Liebe(r) " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = cmbAnrede.Text
                             Case Else
                                 DruckTextZeilen(0) = "Liebe(r) " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.AsEnumerable.ElementAtOrDefault(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
                         End Select
                     ' Any SelectedIndex outside 0 to 5, such as -1 when no item is selected,
                     ' prints the combo box text unchanged.

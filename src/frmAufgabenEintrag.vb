@@ -55,8 +55,8 @@ Public Class frmAufgabenEintrag
                 ' The reminder is stored as the combo box index, so the item order added above
                 ' (none, one week, one day, same day) must stay the same in every language, or
                 ' stored values will point at the wrong choice.
-                CmbErinnerung.SelectedIndex = TempTabelleAufgabenAktiv(Index_TabArray).Item(4)
-                dtpAufgabeTermin.Value = TempTabelleAufgabenAktiv(Index_TabArray).Item(5)
+                CmbErinnerung.SelectedIndex = TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(4)
+                dtpAufgabeTermin.Value = TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(5)
             Else
                 'Error - Formular schliessen
                 Me.Close()
@@ -143,9 +143,9 @@ Public Class frmAufgabenEintrag
                     'Werte überschreiben in Tabelle                   
                     TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(2) = txtKurzBeschr.Text
                     TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(3) = txtBeschr.Text
-                    TempTabelleAufgabenAktiv(Index_TabArray).Item(4) = CmbErinnerung.SelectedIndex
-                    TempTabelleAufgabenAktiv(Index_TabArray).Item(5) = CStr(dtpAufgabeTermin.Value)
-                    TempTabelleAufgabenAktiv(Index_TabArray).Item(7) = False
+                    TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(4) = CmbErinnerung.SelectedIndex
+                    TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(5) = CStr(dtpAufgabeTermin.Value)
+                    TempTabelleAufgabenAktiv.Rows(Index_TabArray).Item(7) = False
                 Else
                     'Error - Formular schliessen
                     Me.Close()

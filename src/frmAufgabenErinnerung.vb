@@ -16,37 +16,37 @@ Public Class frmAufgabenErinnerung
         Me.txtAufgaben.Text = ""
         ' Numbering counts only listed tasks, starting at 1.
         Zeile = 1
-        If mdlDateiInOut.TabelleAufgabenAktiv.Rows.Count > 0 Then
-            For i As Integer = 0 To mdlDateiInOut.TabelleAufgabenAktiv.Rows.Count - 1
+        If TabelleAufgabenAktiv.Rows.Count > 0 Then
+            For i As Integer = 0 To TabelleAufgabenAktiv.Rows.Count - 1
                 ' Only tasks whose column 7 is still False are considered; listing a task sets it
                 ' True, so each task is shown once across loads.
-                If mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(7) = False Then
+                If TabelleAufgabenAktiv.Rows(i).Item(7) = False Then
                     ' Column 4 selects the reminder mode; values other than 1 to 3 list nothing.
-                    Select Case mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(4)
+                    Select Case TabelleAufgabenAktiv.Rows(i).Item(4)
                         Case 0
                             '   keine Wiederholung - keine Erinnerung
                         Case 1
                             '   erleidigen bis eine Wochen vorher erinnern
-                            If Today.Date >= CDate(mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5)).Date.AddDays(-7) Then
-                                Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
+                            If Today.Date >= CDate(TabelleAufgabenAktiv.Rows(i).Item(5)).Date.AddDays(-7) Then
+                                Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
                                 Zeile = Zeile + 1
                                 ' This writes into the shared task table, not a copy held by this
                                 ' form.
-                                mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(7) = True
+                                TabelleAufgabenAktiv.Rows(i).Item(7) = True
                             End If
                         Case 2
                             '   erledigen bis einen Tag vorher erinnern
-                            If Today.Date >= CDate(mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5)).Date.AddDays(-1) Then
-                                Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
+                            If Today.Date >= CDate(TabelleAufgabenAktiv.Rows(i).Item(5)).Date.AddDays(-1) Then
+                                Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
                                 Zeile = Zeile + 1
-                                mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(7) = True
+                                TabelleAufgabenAktiv.Rows(i).Item(7) = True
                             End If
                         Case 3
                             '   erinneren am Datum
-                            If CDate(mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5)).Date = Today.Date Then
-                                Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
+                            If CDate(TabelleAufgabenAktiv.Rows(i).Item(5)).Date = Today.Date Then
+                                Me.txtAufgaben.Text = Me.txtAufgaben.Text & "(" & Zeile & ")  " & DatumAdd & TabelleAufgabenAktiv.Rows(i).Item(5) & ": " & TabelleAufgabenAktiv.Rows(i).Item(2) & vbLf & TabelleAufgabenAktiv.Rows(i).Item(3) & vbLf & vbCr
                                 Zeile = Zeile + 1
-                                mdlDateiInOut.TabelleAufgabenAktiv.Rows(i).Item(7) = True
+                                TabelleAufgabenAktiv.Rows(i).Item(7) = True
                             End If
                     End Select
                 End If

@@ -30,7 +30,7 @@ Public Class frmAufgabenExport
 
         ' Any language other than "Deutsch" or "English" falls back to German, here and in every
         ' other language switch of this form.
-        Select Case mdlDateiInOut.StandardEinstellungen.Sprache
+        Select Case StandardEinstellungen.Sprache
             Case "Deutsch"
                 savAufgaben.FileName = "Aufgaben.csv"
                 savAufgaben.Filter = "CSV Dateien (*.csv)|*.csv|Alle Dateien(*.*)|*.*"
@@ -58,7 +58,7 @@ Public Class frmAufgabenExport
                         newFileStream = New System.IO.FileStream(FileStr, IO.FileMode.Create, IO.FileAccess.Write)
                         Dim newWriter As New System.IO.StreamWriter(newFileStream)
 
-                        Select Case mdlDateiInOut.StandardEinstellungen.Sprache          'Zieilsprache abhängige Kopfzeilen aufbereiten
+                        Select Case StandardEinstellungen.Sprache          'Zieilsprache abhängige Kopfzeilen aufbereiten
                             Case "Deutsch"
                                 ' The five header names must match the five fields written for
                                 ' each row below.
@@ -92,7 +92,7 @@ Public Class frmAufgabenExport
 
                     Catch p As Exception
                         Schliesse_Datei(newFileStream)
-                        Select Case mdlDateiInOut.StandardEinstellungen.Sprache
+                        Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 MsgBox("Der Dateizugriff wurde verweigert. Bitte stellen Sie sicher, dass die Datei nicht von einer anderen Anwendung genutzt wird!", , MsgTitle)
                             Case "English"
@@ -112,7 +112,7 @@ Public Class frmAufgabenExport
                     Try
                         newFileStream = New System.IO.FileStream(FileStr, IO.FileMode.Create, IO.FileAccess.Write)
                         Dim newWriter As New System.IO.StreamWriter(newFileStream)
-                        Select Case mdlDateiInOut.StandardEinstellungen.Sprache          'Zieilsprache abhängige Kopfzeilen aufbereiten
+                        Select Case StandardEinstellungen.Sprache          'Zieilsprache abhängige Kopfzeilen aufbereiten
                             Case "Deutsch"
                                 newWriter.WriteLine("ID;Datum;Thema;Beschreibung;Termin;Datum erledigt")
                             Case "English"
@@ -138,7 +138,7 @@ Public Class frmAufgabenExport
 
                     Catch p As Exception
                         Schliesse_Datei(newFileStream)
-                        Select Case mdlDateiInOut.StandardEinstellungen.Sprache
+                        Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 MsgBox("Der Dateizugriff wurde verweigert. Bitte stellen Sie sicher, dass die Datei nicht von einer anderen Anwendung genutzt wird!", , MsgTitle)
                             Case "English"

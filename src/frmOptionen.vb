@@ -25,7 +25,7 @@ Public Class frmOptionen
     End Sub
 
     Private Sub cmdAllgFormatVerw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAllgFormatVerw.Click
-        Dim FOVV As New BusinessOrganizer_1._0.frmOptionenFormatVorlagen
+        Dim FOVV As New frmOptionenFormatVorlagen
         FOVV.ShowDialog()
         ' Rebuilds the tab from the globals so that whatever the sub-dialog stored there is shown.
         Einstellen_Fenster_Optionen()
