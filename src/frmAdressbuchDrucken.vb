@@ -148,9 +148,7 @@ Public Class frmAdressbuchDrucken
     Private Sub prtDocDruckenAdrBuch_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prtDocDruckenAdrBuch.PrintPage
         Dim strUeberlauf, strTransfer As String
         Dim blnUmbruch As Boolean
-        Dim brushScwhartz, brushGrau As SolidBrush
         Dim fntDruckText As Font
-        Dim penSchwarz As Pen
         Dim sngBreitePapier, sngHoehePapier, sngABRand, sngOBRand As Single
         Dim sngUBRand, sngRBRand, sngDefinierterY, sngDefinierterY2 As Single
         Dim sngSpalte1Beginn, sngSpalte1Ende, sngSpalte2Beginn, sngSpalte2Ende As Single
@@ -171,11 +169,6 @@ Public Class frmAdressbuchDrucken
         ReDim strAufgeteilt(0)
         ReDim strAufgeteilt1(0)
         ReDim strAufgeteiltUeberlauf(0)
-
-        'Schreibwerkzeuge
-        brushScwhartz = New SolidBrush(Color.Black)
-        brushGrau = New SolidBrush(Color.Gray)
-        penSchwarz = New Pen(Color.Black)
 
         'Font
         fntDruckText = New Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
@@ -818,10 +811,7 @@ Public Class frmAdressbuchDrucken
         Dim strAufgeteilt() As String
         Dim strAufgeteilt1() As String
         Dim p As PictureBox
-        Dim e As Printing.PrintPageEventArgs
         Dim sngHilfvar2, sngHilfvar3 As Single
-        Dim rect1, rect2 As Rectangle
-        Dim pgSettings As Printing.PageSettings
         Dim tmpgrafik As Graphics
         Dim intSeiten As Integer
 
@@ -852,15 +842,6 @@ Public Class frmAdressbuchDrucken
         p.Width = CInt(sngBreitePapier)
         p.Height = CInt(sngHoehePapier)
         tmpgrafik = p.CreateGraphics()
-
-        'PageRectangle
-        rect1 = New Rectangle(CInt(sngABRand), CInt(sngOBRand), CInt(sngBreitePapier - sngABRand - sngRBRand), CInt(sngHoehePapier - sngOBRand - sngUBRand))
-
-        'PageBounds
-        rect2 = New Rectangle(0, 0, CInt(sngBreitePapier), CInt(sngHoehePapier))
-
-        pgSettings = New Printing.PageSettings(prtDocDruckenAdrBuch.PrinterSettings)
-        e = New Printing.PrintPageEventArgs(tmpgrafik, rect1, rect2, pgSettings)
 
         'Prüfen, welche Radio-Button aktiviert ist
         If rdbGesAdrbDrucken.Checked = True Then

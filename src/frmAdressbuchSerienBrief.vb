@@ -430,9 +430,8 @@ Public Class frmAdressbuchSerienBrief
         Dim RestText As String                             ' Enthält die restlichen auszugebenden Zeichen einer Zeile
         Dim Breiter As Single                              ' Breite des Bildes in mm
         Dim WFarbe As New SolidBrush(Color.White)
-        Dim SFarbe, ZFarbe As SolidBrush
+        Dim SFarbe As SolidBrush
         SFarbe = New SolidBrush(Color.Gray)
-        ZFarbe = New SolidBrush(Color.Black)
         Dim FontKopfFuss As Font                           ' Speicherorte für die Einstellungen bei Schrift-Modifikationen
         Dim FontBetreff, FontText As Font
         Dim GDI As Graphics
@@ -1283,7 +1282,6 @@ Public Class frmAdressbuchSerienBrief
         Static AdressIndex As Integer
 
         Dim formvorlindex As Integer
-        Dim SchriftFarbe As SolidBrush
         Dim FontKopfFuss As Font        ' Speicherung der Darstellung
         Dim FontBetreff As Font
         Dim FontText As Font
@@ -1299,7 +1297,6 @@ Public Class frmAdressbuchSerienBrief
         ak = -1
         strName = ""
         First = True
-        SchriftFarbe = New SolidBrush(Color.Black)
         hellerStift = New Pen(Color.Black)
 
         ' Initialisierung der Variablen

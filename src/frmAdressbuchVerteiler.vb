@@ -599,7 +599,6 @@ Public Class frmAdressbuchVerteiler
 
                     'Index für gewählten Verteiler und Einträge aus Temp Verteiler in Temp Tabelle eintragen
                     Dim TempCounter As Integer
-                    Dim TempTabellenCounter As Integer
                     Dim TempVerteilerIndex As Integer
                     TempVerteilerIndex = cmbBestVert.SelectedIndex
                     ' Text is not empty here, so SelectedIndex is a valid index into

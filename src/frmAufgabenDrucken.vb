@@ -129,7 +129,6 @@ Public Class frmAufgabenDrucken
         Dim sLinkerRand As Single
         Dim sRechterRand As Single
         Dim sDruckschrift As Font
-        Dim MaxBreite As Single
         Dim i As Integer
         Dim j As Integer
         Dim sDruckText As String = ""
@@ -138,15 +137,9 @@ Public Class frmAufgabenDrucken
         Static iDokumentSeite As Integer
         Dim Zeilen(0) As String
         Dim DruckBezeichnung(4) As String
-        Dim schwarzerStift As Pen
-        Dim schBrush As SolidBrush
-        Dim grauBrush As SolidBrush
         Dim iCount As Integer
 
         'Vaiablen Initialisieren
-        schBrush = New SolidBrush(Color.Black)
-        grauBrush = New SolidBrush(Color.Gray)
-        schwarzerStift = New Pen(Color.Black)
         sDruckschrift = New System.Drawing.Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
 
         'Papierbreite und Papierhöhe festlegen

@@ -1468,7 +1468,6 @@ Public Class frmOptionenFormatVorlagen
         'Brushes.Wählen!!
         Dim WhiteBrush As New SolidBrush(Color.White)
         Dim GrayBrush As New SolidBrush(Color.Gray)
-        Dim BlackBrush As New SolidBrush(Color.Black)
 
         Dim PenAdresseHeaderFooter As New Pen(Color.Black)
 
@@ -1521,11 +1520,9 @@ Public Class frmOptionenFormatVorlagen
         Dim Oben_Inhalt As Single = Oben_Blatt + RandObenVorschau
 
         '!!ändern der Schriftart, um neues Font!!
-        Dim BlockName As String = StandardEinstellungen.SchriftSchnittKopfFussZeile
-
         ' Any style name not listed falls back to Regular. The same applies to the text font
         ' below.
-        Select Case BlockName
+        Select Case StandardEinstellungen.SchriftSchnittKopfFussZeile
 
             Case "Regular"
 
@@ -1549,9 +1546,7 @@ Public Class frmOptionenFormatVorlagen
 
         End Select
 
-        Dim BlockName2 As String = StandardEinstellungen.SchriftSchnittText
-
-        Select Case BlockName2
+        Select Case StandardEinstellungen.SchriftSchnittText
 
             Case "Regular"
 
@@ -1858,7 +1853,6 @@ Public Class frmOptionenFormatVorlagen
         Grafik.Dispose()
         WhiteBrush.Dispose()
         GrayBrush.Dispose()
-        BlackBrush.Dispose()
         PenAdresseHeaderFooter.Dispose()
         FontKopfFuss.Dispose()
         FontText.Dispose()
