@@ -461,7 +461,7 @@ Public Class frmAdressbuch
                 ' Ausgewählte Datei
                 Dim AdressenDatei As String = savAdressBuch.FileName
 
-                Dim BemerkungCSV As String
+                Dim AdresseCSV As String
                 Dim KommentarCSV As String
 
                 Try
@@ -486,9 +486,9 @@ Public Class frmAdressbuch
                         ' line breaks are removed so that each record stays on one line of the
                         ' file, which the import reads line by line.
                         If TabelleAdressbuch.Rows(i)(5) <> "" Then
-                            BemerkungCSV = Entferne_ZeilenUmbruch(CStr(TabelleAdressbuch.Rows(i)(5)))
+                            AdresseCSV = Entferne_ZeilenUmbruch(CStr(TabelleAdressbuch.Rows(i)(5)))
                         Else
-                            BemerkungCSV = ""
+                            AdresseCSV = ""
                         End If
                         If TabelleAdressbuch.Rows(i)(12) <> "" Then
                             KommentarCSV = Entferne_ZeilenUmbruch(CStr(TabelleAdressbuch.Rows(i)(12)))
@@ -504,7 +504,7 @@ Public Class frmAdressbuch
                                    & CStr(TabelleAdressbuch.Rows(i)(2)) & ";" _
                                    & CStr(TabelleAdressbuch.Rows(i)(3)) & ";" _
                                    & CStr(TabelleAdressbuch.Rows(i)(4)) & ";" _
-                                   & BemerkungCSV & ";" _
+                                   & AdresseCSV & ";" _
                                    & CStr(TabelleAdressbuch.Rows(i)(6)) & ";" _
                                    & CStr(TabelleAdressbuch.Rows(i)(7)) & ";" _
                                    & CStr(TabelleAdressbuch.Rows(i)(8)) & ";" _

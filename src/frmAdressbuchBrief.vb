@@ -416,8 +416,8 @@ Public Class frmAdressbuchBrief
         Dim i As Integer
         Dim StdFormVorlIndex As Integer
         Dim strTempZeile(0) As String
-        Dim LogoAufzeichnen As Boolean = True
-        Dim StrTemp As String
+        Dim Abgeschlossen As Boolean = True
+        Dim ZeilenRest As String
         Dim Adresse As String
 
         Adresse = ""
@@ -527,7 +527,7 @@ Public Class frmAdressbuchBrief
                             TextPosition_Oben = Offset_Oben + RandOben_Mm
                             If Not IsNothing(strTempZeile) Then
                                 For i = 0 To UBound(strTempZeile)
-                                    Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, StrTemp)
+                                    Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
                                     TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                                 Next
                             End If
@@ -545,12 +545,12 @@ Public Class frmAdressbuchBrief
                                         If i Mod 2 = 0 Then
                                             TextPosition_Links = 10 + RandLinks_Mm
                                             TextPosition_Rechts = 50 - (KopfBreite / 2)
-                                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, StrTemp)
+                                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
                                             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                                         Else
                                             TextPosition_Links = 50 + (KopfBreite / 2)
                                             TextPosition_Rechts = 90 - RandRechts_Mm
-                                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, temp, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, StrTemp)
+                                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, temp, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
                                             temp = temp + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                                         End If
                                     Next
@@ -563,8 +563,8 @@ Public Class frmAdressbuchBrief
                                 TextPosition_Oben = Offset_Oben + RandOben_Mm
                                 If Not IsNothing(strTempZeile) Then
                                     For i = 0 To UBound(strTempZeile)
-                                        Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, StrTemp)
-                                        If Not LogoAufzeichnen Then Exit Sub
+                                        Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
+                                        If Not Abgeschlossen Then Exit Sub
                                         TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                                         If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                                     Next
@@ -578,8 +578,8 @@ Public Class frmAdressbuchBrief
                         If Not IsNothing(strTempZeile) Then
                             For i = 0 To UBound(strTempZeile)
                                 'Es wird eine horizontale Ausrichtung benötigt, da bei Logo Pos = mitte, sonst keine Wirkung!
-                                Call Schreibe_TextMitUmbruch_Zentriert(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen)
-                                If Not LogoAufzeichnen Then Exit Sub
+                                Call Schreibe_TextMitUmbruch_Zentriert(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen)
+                                If Not Abgeschlossen Then Exit Sub
                                 TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                                 If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                             Next
@@ -611,7 +611,7 @@ Public Class frmAdressbuchBrief
                     If Not IsNothing(strTempZeile) Then
                         For i = 0 To UBound(strTempZeile)
                             'Es wird eine horizontale Ausrichtung benötigt, da bei Logo Pos = mitte, sonst keine Wirkung!
-                            Call Schreibe_TextMitUmbruch_Zentriert(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, RandOben_Mm + VorschauHoehe, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen)
+                            Call Schreibe_TextMitUmbruch_Zentriert(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, RandOben_Mm + VorschauHoehe, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen)
                             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                         Next
                     End If
@@ -637,8 +637,8 @@ Public Class frmAdressbuchBrief
                     TextPosition_Oben = KopfZeilen_Position
                     If Not IsNothing(strTempZeile) Then
                         For i = 0 To UBound(strTempZeile)
-                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, StrTemp)
-                            If Not LogoAufzeichnen Then Exit Sub
+                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                            If Not Abgeschlossen Then Exit Sub
                             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand * grafVorschau.MeasureString("X", fntText).Height
                             If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                         Next
@@ -678,8 +678,8 @@ Public Class frmAdressbuchBrief
             Entferne_ZeilenUmbruch_Matrix(Adresse, strTempZeile)
             If Not IsNothing(strTempZeile) Then
                 For i = 0 To UBound(strTempZeile)
-                    Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, StrTemp)
-                    If Not LogoAufzeichnen Then Exit Sub
+                    Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                    If Not Abgeschlossen Then Exit Sub
                     TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand * grafVorschau.MeasureString("X", fntText).Height
                     If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                 Next
@@ -692,8 +692,8 @@ Public Class frmAdressbuchBrief
             'Einfügen des Betreffs
             TextPosition_Links = 10 + RandLinks_Mm
             TextPosition_Rechts = 90 - RandRechts_Mm
-            Call Schreibe_TextMitUmbruch(txtBetreff.Text, grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntInhalt, LogoAufzeichnen, StrTemp)
-            If Not LogoAufzeichnen Then Exit Sub
+            Call Schreibe_TextMitUmbruch(txtBetreff.Text, grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntInhalt, Abgeschlossen, ZeilenRest)
+            If Not Abgeschlossen Then Exit Sub
             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand * grafVorschau.MeasureString("X", fntText).Height
             If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
             ' The second step leaves a blank line after the subject.
@@ -705,8 +705,8 @@ Public Class frmAdressbuchBrief
             'Einfügen der Anrede
             TextPosition_Links = 10 + RandLinks_Mm
             TextPosition_Rechts = 90 - RandRechts_Mm
-            Call Schreibe_TextMitUmbruch(cmbAnrede.Text, grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, StrTemp)
-            If Not LogoAufzeichnen Then Exit Sub
+            Call Schreibe_TextMitUmbruch(cmbAnrede.Text, grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+            If Not Abgeschlossen Then Exit Sub
             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand * grafVorschau.MeasureString("X", fntText).Height
             If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
         End If
@@ -719,8 +719,8 @@ Public Class frmAdressbuchBrief
             If Not IsNothing(strTempZeile) Then
                 'Es wird hiermit zeilenweise geprüft ob die Zeile auf die Seite passt und ggf ein Umbruch eingefügt
                 For i = 0 To UBound(strTempZeile)
-                    Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, StrTemp)
-                    If Not LogoAufzeichnen Then Exit Sub
+                    Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                    If Not Abgeschlossen Then Exit Sub
                     TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand * grafVorschau.MeasureString("X", fntText).Height
                     If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                 Next
@@ -761,7 +761,7 @@ Public Class frmAdressbuchBrief
         ' In printer units the logo is 130 * 0.95 = 123.5 wide and about 41.1 high.
         Dim KopfBreite As Single = 130
         Dim Pen As New Pen(Color.Black)
-        Dim LogoAufzeichnen As Boolean = True
+        Dim Abgeschlossen As Boolean = True
         Dim LeerzeichenEntf As Boolean
         Dim StrVorname As String = ""
         Dim StrName As String = ""
@@ -862,7 +862,7 @@ Public Class frmAdressbuchBrief
                             TextPosition_Oben = RandOben
                             If Not IsNothing(DruckTextZeilen) Then
                                 For i = 0 To UBound(DruckTextZeilen)
-                                    Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, ZeilenRest)
+                                    Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
                                     TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                                 Next
                             End If
@@ -875,12 +875,12 @@ Public Class frmAdressbuchBrief
                                         If i Mod 2 = 0 Then
                                             TextPosition_Links = RandLinks
                                             TextPosition_Rechts = (Breite / 2) - (KopfBreite / 2)
-                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, ZeilenRest)
+                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
                                             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                                         Else
                                             TextPosition_Links = (Breite / 2) + (KopfBreite / 2)
                                             TextPosition_Rechts = Breite - RandRechts
-                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, temp, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, ZeilenRest)
+                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, temp, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
                                             temp = temp + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                                         End If
                                     Next
@@ -893,8 +893,8 @@ Public Class frmAdressbuchBrief
                                 TextPosition_Oben = RandOben
                                 If Not IsNothing(DruckTextZeilen) Then
                                     For i = 0 To UBound(DruckTextZeilen)
-                                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen, ZeilenRest)
-                                        If Not LogoAufzeichnen Then Exit Sub
+                                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
+                                        If Not Abgeschlossen Then Exit Sub
                                         TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                                         If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                                     Next
@@ -908,8 +908,8 @@ Public Class frmAdressbuchBrief
                         If Not IsNothing(DruckTextZeilen) Then
                             For i = 0 To UBound(DruckTextZeilen)
                                 'Es wird eine horizontale Ausrichtung benötigt, da bei Logo Pos = mitte, sonst keine Wirkung!
-                                Call Schreibe_TextMitUmbruch_Zentriert(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen)
-                                If Not LogoAufzeichnen Then Exit Sub
+                                Call Schreibe_TextMitUmbruch_Zentriert(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen)
+                                If Not Abgeschlossen Then Exit Sub
                                 TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                                 If TextPosition_Oben >= FussZeilen_Position Then Exit Sub
                             Next
@@ -940,7 +940,7 @@ Public Class frmAdressbuchBrief
                     If Not IsNothing(DruckTextZeilen) Then
                         For i = 0 To UBound(DruckTextZeilen)
                             'Es wird eine horizontale Ausrichtung benötigt, da bei Logo Pos = mitte, sonst keine Wirkung!
-                            Call Schreibe_TextMitUmbruch_Zentriert(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, Hoehe - RandUnten, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, LogoAufzeichnen)
+                            Call Schreibe_TextMitUmbruch_Zentriert(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, Hoehe - RandUnten, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen)
                             TextPosition_Oben = TextPosition_Oben + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                         Next
                     End If
@@ -966,11 +966,11 @@ Public Class frmAdressbuchBrief
                             ' broke off.
                             If DruckZeilenRest <> "" Then DruckTextZeilen(DruckZeilenIndex) = DruckZeilenRest
                             For i = DruckZeilenIndex To UBound(DruckTextZeilen)
-                                Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, ZeilenRest)
-                                ' A False LogoAufzeichnen is treated as a page break inside a
+                                Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                                ' A False Abgeschlossen is treated as a page break inside a
                                 ' line. The rest in ZeilenRest and the same index i are kept, so
                                 ' that line continues on the next page.
-                                If Not LogoAufzeichnen Then
+                                If Not Abgeschlossen Then
                                     DruckZeilenRest = ZeilenRest
                                     DruckZeilenIndex = i
                                     SeitenNr = SeitenNr + 1
@@ -1057,8 +1057,8 @@ Public Class frmAdressbuchBrief
                 If Not IsNothing(DruckTextZeilen) Then
                     If DruckZeilenRest <> "" Then DruckTextZeilen(DruckZeilenIndex) = DruckZeilenRest
                     For i = DruckZeilenIndex To UBound(DruckTextZeilen)
-                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, ZeilenRest)
-                        If Not LogoAufzeichnen Then
+                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                        If Not Abgeschlossen Then
                             DruckZeilenRest = ZeilenRest
                             DruckZeilenIndex = i
                             SeitenNr = SeitenNr + 1
@@ -1100,8 +1100,8 @@ Public Class frmAdressbuchBrief
                 If DruckZeilenRest <> "" Then DruckTextZeilen(0) = DruckZeilenRest
                 TextPosition_Links = RandLinks
                 TextPosition_Rechts = Breite - RandRechts
-                Call Schreibe_TextMitUmbruch(DruckTextZeilen(0), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntInhalt, LogoAufzeichnen, ZeilenRest)
-                If Not LogoAufzeichnen Then
+                Call Schreibe_TextMitUmbruch(DruckTextZeilen(0), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntInhalt, Abgeschlossen, ZeilenRest)
+                If Not Abgeschlossen Then
                     DruckZeilenRest = ZeilenRest
                     SeitenNr = SeitenNr + 1
                     e.HasMorePages = True
@@ -1223,8 +1223,8 @@ Public Class frmAdressbuchBrief
                 ' On a continued page the saved remainder takes precedence over the salutation
                 ' that was just built.
                 If DruckZeilenRest <> "" Then DruckTextZeilen(0) = DruckZeilenRest
-                Call Schreibe_TextMitUmbruch(DruckTextZeilen(0), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, ZeilenRest)
-                If Not LogoAufzeichnen Then
+                Call Schreibe_TextMitUmbruch(DruckTextZeilen(0), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                If Not Abgeschlossen Then
                     DruckZeilenRest = ZeilenRest
                     SeitenNr = SeitenNr + 1
                     e.HasMorePages = True
@@ -1256,8 +1256,8 @@ Public Class frmAdressbuchBrief
                 If Not IsNothing(DruckTextZeilen) Then
                     If DruckZeilenRest <> "" Then DruckTextZeilen(DruckZeilenIndex) = DruckZeilenRest
                     For i = DruckZeilenIndex To UBound(DruckTextZeilen)
-                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, LogoAufzeichnen, ZeilenRest)
-                        If Not LogoAufzeichnen Then
+                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, TextPosition_Oben, FussZeilen_Position, DruckZeilenAbstand, fntText, Abgeschlossen, ZeilenRest)
+                        If Not Abgeschlossen Then
                             DruckZeilenRest = ZeilenRest
                             DruckZeilenIndex = i
                             SeitenNr = SeitenNr + 1

@@ -146,7 +146,7 @@ Public Class frmAdressbuchDrucken
     ''' in fields.
     ''' </summary>
     Private Sub prtDocDruckenAdrBuch_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles prtDocDruckenAdrBuch.PrintPage
-        Dim strUeberlauf, strTransfer As String
+        Dim strInhalt, strTransfer As String
         Dim blnUmbruch As Boolean
         Dim fntDruckText As Font
         Dim sngBreitePapier, sngHoehePapier, sngABRand, sngOBRand As Single
@@ -154,21 +154,21 @@ Public Class frmAdressbuchDrucken
         Dim sngSpalte1Beginn, sngSpalte1Ende, sngSpalte2Beginn, sngSpalte2Ende As Single
         Dim sngLen, sngUntererRand As Single
         Dim strAufgeteilt() As String
-        Dim strAufgeteilt1() As String
-        Dim strAufgeteiltUeberlauf() As String
+        Dim strAufgeteiltText() As String
+        Dim strAufgeteiltZahlen() As String
         Dim intInhaltSchleife, intAdressbuchSchleife, intAdressbuchSchleife2 As Integer
         Dim intMax As Integer
-        Dim sngHilfvar2, sngHilfvar3 As Single
+        Dim sngYLinks, sngYRechts As Single
 
 
         'Wert zuweisen
         strTransfer = ""
-        strUeberlauf = ""
+        strInhalt = ""
 
         'Char Array
         ReDim strAufgeteilt(0)
-        ReDim strAufgeteilt1(0)
-        ReDim strAufgeteiltUeberlauf(0)
+        ReDim strAufgeteiltText(0)
+        ReDim strAufgeteiltZahlen(0)
 
         'Font
         fntDruckText = New Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
@@ -232,7 +232,7 @@ Public Class frmAdressbuchDrucken
                     ' Lines are joined with Chr(10) & Chr(13), the separator used in every text
                     ' built here, before Entferne_ZeilenUmbruch_Matrix fills the line array that
                     ' is printed.
-                    strUeberlauf = TabelleAdressbuch.Rows.Item(intEintrag).Item(4) & Chr(10) & Chr(13)
+                    strInhalt = TabelleAdressbuch.Rows.Item(intEintrag).Item(4) & Chr(10) & Chr(13)
                 End If
                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(2) <> "" Or TabelleAdressbuch.Rows.Item(intEintrag).Item(3) <> "" Then
 
@@ -240,13 +240,13 @@ Public Class frmAdressbuchDrucken
                     If TabelleAdressbuch.Rows.Item(intEintrag).Item(3) <> "" Then
                         ' When a first name is present, item 3 comes before item 2, separated by a
                         ' space. Otherwise item 2 stands alone.
-                        strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(3) & " " & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
+                        strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(3) & " " & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
                     Else
-                        strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
+                        strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
                     End If
                 End If
-                strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(5)
-                Entferne_ZeilenUmbruch_Matrix(strUeberlauf, strAufgeteilt)
+                strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(5)
+                Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteilt)
 
                 'Datei linke Seite aufgeteilt in Papierblatt drucken
                 If Not IsNothing(strAufgeteilt) Then
@@ -268,25 +268,25 @@ Public Class frmAdressbuchDrucken
                 ' The right column restarts at the top margin, level with the first left line.
                 ' sngDefinierterY2 keeps the point where the left column ended.
                 sngDefinierterY = sngOBRand
-                strUeberlauf = ""
+                strInhalt = ""
                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(6) <> "" Then
                     ' Tel. has no leading separator, and each later field adds one before its
                     ' label, so each field gets its own line.
-                    strUeberlauf = "Tel.: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(6)
+                    strInhalt = "Tel.: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(6)
                 End If
                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(7) <> "" Then
-                    strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "Fax: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(7)
+                    strInhalt = strInhalt & Chr(10) & Chr(13) & "Fax: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(7)
                 End If
                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(8) <> "" Then
-                    strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "Mobil: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(8)
+                    strInhalt = strInhalt & Chr(10) & Chr(13) & "Mobil: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(8)
                 End If
                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(9) <> "" Then
-                    strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "E-Mail: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(9)
+                    strInhalt = strInhalt & Chr(10) & Chr(13) & "E-Mail: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(9)
                 End If
                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(10) <> "" Then
-                    strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "Internet: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(10)
+                    strInhalt = strInhalt & Chr(10) & Chr(13) & "Internet: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(10)
                 End If
-                Entferne_ZeilenUmbruch_Matrix(strUeberlauf, strAufgeteilt)
+                Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteilt)
 
                 'Datei rechte Seite aufgeteilt in Papierblatt drucken
                 If Not IsNothing(strAufgeteilt) Then
@@ -314,34 +314,34 @@ Public Class frmAdressbuchDrucken
                 sngSpalte1Ende = (sngBreitePapier / 2)
 
                 'Text zusammensetzen
-                strUeberlauf = ""
+                strInhalt = ""
                 Select Case StandardEinstellungen.Sprache
                     Case "Deutsch"
                         If TabelleAdressbuch.Rows.Item(intEintrag).Item(11) <> "" Then
-                            strUeberlauf = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
+                            strInhalt = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
                         End If
                         If TabelleAdressbuch.Rows.Item(intEintrag).Item(12) <> "" Then
-                            strUeberlauf = strUeberlauf & "Bemerkungen: " & Chr(10) & Chr(13)
-                            strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
+                            strInhalt = strInhalt & "Bemerkungen: " & Chr(10) & Chr(13)
+                            strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
                         End If
                     Case "English"
                         If TabelleAdressbuch.Rows.Item(intEintrag).Item(11) <> "" Then
-                            strUeberlauf = "Category: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
+                            strInhalt = "Category: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
                         End If
                         If TabelleAdressbuch.Rows.Item(intEintrag).Item(12) <> "" Then
-                            strUeberlauf = strUeberlauf & "Remarks: " & Chr(10) & Chr(13)
-                            strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
+                            strInhalt = strInhalt & "Remarks: " & Chr(10) & Chr(13)
+                            strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
                         End If
                     Case Else
                         If TabelleAdressbuch.Rows.Item(intEintrag).Item(11) <> "" Then
-                            strUeberlauf = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
+                            strInhalt = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
                         End If
                         If TabelleAdressbuch.Rows.Item(intEintrag).Item(12) <> "" Then
-                            strUeberlauf = strUeberlauf & "Bemerkungen: " & Chr(10) & Chr(13)
-                            strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
+                            strInhalt = strInhalt & "Bemerkungen: " & Chr(10) & Chr(13)
+                            strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
                         End If
                 End Select
-                Entferne_ZeilenUmbruch_Matrix(strUeberlauf, strAufgeteilt)
+                Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteilt)
 
                 'Datei rechte Seite aufgeteilt in Papierblatt drucken
                 If Not IsNothing(strAufgeteilt) Then
@@ -375,8 +375,8 @@ Public Class frmAdressbuchDrucken
                         '-----------------------------
                         If IsNothing(strUeberlaufText) = False Or IsNothing(strUeberlaufZahlen) = False Then
                             intInhaltSchleife = 0
-                            sngHilfvar2 = sngDefinierterY
-                            sngHilfvar3 = sngDefinierterY
+                            sngYLinks = sngDefinierterY
+                            sngYRechts = sngDefinierterY
                             intMax = 0
 
                             'Grösste Zeile finden
@@ -394,8 +394,8 @@ Public Class frmAdressbuchDrucken
                                         'Linke Spalten
                                         sngSpalte1Beginn = sngABRand
                                         sngSpalte1Ende = sngBreitePapier / 2
-                                        Schreibe_TextMitUmbruch(strUeberlaufText(intInhaltSchleife), e.Graphics, sngSpalte1Beginn, sngSpalte1Ende, sngHilfvar2, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
-                                        sngHilfvar2 = sngHilfvar2 + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
+                                        Schreibe_TextMitUmbruch(strUeberlaufText(intInhaltSchleife), e.Graphics, sngSpalte1Beginn, sngSpalte1Ende, sngYLinks, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
+                                        sngYLinks = sngYLinks + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
                                     End If
                                 End If
 
@@ -404,16 +404,16 @@ Public Class frmAdressbuchDrucken
                                     If intInhaltSchleife <= UBound(strUeberlaufZahlen) Then
                                         sngSpalte2Beginn = sngBreitePapier / 2
                                         sngSpalte2Ende = sngBreitePapier - sngRBRand
-                                        Schreibe_TextMitUmbruch(strUeberlaufZahlen(intInhaltSchleife), e.Graphics, sngSpalte2Beginn, sngSpalte2Ende, sngHilfvar3, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
-                                        sngHilfvar3 = sngHilfvar3 + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
+                                        Schreibe_TextMitUmbruch(strUeberlaufZahlen(intInhaltSchleife), e.Graphics, sngSpalte2Beginn, sngSpalte2Ende, sngYRechts, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
+                                        sngYRechts = sngYRechts + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
                                     End If
                                 End If
                                 intInhaltSchleife = intInhaltSchleife + 1
                             Loop
-                            'Grösstes Hilfvariable übertragen            
-                            sngDefinierterY = sngHilfvar2
-                            If sngHilfvar3 > sngHilfvar2 Then
-                                sngDefinierterY = sngHilfvar3
+                            'Grössere Y-Position übertragen
+                            sngDefinierterY = sngYLinks
+                            If sngYRechts > sngYLinks Then
+                                sngDefinierterY = sngYRechts
                             End If
                             ' The block is finished. Clearing both arrays before the remarks part
                             ' makes that part compose the remarks fresh instead of treating these
@@ -422,64 +422,64 @@ Public Class frmAdressbuchDrucken
                             strUeberlaufText = Nothing
                             strUeberlaufZahlen = Nothing
                         Else
-                            strUeberlauf = ""
+                            strInhalt = ""
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(4) <> "" Then
-                                strUeberlauf = TabelleAdressbuch.Rows.Item(intEintrag).Item(4) & Chr(10) & Chr(13)
+                                strInhalt = TabelleAdressbuch.Rows.Item(intEintrag).Item(4) & Chr(10) & Chr(13)
                             End If
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(2) <> "" Or TabelleAdressbuch.Rows.Item(intEintrag).Item(3) <> "" Then
 
                                 'Überprüfung auf leeren Vornamen
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(3) <> "" Then
-                                    strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(3) & " " & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(3) & " " & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
                                 Else
-                                    strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(2) & Chr(10) & Chr(13)
                                 End If
                             End If
-                            strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(5)
-                            Entferne_ZeilenUmbruch_Matrix(strUeberlauf, strAufgeteilt1)
+                            strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(5)
+                            Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteiltText)
 
                             'Datei rechte Seite aufgeteilt in Papierblatt drucken
-                            strUeberlauf = ""
+                            strInhalt = ""
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(6) <> "" Then
-                                strUeberlauf = "Tel.: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(6)
+                                strInhalt = "Tel.: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(6)
                             End If
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(7) <> "" Then
-                                strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "Fax: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(7)
+                                strInhalt = strInhalt & Chr(10) & Chr(13) & "Fax: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(7)
                             End If
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(8) <> "" Then
-                                strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "Mobil: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(8)
+                                strInhalt = strInhalt & Chr(10) & Chr(13) & "Mobil: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(8)
                             End If
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(9) <> "" Then
-                                strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "E-Mail: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(9)
+                                strInhalt = strInhalt & Chr(10) & Chr(13) & "E-Mail: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(9)
                             End If
                             If TabelleAdressbuch.Rows.Item(intEintrag).Item(10) <> "" Then
-                                strUeberlauf = strUeberlauf & Chr(10) & Chr(13) & "Internet: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(10)
+                                strInhalt = strInhalt & Chr(10) & Chr(13) & "Internet: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(10)
                             End If
-                            Entferne_ZeilenUmbruch_Matrix(strUeberlauf, strAufgeteiltUeberlauf)
+                            Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteiltZahlen)
 
-                            If IsNothing(strAufgeteilt1) = False Or IsNothing(strAufgeteiltUeberlauf) = False Then
+                            If IsNothing(strAufgeteiltText) = False Or IsNothing(strAufgeteiltZahlen) = False Then
                                 intInhaltSchleife = 0
-                                sngHilfvar2 = sngDefinierterY
-                                sngHilfvar3 = sngDefinierterY
+                                sngYLinks = sngDefinierterY
+                                sngYRechts = sngDefinierterY
                                 intMax = 0
 
                                 'Grösste Zeile finden
-                                If IsNothing(strAufgeteilt1) = False Then
-                                    intMax = UBound(strAufgeteilt1)
+                                If IsNothing(strAufgeteiltText) = False Then
+                                    intMax = UBound(strAufgeteiltText)
                                 End If
-                                If IsNothing(strAufgeteiltUeberlauf) = False Then
-                                    If UBound(strAufgeteiltUeberlauf) > intMax Then intMax = UBound(strAufgeteiltUeberlauf)
+                                If IsNothing(strAufgeteiltZahlen) = False Then
+                                    If UBound(strAufgeteiltZahlen) > intMax Then intMax = UBound(strAufgeteiltZahlen)
                                 End If
 
                                 Do While intInhaltSchleife <= intMax
                                     'Text schreiben..,
-                                    If IsNothing(strAufgeteilt1) = False Then
-                                        If intInhaltSchleife <= UBound(strAufgeteilt1) Then
+                                    If IsNothing(strAufgeteiltText) = False Then
+                                        If intInhaltSchleife <= UBound(strAufgeteiltText) Then
                                             'Linke Spalten
                                             sngSpalte1Beginn = sngABRand
                                             sngSpalte1Ende = sngBreitePapier / 2
-                                            Schreibe_TextMitUmbruch(strAufgeteilt1(intInhaltSchleife), e.Graphics, sngSpalte1Beginn, sngSpalte1Ende, sngHilfvar2, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
-                                            sngHilfvar2 = sngHilfvar2 + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
+                                            Schreibe_TextMitUmbruch(strAufgeteiltText(intInhaltSchleife), e.Graphics, sngSpalte1Beginn, sngSpalte1Ende, sngYLinks, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
+                                            sngYLinks = sngYLinks + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
                                             ' Here blnUmbruch = False is taken as the line not
                                             ' fitting above sngUntererRand, and strTransfer holds
                                             ' its unprinted rest. The carry-over starts with that
@@ -491,22 +491,22 @@ Public Class frmAdressbuchDrucken
                                                 '**********************************************************
                                                 For intAdressbuchSchleife2 = intInhaltSchleife To intMax
                                                     If intAdressbuchSchleife2 = intInhaltSchleife Then
-                                                        If UBound(strAufgeteilt1) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltText) >= intAdressbuchSchleife2 Then
                                                             ReDim strUeberlaufText(0)
                                                             strUeberlaufText(0) = strTransfer
                                                         End If
-                                                        If UBound(strAufgeteiltUeberlauf) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltZahlen) >= intAdressbuchSchleife2 Then
                                                             ReDim strUeberlaufZahlen(0)
-                                                            strUeberlaufZahlen(0) = strAufgeteiltUeberlauf(intAdressbuchSchleife2)
+                                                            strUeberlaufZahlen(0) = strAufgeteiltZahlen(intAdressbuchSchleife2)
                                                         End If
                                                     Else
-                                                        If UBound(strAufgeteilt1) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltText) >= intAdressbuchSchleife2 Then
                                                             ReDim Preserve strUeberlaufText(UBound(strUeberlaufText) + 1)
-                                                            strUeberlaufText(UBound(strUeberlaufText)) = strAufgeteilt1(intAdressbuchSchleife2)
+                                                            strUeberlaufText(UBound(strUeberlaufText)) = strAufgeteiltText(intAdressbuchSchleife2)
                                                         End If
-                                                        If UBound(strAufgeteiltUeberlauf) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltZahlen) >= intAdressbuchSchleife2 Then
                                                             ReDim Preserve strUeberlaufZahlen(UBound(strUeberlaufZahlen) + 1)
-                                                            strUeberlaufZahlen(UBound(strUeberlaufZahlen)) = strAufgeteiltUeberlauf(intAdressbuchSchleife2)
+                                                            strUeberlaufZahlen(UBound(strUeberlaufZahlen)) = strAufgeteiltZahlen(intAdressbuchSchleife2)
                                                         End If
                                                     End If
                                                 Next
@@ -528,12 +528,12 @@ Public Class frmAdressbuchDrucken
                                     End If
 
                                     'Zahlen
-                                    If IsNothing(strAufgeteiltUeberlauf) = False Then
-                                        If intInhaltSchleife <= UBound(strAufgeteiltUeberlauf) Then
+                                    If IsNothing(strAufgeteiltZahlen) = False Then
+                                        If intInhaltSchleife <= UBound(strAufgeteiltZahlen) Then
                                             sngSpalte2Beginn = sngBreitePapier / 2
                                             sngSpalte2Ende = sngBreitePapier - sngRBRand
-                                            Schreibe_TextMitUmbruch(strAufgeteiltUeberlauf(intInhaltSchleife), e.Graphics, sngSpalte2Beginn, sngSpalte2Ende, sngHilfvar3, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
-                                            sngHilfvar3 = sngHilfvar3 + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
+                                            Schreibe_TextMitUmbruch(strAufgeteiltZahlen(intInhaltSchleife), e.Graphics, sngSpalte2Beginn, sngSpalte2Ende, sngYRechts, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
+                                            sngYRechts = sngYRechts + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
                                             If blnUmbruch = False Then
                                                 '********************************************************
                                                 For intAdressbuchSchleife2 = intInhaltSchleife To intMax
@@ -544,20 +544,20 @@ Public Class frmAdressbuchDrucken
                                                     ' index, which the next page relies on when it
                                                     ' prints them as pairs.
                                                     If intAdressbuchSchleife2 = intInhaltSchleife Then
-                                                        If UBound(strAufgeteiltUeberlauf) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltZahlen) >= intAdressbuchSchleife2 Then
                                                             ReDim strUeberlaufZahlen(0)
                                                             strUeberlaufZahlen(0) = strTransfer
                                                             ReDim strUeberlaufText(0)
                                                             strUeberlaufText(0) = ""
                                                         End If
                                                     Else
-                                                        If UBound(strAufgeteilt1) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltText) >= intAdressbuchSchleife2 Then
                                                             ReDim Preserve strUeberlaufText(UBound(strUeberlaufText) + 1)
-                                                            strUeberlaufText(UBound(strUeberlaufText)) = strAufgeteilt1(intAdressbuchSchleife2)
+                                                            strUeberlaufText(UBound(strUeberlaufText)) = strAufgeteiltText(intAdressbuchSchleife2)
                                                         End If
-                                                        If UBound(strAufgeteiltUeberlauf) >= intAdressbuchSchleife2 Then
+                                                        If UBound(strAufgeteiltZahlen) >= intAdressbuchSchleife2 Then
                                                             ReDim Preserve strUeberlaufZahlen(UBound(strUeberlaufZahlen) + 1)
-                                                            strUeberlaufZahlen(UBound(strUeberlaufZahlen)) = strAufgeteiltUeberlauf(intAdressbuchSchleife2)
+                                                            strUeberlaufZahlen(UBound(strUeberlaufZahlen)) = strAufgeteiltZahlen(intAdressbuchSchleife2)
                                                         End If
                                                     End If
                                                 Next
@@ -583,29 +583,29 @@ Public Class frmAdressbuchDrucken
                                     ' intEintrag already equals the loop index. With rows carried,
                                     ' blnRestBlaettern stays False and the next page resumes this
                                     ' entry's block; after its last row the block is done.
-                                    If sngHilfvar2 > sngUntererRand Or sngHilfvar3 > sngUntererRand Then
+                                    If sngYLinks > sngUntererRand Or sngYRechts > sngUntererRand Then
                                         'Variablen füllen, damit gestellt "wo" man weiter schreiben muss...
-                                        If IsNothing(strAufgeteilt1) = False Then
-                                            If intInhaltSchleife < UBound(strAufgeteilt1) Then
-                                                For intAdressbuchSchleife2 = intInhaltSchleife + 1 To UBound(strAufgeteilt1)
+                                        If IsNothing(strAufgeteiltText) = False Then
+                                            If intInhaltSchleife < UBound(strAufgeteiltText) Then
+                                                For intAdressbuchSchleife2 = intInhaltSchleife + 1 To UBound(strAufgeteiltText)
                                                     If intAdressbuchSchleife2 = intInhaltSchleife + 1 Then
                                                         ReDim strUeberlaufText(0)
                                                     Else
                                                         ReDim Preserve strUeberlaufText(UBound(strUeberlaufText) + 1)
                                                     End If
-                                                    strUeberlaufText(UBound(strUeberlaufText)) = strAufgeteilt1(intAdressbuchSchleife2)
+                                                    strUeberlaufText(UBound(strUeberlaufText)) = strAufgeteiltText(intAdressbuchSchleife2)
                                                 Next
                                             End If
                                         End If
-                                        If IsNothing(strAufgeteiltUeberlauf) = False Then
-                                            If intInhaltSchleife < UBound(strAufgeteiltUeberlauf) Then
-                                                For intAdressbuchSchleife2 = intInhaltSchleife + 1 To UBound(strAufgeteiltUeberlauf)
+                                        If IsNothing(strAufgeteiltZahlen) = False Then
+                                            If intInhaltSchleife < UBound(strAufgeteiltZahlen) Then
+                                                For intAdressbuchSchleife2 = intInhaltSchleife + 1 To UBound(strAufgeteiltZahlen)
                                                     If intAdressbuchSchleife2 = intInhaltSchleife + 1 Then
                                                         ReDim strUeberlaufZahlen(0)
                                                     Else
                                                         ReDim Preserve strUeberlaufZahlen(UBound(strUeberlaufZahlen) + 1)
                                                     End If
-                                                    strUeberlaufZahlen(UBound(strUeberlaufZahlen)) = strAufgeteiltUeberlauf(intAdressbuchSchleife2)
+                                                    strUeberlaufZahlen(UBound(strUeberlaufZahlen)) = strAufgeteiltZahlen(intAdressbuchSchleife2)
                                                 Next
                                             End If
                                         End If
@@ -625,10 +625,10 @@ Public Class frmAdressbuchDrucken
                                     intInhaltSchleife = intInhaltSchleife + 1
                                 Loop
 
-                                'Grösstes Hilfvariable übertragen            
-                                sngDefinierterY = sngHilfvar2
-                                If sngHilfvar3 > sngHilfvar2 Then
-                                    sngDefinierterY = sngHilfvar3
+                                'Grössere Y-Position übertragen
+                                sngDefinierterY = sngYLinks
+                                If sngYRechts > sngYLinks Then
+                                    sngDefinierterY = sngYRechts
                                 End If
                                 blnRestBlaettern = True
                             End If
@@ -656,34 +656,34 @@ Public Class frmAdressbuchDrucken
                         sngDefinierterY = sngDefinierterY + DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height
 
                         'Text zusammensetzen
-                        strUeberlauf = ""
+                        strInhalt = ""
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(11) <> "" Then
-                                    strUeberlauf = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
+                                    strInhalt = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
                                 End If
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(12) <> "" Then
-                                    strUeberlauf = strUeberlauf & "Bemerkungen: " & Chr(10) & Chr(13)
-                                    strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & "Bemerkungen: " & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
                                 End If
                             Case "English"
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(11) <> "" Then
-                                    strUeberlauf = "Category: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
+                                    strInhalt = "Category: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
                                 End If
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(12) <> "" Then
-                                    strUeberlauf = strUeberlauf & "Remarks: " & Chr(10) & Chr(13)
-                                    strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & "Remarks: " & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
                                 End If
                             Case Else
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(11) <> "" Then
-                                    strUeberlauf = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
+                                    strInhalt = "Kategorie: " & TabelleAdressbuch.Rows.Item(intEintrag).Item(11) & Chr(10) & Chr(13)
                                 End If
                                 If TabelleAdressbuch.Rows.Item(intEintrag).Item(12) <> "" Then
-                                    strUeberlauf = strUeberlauf & "Bemerkungen: " & Chr(10) & Chr(13)
-                                    strUeberlauf = strUeberlauf & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & "Bemerkungen: " & Chr(10) & Chr(13)
+                                    strInhalt = strInhalt & TabelleAdressbuch.Rows.Item(intEintrag).Item(12) & Chr(10) & Chr(13)
                                 End If
                         End Select
-                        Entferne_ZeilenUmbruch_Matrix(strUeberlauf, strAufgeteilt)
+                        Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteilt)
 
                         'Datei rechte Seite aufgeteilt in Papierblatt drucken
                         If Not IsNothing(strAufgeteilt) Then
@@ -809,16 +809,16 @@ Public Class frmAdressbuchDrucken
         Dim intInhaltSchleife, intAdressbuchSchleife As Integer
         Dim intMax As Integer
         Dim strAufgeteilt() As String
-        Dim strAufgeteilt1() As String
+        Dim strAufgeteiltZahlen() As String
         Dim p As PictureBox
-        Dim sngHilfvar2, sngHilfvar3 As Single
+        Dim sngYLinks, sngYRechts As Single
         Dim tmpgrafik As Graphics
         Dim intSeiten As Integer
 
         'Wert zuweisen
         strInhalt = ""
         ReDim strAufgeteilt(0)
-        ReDim strAufgeteilt1(0)
+        ReDim strAufgeteiltZahlen(0)
 
         'Font
         fntDruckText = New Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
@@ -890,20 +890,20 @@ Public Class frmAdressbuchDrucken
                     If TabelleAdressbuch.Rows.Item(intAdressbuchSchleife).Item(10) <> "" Then
                         strInhalt = strInhalt & Chr(10) & Chr(13) & "Internet: " & TabelleAdressbuch.Rows.Item(intAdressbuchSchleife).Item(10)
                     End If
-                    Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteilt1)
+                    Entferne_ZeilenUmbruch_Matrix(strInhalt, strAufgeteiltZahlen)
 
                     ' An entry whose two line arrays are both Nothing adds no height at all, not
                     ' even for its remarks.
-                    If IsNothing(strAufgeteilt) = False Or IsNothing(strAufgeteilt1) = False Then
+                    If IsNothing(strAufgeteilt) = False Or IsNothing(strAufgeteiltZahlen) = False Then
                         intInhaltSchleife = 0
-                        sngHilfvar2 = sngDefinierterY
-                        sngHilfvar3 = sngDefinierterY
+                        sngYLinks = sngDefinierterY
+                        sngYRechts = sngDefinierterY
                         intMax = 0
                         If IsNothing(strAufgeteilt) = False Then
                             intMax = UBound(strAufgeteilt)
                         End If
-                        If IsNothing(strAufgeteilt1) = False Then
-                            If UBound(strAufgeteilt1) > intMax Then intMax = UBound(strAufgeteilt1)
+                        If IsNothing(strAufgeteiltZahlen) = False Then
+                            If UBound(strAufgeteiltZahlen) > intMax Then intMax = UBound(strAufgeteiltZahlen)
                         End If
 
                         'Datei aufgeteilt in Papierblatt drucken
@@ -914,27 +914,27 @@ Public Class frmAdressbuchDrucken
                                     'Linke Spalten
                                     sngSpalte1Beginn = sngABRand
                                     sngSpalte1Ende = sngBreitePapier / 2
-                                    Schreibe_TextMitUmbruch(strAufgeteilt(intInhaltSchleife), tmpgrafik, sngSpalte1Beginn, sngSpalte1Ende, sngHilfvar2, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
-                                    sngHilfvar2 = sngHilfvar2 + DruckZeilenAbstand * tmpgrafik.MeasureString("X", fntDruckText).Height
+                                    Schreibe_TextMitUmbruch(strAufgeteilt(intInhaltSchleife), tmpgrafik, sngSpalte1Beginn, sngSpalte1Ende, sngYLinks, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
+                                    sngYLinks = sngYLinks + DruckZeilenAbstand * tmpgrafik.MeasureString("X", fntDruckText).Height
                                 End If
                             End If
 
                             'Zahlen schreiben
-                            If IsNothing(strAufgeteilt1) = False Then
-                                If intInhaltSchleife <= UBound(strAufgeteilt1) Then
+                            If IsNothing(strAufgeteiltZahlen) = False Then
+                                If intInhaltSchleife <= UBound(strAufgeteiltZahlen) Then
                                     sngSpalte2Beginn = sngBreitePapier / 2
                                     sngSpalte2Ende = sngBreitePapier - sngRBRand
-                                    Schreibe_TextMitUmbruch(strAufgeteilt1(intInhaltSchleife), tmpgrafik, sngSpalte2Beginn, sngSpalte2Ende, sngHilfvar3, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
-                                    sngHilfvar3 = sngHilfvar3 + DruckZeilenAbstand * tmpgrafik.MeasureString("X", fntDruckText).Height
+                                    Schreibe_TextMitUmbruch(strAufgeteiltZahlen(intInhaltSchleife), tmpgrafik, sngSpalte2Beginn, sngSpalte2Ende, sngYRechts, sngUntererRand, DruckZeilenAbstand, fntDruckText, blnUmbruch, strTransfer)
+                                    sngYRechts = sngYRechts + DruckZeilenAbstand * tmpgrafik.MeasureString("X", fntDruckText).Height
                                 End If
                             End If
                             intInhaltSchleife = intInhaltSchleife + 1
                         Loop
 
-                        'Grösstes Hilfvariable übertragen            
-                        sngDefinierterY = sngHilfvar2
-                        If sngHilfvar3 > sngHilfvar2 Then
-                            sngDefinierterY = sngHilfvar3
+                        'Grössere Y-Position übertragen
+                        sngDefinierterY = sngYLinks
+                        If sngYRechts > sngYLinks Then
+                            sngDefinierterY = sngYRechts
                         End If
                         sngSpalte1Beginn = sngABRand
                         ' The remarks are measured across both columns up to the right margin, as

@@ -113,7 +113,7 @@ Public Class frmAdressbuchEintrag
         Dim Zeile As DataRow
         Dim i, k As Integer
         Dim Plausibel As Boolean = False
-        Dim IstleerKategorie As Boolean = False
+        Dim KategorieVorhanden As Boolean = False
         Dim Fehler As String = ""
         Dim FehlerText As String = ""
         Dim FehlerTextEN As String = ""
@@ -192,21 +192,21 @@ Public Class frmAdressbuchEintrag
                 If StandardEinstellungen.AdrKategSpeichern = True Then
                     'Gibt es schon Kategorien?
                     If IsNothing(AdressKategorien) = False Then
-                        ' IstleerKategorie is True once the typed category is found in the list.
-                        IstleerKategorie = False
+                        ' KategorieVorhanden is True once the typed category is found in the list.
+                        KategorieVorhanden = False
                         'Nachforsche ob die Kategorie schon in der Liste ist!
                         For k = 0 To UBound(AdressKategorien) Step 1
                             'Wenn Kategorie schon besteht...
                             If AdressKategorien(k) = cmbKategorie.Text Then
                                 'Beendigung der Suche und melden das es schon Vorhanden ist
-                                IstleerKategorie = True
+                                KategorieVorhanden = True
                                 ' The comparison is an exact string match, so an existing entry is
                                 ' not appended a second time.
                                 Exit For
                             End If
                         Next
                         'Ist die Kategorie NICHT vorhanden?
-                        If IstleerKategorie = False Then
+                        If KategorieVorhanden = False Then
                             'Kategorie zu den Kategorien hinzufügen
                             ReDim Preserve AdressKategorien(UBound(AdressKategorien) + 1)
                             ' Grows the list by one. For example, three categories (UBound 2)

@@ -426,7 +426,7 @@ Public Class frmAdressbuchSerienBrief
     ''' reached, so only one page is ever shown.
     ''' </summary>
     Private Sub Zeichne_Vorschau_SerienBrief()
-        Dim First As Boolean = True                        ' Wird gesetzt, solange der Text noch auf die Seite passt
+        Dim Abgeschlossen As Boolean = True                ' Wird gesetzt, solange der Text noch auf die Seite passt
         Dim RestText As String                             ' Enthält die restlichen auszugebenden Zeichen einer Zeile
         Dim Breiter As Single                              ' Breite des Bildes in mm
         Dim WFarbe As New SolidBrush(Color.White)
@@ -459,16 +459,14 @@ Public Class frmAdressbuchSerienBrief
         Dim MargUnten As Single
         Dim formvorlindex As Integer                       ' Index der Formatvorlage
         Dim ak As Integer                                  ' Index der Adresse
-        Dim bstrIDString As String
-        Dim strInhalt As String
-        Dim AbstandMitUnterlaenge As Single                ' Höhe der Fußzeile
+        Dim Anschrift As String
+        Dim FussZeilenHoehe As Single                      ' Höhe der Fußzeile
         Dim TextZeilen(0) As String
 
         ' --------------------------------------------------------------------------------
         ' Initialisierung
         ' --------------------------------------------------------------------------------
-        strInhalt = ""
-        bstrIDString = ""
+        Anschrift = ""
 
         ' --------------------------------------------------------------------------------
         ' Vorbereitung
@@ -504,7 +502,7 @@ Public Class frmAdressbuchSerienBrief
         Dim XStelle As Single                              ' Horizontale und vertikale Lage des
         Dim UntererRand As Single                          ' Enthält die Position des unteren Randes
         Dim YStelle As Single                              ' Ausdrucks auf dem Bild in mm
-        Dim LogoPosition As Single
+        Dim Oben_ZweiteSpalte As Single
         ' 63.5 is half of 127, so the sheet is centred vertically; with Hoeher 113.1 its top lies
         ' at about 6.95. Horizontally the sheet runs from x = 10 to 90, which is why left edges
         ' are 10 + MargLinks and right edges 90 - MargRechts.
@@ -618,7 +616,7 @@ Public Class frmAdressbuchSerienBrief
                                 For ind = 0 To UBound(TextZeilen)
                                     ' Zeile ausgeben
                                     Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, _
-                                                                 DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
+                                                                 DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
 
                                     ' Nächste Zeile beginnt an diesem y-Startpunkt
                                     YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
@@ -628,7 +626,7 @@ Public Class frmAdressbuchSerienBrief
                             ' Logo in der Mitte: Zeilen abwechselnd links und rechts vom Logo
                             If FormatVorlagen(formvorlindex).Logo_Position = "Mitte" Then
                                 YStelle = BlattOben + MargOben
-                                LogoPosition = YStelle
+                                Oben_ZweiteSpalte = YStelle
 
                                 If Not IsNothing(TextZeilen) Then
                                     For ind = 0 To UBound(TextZeilen)
@@ -640,21 +638,21 @@ Public Class frmAdressbuchSerienBrief
                                             XStelle = 10 + MargLinks
                                             XRechts = 50 - LogoGroesse / 2
                                             Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, _
-                                                                         DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
+                                                                         DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
                                             YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
                                         Else
                                             ' für ungerade Zeilen (rechts, da 1 ist ungerade)
                                             XStelle = 50 + LogoGroesse / 2
                                             XRechts = 90 - MargRechts
-                                            Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, LogoPosition, UntererRand, _
-                                                                         DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
-                                            LogoPosition = LogoPosition + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
+                                            Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, Oben_ZweiteSpalte, UntererRand, _
+                                                                         DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
+                                            Oben_ZweiteSpalte = Oben_ZweiteSpalte + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
                                         End If
                                     Next
                                 End If
                                 ' The header ends below the longer column.
-                                If YStelle < LogoPosition Then
-                                    YStelle = LogoPosition
+                                If YStelle < Oben_ZweiteSpalte Then
+                                    YStelle = Oben_ZweiteSpalte
                                 End If
                             Else
                                 ' Logo rechts: Text links neben dem Logo
@@ -665,10 +663,10 @@ Public Class frmAdressbuchSerienBrief
                                 If Not IsNothing(TextZeilen) Then
                                     For ind = 0 To UBound(TextZeilen)
                                         Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, _
-                                                                     DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
+                                                                     DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
                                         ' Leaving the Sub ends the preview; nothing below the
                                         ' header is drawn.
-                                        If First = False Then Exit Sub
+                                        If Abgeschlossen = False Then Exit Sub
 
                                         YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
                                         If YStelle >= UntererRand Then Exit Sub
@@ -688,8 +686,8 @@ Public Class frmAdressbuchSerienBrief
                                                                        YStelle, UntererRand, _
                                                                        DruckZeilenAbstand_KopfFussZeile, _
                                                                        FontKopfFuss, _
-                                                                       First)
-                                If First = False Then Exit Sub
+                                                                       Abgeschlossen)
+                                If Abgeschlossen = False Then Exit Sub
                                 YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
                                 If YStelle >= UntererRand Then Exit Sub
                             Next
@@ -715,18 +713,18 @@ Public Class frmAdressbuchSerienBrief
                     XRechts = 90 - MargRechts
 
                     ' Berechnung der Höhe der Fußzeile
-                    AbstandMitUnterlaenge = 0
+                    FussZeilenHoehe = 0
                     ' The footer height is the sum of the measured heights of its lines, so each
                     ' wrapped row counts.
                     For ind = 0 To UBound(TextZeilen)
-                        AbstandMitUnterlaenge = AbstandMitUnterlaenge + _
+                        FussZeilenHoehe = FussZeilenHoehe + _
                             Ermittle_HoeheTextFeld(TextZeilen(ind), GDI, _
                                                    FontKopfFuss, DruckZeilenAbstand_KopfFussZeile, _
                                                    XStelle, XRechts)
                     Next
 
                     ' YStelle wird auf die Position des Trennstriches über der Fußzeile eingestellt
-                    YStelle = BlattOben + Hoeher - MargUnten - AbstandMitUnterlaenge - _
+                    YStelle = BlattOben + Hoeher - MargUnten - FussZeilenHoehe - _
                                 DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
 
                     '!! Dies muss eingestellt werden, damit die Schreibfunktion weiß wann aufzuhören ist
@@ -743,7 +741,7 @@ Public Class frmAdressbuchSerienBrief
                                                                     MargOben + Hoeher, _
                                                                     DruckZeilenAbstand_KopfFussZeile, _
                                                                     FontKopfFuss, _
-                                                                    First)
+                                                                    Abgeschlossen)
                             ' Nächste Zeile beginnt an diesem y-Startpunkt
                             YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
                         Next
@@ -785,8 +783,8 @@ Public Class frmAdressbuchSerienBrief
                             Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, _
                                                             YStelle, UntererRand, _
                                                             DruckZeilenAbstand, _
-                                                            FontText, First, RestText)
-                            If First = False Then Exit Sub
+                                                            FontText, Abgeschlossen, RestText)
+                            If Abgeschlossen = False Then Exit Sub
 
                             YStelle = YStelle + DruckZeilenAbstand * _
                                             GDI.MeasureString("X", FontText).Height
@@ -841,33 +839,33 @@ Public Class frmAdressbuchSerienBrief
             If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
                 ' Same address layout as in the print routine: column 4, columns 3 and 2 (or 2
                 ' alone), then column 5.
-                bstrIDString = TabelleAdressbuch.Rows(ak).Item(4) & _
+                Anschrift = TabelleAdressbuch.Rows(ak).Item(4) & _
                                 ControlChars.Lf & _
                                 ControlChars.Cr
             End If
             If TabelleAdressbuch.Rows(ak).Item(2) <> "" Or TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
                 If TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                    bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(3) & _
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(3) & _
                                         " " & TabelleAdressbuch.Rows(ak).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 Else
-                    bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(2) & _
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 End If
             End If
-            bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(5)
+            Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(5)
 
             XStelle = 10 + MargLinks
             ' Anschrift nur bei vorhandener Adresse ausgeben
-            Call Entferne_ZeilenUmbruch_Matrix(bstrIDString, TextZeilen)
+            Call Entferne_ZeilenUmbruch_Matrix(Anschrift, TextZeilen)
 
             ' Falls Zeilen vorliegen, eintragen
             If Not IsNothing(TextZeilen) Then
                 For ind = 0 To UBound(TextZeilen)
-                    Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, DruckZeilenAbstand, FontText, First, RestText)
-                    If First = False Then Exit Sub
+                    Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, DruckZeilenAbstand, FontText, Abgeschlossen, RestText)
+                    If Abgeschlossen = False Then Exit Sub
 
                     YStelle = YStelle + DruckZeilenAbstand * GDI.MeasureString("X", FontText).Height
                     If YStelle >= UntererRand Then Exit Sub ' keine weiteren Zeilen mehr einfügen
@@ -888,8 +886,8 @@ Public Class frmAdressbuchSerienBrief
             ' the salutation.
             Call Schreibe_TextMitUmbruch(txtBetreff.Text, GDI, XStelle, XRechts, YStelle, UntererRand, _
                                          DruckZeilenAbstand, FontBetreff, _
-                                         First, RestText)
-            If First = False Then Exit Sub
+                                         Abgeschlossen, RestText)
+            If Abgeschlossen = False Then Exit Sub
 
             YStelle = YStelle + DruckZeilenAbstand * GDI.MeasureString("X", FontText).Height
             If YStelle >= UntererRand Then Exit Sub ' keine weiteren Zeilen mehr einfügen
@@ -905,8 +903,8 @@ Public Class frmAdressbuchSerienBrief
 
             Call Schreibe_TextMitUmbruch(cmbAnrede.Text, GDI, XStelle, XRechts, YStelle, UntererRand, _
                                          DruckZeilenAbstand, FontText, _
-                                         First, RestText)
-            If First = False Then Exit Sub
+                                         Abgeschlossen, RestText)
+            If Abgeschlossen = False Then Exit Sub
 
             YStelle = YStelle + DruckZeilenAbstand * GDI.MeasureString("X", FontText).Height
             If YStelle >= UntererRand Then Exit Sub ' keine weiteren Zeilen mehr einfügen
@@ -923,8 +921,8 @@ Public Class frmAdressbuchSerienBrief
             ' Falls Zeilen vorliegen, eintragen
             If Not IsNothing(TextZeilen) Then
                 For ind = 0 To UBound(TextZeilen)
-                    Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, DruckZeilenAbstand, FontText, First, RestText)
-                    If First = False Then Exit Sub
+                    Call Schreibe_TextMitUmbruch(TextZeilen(ind), GDI, XStelle, XRechts, YStelle, UntererRand, DruckZeilenAbstand, FontText, Abgeschlossen, RestText)
+                    If Abgeschlossen = False Then Exit Sub
 
                     ' Nächste Zeile markieren um dort zu beginnen
                     YStelle = YStelle + DruckZeilenAbstand * GDI.MeasureString("X", FontText).Height
@@ -955,7 +953,7 @@ Public Class frmAdressbuchSerienBrief
         Dim FontKopfFuss As Font                            ' Speicherung der Darstellung
         Dim FontText As Font
         Dim zaehler As Integer
-        Dim STempW As Single                                ' Logoöffnungsbreite
+        Dim LogoGroesse As Single                           ' Logoöffnungsbreite
         ' Used only to get a Graphics for MeasureString. Its measurements are in screen pixels,
         ' while Breite and Hoehe are in hundredths of an inch.
         Dim TempPicBox As New PictureBox
@@ -964,32 +962,32 @@ Public Class frmAdressbuchSerienBrief
         FontKopfFuss = New Font(StandardEinstellungen.SchriftArtKopfFussZeile, StandardEinstellungen.SchriftGradKopfFussZeile)
         FontText = New Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
         ' Logo width in the units of PaperSize. The logo block is 130 × 0.95 × 0.333 ≈ 41.1 high.
-        STempW = 130
+        LogoGroesse = 130
 
-        Dim First As Boolean
+        Dim Abgeschlossen As Boolean
         Dim GDI_Temp As Graphics
         Dim ak As Integer                                   ' Index der Adresse
-        Dim bstrIDString As String                          ' Enthält die Anschrift der Adresse
-        Dim AbsatzRest As Single = 0                        ' Höhe der Fußzeile
+        Dim Anschrift As String                             ' Enthält die Anschrift der Adresse
+        Dim FussZeilenHoehe As Single = 0                   ' Höhe der Fußzeile
         Dim DruckText(0) As String
 
-        First = True
-        bstrIDString = ""
+        Abgeschlossen = True
+        Anschrift = ""
 
         ' GDI initialisieren
         GDI_Temp = TempPicBox.CreateGraphics()
 
-        Dim YStelle As Single                               ' Für den Text verfügbare Höhe einer Seite
-        Dim MargRechts As Single                            ' Rechte Grenze des Textes
-        Dim MargUnten As Single                             ' Vom Text benötigte Höhe
+        Dim VerfuegbareHoehe As Single                      ' Für den Text verfügbare Höhe einer Seite
+        Dim XRechts As Single                               ' Rechte Grenze des Textes
+        Dim BenoetigteHoehe As Single                       ' Vom Text benötigte Höhe
         Dim UntererRand As Single = Hoehe - RandUnten
-        MargRechts = Breite - RandRechts
+        XRechts = Breite - RandRechts
 
         ' Index der Adresse feststellen (nur bei gewähltem Verteiler)
         If SelVerteiler > -1 And Not IsNothing(Verteiler) Then ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
 
         ' Verfügbare Höhe einer Seite
-        YStelle = Hoehe - RandOben - RandUnten - GDI_Temp.MeasureString("X", FontText).Height * DruckZeilenAbstand
+        VerfuegbareHoehe = Hoehe - RandOben - RandUnten - GDI_Temp.MeasureString("X", FontText).Height * DruckZeilenAbstand
 
         Dim Temp As Single
 
@@ -1002,10 +1000,10 @@ Public Class frmAdressbuchSerienBrief
             ' Falls Logobild eingefügt werden soll (und ein Pfad angegeben wurde)
             If FormatVorlagen(formvorlindex).Logo = True Then
                 If FormatVorlagen(formvorlindex).Logo_Pfad <> "" Then
-                    ' From here on YStelle is a height, not a position. Each block that appears on
+                    ' From here on VerfuegbareHoehe is a height, not a position. Each block that appears on
                     ' every page is subtracted from it; here that is the logo block plus one text
                     ' line.
-                    YStelle = YStelle - STempW * 0.95 * 0.333 - _
+                    VerfuegbareHoehe = VerfuegbareHoehe - LogoGroesse * 0.95 * 0.333 - _
                               DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height
                 End If
             End If
@@ -1019,22 +1017,22 @@ Public Class frmAdressbuchSerienBrief
                     If FormatVorlagen(formvorlindex).Logo = True Then
                         ' Logo links: Text rechts neben dem Logo
                         If FormatVorlagen(formvorlindex).Logo_Position = "Links" Then
-                            XStelle = RandLinks + STempW
-                            MargRechts = Breite - RandRechts
-                            MargUnten = 0
+                            XStelle = RandLinks + LogoGroesse
+                            XRechts = Breite - RandRechts
+                            BenoetigteHoehe = 0
 
                             If Not IsNothing(DruckText) Then
                                 For zaehler = 0 To UBound(DruckText)
-                                    Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, YKopfZeile, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
+                                    Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, YKopfZeile, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
 
                                     ' Nächste Zeile beginnt an diesem y-Startpunkt
-                                    MargUnten = MargUnten + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
+                                    BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                                 Next
                             End If
                         Else
                             ' Logo in der Mitte: Zeilen abwechselnd links und rechts vom Logo
                             If FormatVorlagen(formvorlindex).Logo_Position = "Mitte" Then
-                                MargUnten = 0
+                                BenoetigteHoehe = 0
                                 Temp = 0
 
                                 If Not IsNothing(DruckText) Then
@@ -1042,30 +1040,30 @@ Public Class frmAdressbuchSerienBrief
                                         If zaehler Mod 2 = 0 Then
                                             ' für gerade Zeilen (links, da 0 ist gerade)
                                             XStelle = RandLinks
-                                            MargRechts = Breite / 2 - STempW / 2
-                                            Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, MargUnten, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
-                                            MargUnten = MargUnten + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
+                                            XRechts = Breite / 2 - LogoGroesse / 2
+                                            Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
+                                            BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                                         Else
                                             ' für ungerade Zeilen (rechts, da 1 ist ungerade)
-                                            XStelle = Breite / 2 + STempW / 2
-                                            MargRechts = Breite - RandRechts
-                                            Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, MargUnten, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
+                                            XStelle = Breite / 2 + LogoGroesse / 2
+                                            XRechts = Breite - RandRechts
+                                            Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
                                             Temp = Temp + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                                         End If
                                     Next
                                 End If
                                 ' As on paper, the header height is that of the longer column.
-                                If MargUnten < Temp Then MargUnten = Temp
+                                If BenoetigteHoehe < Temp Then BenoetigteHoehe = Temp
                             Else
                                 ' Logo rechts: Text links neben dem Logo
                                 XStelle = RandLinks
-                                MargRechts = Breite - STempW
-                                MargUnten = 0
+                                XRechts = Breite - LogoGroesse
+                                BenoetigteHoehe = 0
 
                                 If Not IsNothing(DruckText) Then
                                     For zaehler = 0 To UBound(DruckText)
-                                        Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, MargUnten, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First, RestText)
-                                        MargUnten = MargUnten + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
+                                        Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
+                                        BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                                     Next
                                 End If
                             End If
@@ -1075,57 +1073,57 @@ Public Class frmAdressbuchSerienBrief
                         ' therefore only costs the part taller than the logo block plus one line.
                         ' Example: logo block with gap 61.1 and a header of 80 subtract another
                         ' 18.9; a header of 50 costs nothing more.
-                        If MargUnten < STempW * 0.95 * 0.333 + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height Then
-                            MargUnten = 0
+                        If BenoetigteHoehe < LogoGroesse * 0.95 * 0.333 + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height Then
+                            BenoetigteHoehe = 0
                         Else
-                            MargUnten = MargUnten - (STempW * 0.95 * 0.333 + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height)
+                            BenoetigteHoehe = BenoetigteHoehe - (LogoGroesse * 0.95 * 0.333 + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height)
                         End If
                     Else
                         XStelle = RandLinks
-                        MargRechts = Breite - RandRechts
-                        MargUnten = 0
+                        XRechts = Breite - RandRechts
+                        BenoetigteHoehe = 0
 
                         If Not IsNothing(DruckText) Then
                             For zaehler = 0 To UBound(DruckText)
-                                Call Schreibe_TextMitUmbruch_Zentriert(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, MargUnten, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, First)
-                                MargUnten = MargUnten + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
+                                Call Schreibe_TextMitUmbruch_Zentriert(DruckText(zaehler), GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen)
+                                BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                             Next
                         End If
                     End If
 
                     ' Abstand zum Text
-                    MargUnten = MargUnten + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height
+                    BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height
 
                     ' Die Höhe der Kopfzeile steht für den Text nicht zur Verfügung
-                    YStelle = YStelle - MargUnten
+                    VerfuegbareHoehe = VerfuegbareHoehe - BenoetigteHoehe
                 Else ' Falls der Inhalt als Fußzeile gezeichnet werden soll
 
                     XStelle = RandLinks
-                    MargRechts = Breite - RandRechts
+                    XRechts = Breite - RandRechts
 
                     ' Berechnung der Höhe der Fußzeile
-                    AbsatzRest = 0
+                    FussZeilenHoehe = 0
                     For zaehler = 0 To UBound(DruckText)
-                        AbsatzRest = AbsatzRest + Ermittle_HoeheTextFeld(DruckText(zaehler), GDI_Temp, FontKopfFuss, DruckZeilenAbstand_KopfFussZeile, XStelle, MargRechts)
+                        FussZeilenHoehe = FussZeilenHoehe + Ermittle_HoeheTextFeld(DruckText(zaehler), GDI_Temp, FontKopfFuss, DruckZeilenAbstand_KopfFussZeile, XStelle, XRechts)
                     Next
 
                     ' Die Höhe der Fußzeile (mit Abständen) steht für den Text nicht zur Verfügung
-                    MargUnten = AbsatzRest + 2 * DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
+                    BenoetigteHoehe = FussZeilenHoehe + 2 * DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                     ' A footer takes its own height plus two header/footer lines: one above the
                     ' separator and one between the separator and the footer text.
-                    YStelle = YStelle - MargUnten
+                    VerfuegbareHoehe = VerfuegbareHoehe - BenoetigteHoehe
 
                 End If
             End If
         End If
 
         ' Berechnung der Höhe des gesamten Textes
-        MargUnten = 0
+        BenoetigteHoehe = 0
 
-        ' MargUnten now adds up the content height. UntererRand is set 20 page heights down, so
+        ' BenoetigteHoehe now adds up the content height. UntererRand is set 20 page heights down, so
         ' the bottom limit passed to the writer does not cut the text being measured.
         UntererRand = Hoehe * 20
-        MargRechts = Breite - RandRechts
+        XRechts = Breite - RandRechts
 
         ' Falls eine Formatvorlage gewählt worden ist
         If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
@@ -1136,19 +1134,19 @@ Public Class frmAdressbuchSerienBrief
 
                     XStelle = RandLinks
                     If FormatVorlagen(formvorlindex).Datum = True Then
-                        MargRechts = Breite - RandRechts - GDI_Temp.MeasureString(DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
+                        XRechts = Breite - RandRechts - GDI_Temp.MeasureString(DatumsFormat_Text(FormatVorlagen(formvorlindex).DatumFormat), FontText).Width * 1.2
                     Else
-                        MargRechts = Breite - RandRechts
+                        XRechts = Breite - RandRechts
                     End If
 
                     ' Falls Zeilen vorliegen, eintragen
                     If Not IsNothing(DruckText) Then
                         For zaehler = 0 To UBound(DruckText)
-                            Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, _
-                                                    MargUnten, UntererRand, _
+                            Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, _
+                                                    BenoetigteHoehe, UntererRand, _
                                                     DruckZeilenAbstand, _
-                                                    FontText, First, RestText)
-                            MargUnten = MargUnten + DruckZeilenAbstand * _
+                                                    FontText, Abgeschlossen, RestText)
+                            BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * _
                                                     GDI_Temp.MeasureString("X", FontText).Height
                         Next
                     End If
@@ -1156,7 +1154,7 @@ Public Class frmAdressbuchSerienBrief
 
                 ' One blank line is counted whenever the template has a sender header, even when
                 ' its content is empty.
-                MargUnten = MargUnten + DruckZeilenAbstand * _
+                BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * _
                                     GDI_Temp.MeasureString("X", FontText).Height
 
             End If
@@ -1166,62 +1164,62 @@ Public Class frmAdressbuchSerienBrief
         If SelVerteiler > -1 And Not IsNothing(Verteiler) And ak > -1 Then
             ' Anschrift der Adresse zusammensetzen
             If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
-                bstrIDString = TabelleAdressbuch.Rows(ak).Item(4) & _
+                Anschrift = TabelleAdressbuch.Rows(ak).Item(4) & _
                                 ControlChars.Lf & _
                                 ControlChars.Cr
             End If
             If TabelleAdressbuch.Rows(ak).Item(2) <> "" Or TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
                 If TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                    bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(3) & _
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(3) & _
                                         " " & TabelleAdressbuch.Rows(ak).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 Else
-                    bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(2) & _
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 End If
             End If
-            bstrIDString = bstrIDString & TabelleAdressbuch.Rows(ak).Item(5)
+            Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(5)
 
-            Call Entferne_ZeilenUmbruch_Matrix(bstrIDString, DruckText)
+            Call Entferne_ZeilenUmbruch_Matrix(Anschrift, DruckText)
 
             ' Falls Zeilen vorliegen, eintragen
             If Not IsNothing(DruckText) Then
                 For zaehler = 0 To UBound(DruckText)
-                    Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, _
-                                            MargUnten, UntererRand, _
-                                            DruckZeilenAbstand, FontText, First, RestText)
-                    MargUnten = MargUnten + DruckZeilenAbstand * _
+                    Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, _
+                                            BenoetigteHoehe, UntererRand, _
+                                            DruckZeilenAbstand, FontText, Abgeschlossen, RestText)
+                    BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * _
                                             GDI_Temp.MeasureString("X", FontText).Height
                 Next
             End If
 
             ' Blank line after the address, as in the print routine.
-            MargUnten = MargUnten + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height
+            BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height
         End If
 
         If txtBetreff.Text <> "" Then
             XStelle = RandLinks
-            MargRechts = Breite - RandRechts
-            Call Schreibe_TextMitUmbruch(txtBetreff.Text, GDI_Temp, XStelle, MargRechts, MargUnten, UntererRand, DruckZeilenAbstand, FontText, First, RestText)
+            XRechts = Breite - RandRechts
+            Call Schreibe_TextMitUmbruch(txtBetreff.Text, GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand, FontText, Abgeschlossen, RestText)
 
             ' Zum Betreff-Text wird noch eine Zeile hinzugefügt
-            MargUnten = MargUnten + 2 * DruckZeilenAbstand * _
+            BenoetigteHoehe = BenoetigteHoehe + 2 * DruckZeilenAbstand * _
                                     GDI_Temp.MeasureString("X", FontText).Height
         End If
         If cmbAnrede.Text <> "" Then
             XStelle = RandLinks
-            MargRechts = Breite - RandRechts
-            Call Schreibe_TextMitUmbruch(cmbAnrede.Text, GDI_Temp, XStelle, MargRechts, MargUnten, UntererRand, DruckZeilenAbstand, FontText, First, RestText)
+            XRechts = Breite - RandRechts
+            Call Schreibe_TextMitUmbruch(cmbAnrede.Text, GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand, FontText, Abgeschlossen, RestText)
 
-            MargUnten = MargUnten + DruckZeilenAbstand * _
+            BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * _
                                         GDI_Temp.MeasureString("X", FontText).Height
         End If
 
         If txtInhalt.Text <> "" Then
             XStelle = RandLinks
-            MargRechts = Breite - RandRechts
+            XRechts = Breite - RandRechts
 
             ' ZeilenUmbrüche entfernen und in DruckText eintragen
             Call Entferne_ZeilenUmbruch_Matrix(txtInhalt.Text, DruckText)
@@ -1229,11 +1227,11 @@ Public Class frmAdressbuchSerienBrief
             ' Falls Zeilen vorliegen, eintragen
             If Not IsNothing(DruckText) Then
                 For zaehler = 0 To UBound(DruckText)
-                    Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, MargRechts, _
-                                                    MargUnten, UntererRand, _
+                    Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, _
+                                                    BenoetigteHoehe, UntererRand, _
                                                     DruckZeilenAbstand, _
-                                                    FontText, First, RestText)
-                    MargUnten = MargUnten + DruckZeilenAbstand * _
+                                                    FontText, Abgeschlossen, RestText)
+                    BenoetigteHoehe = BenoetigteHoehe + DruckZeilenAbstand * _
                                             GDI_Temp.MeasureString("X", FontText).Height
                 Next
             End If
@@ -1243,10 +1241,10 @@ Public Class frmAdressbuchSerienBrief
         If SelVerteiler > -1 And Not IsNothing(Verteiler) Then
             ' A header or footer taller than the page leaves no room; 0 is returned instead of
             ' dividing.
-            If YStelle > 0 Then
+            If VerfuegbareHoehe > 0 Then
                 ' Example: 900 units usable per page and 2000 units of content give Ceiling(2.22)
                 ' = 3 pages per letter. With 12 IDs in the list (UBound 11) the result is 36.
-                AnzSeiten = (UBound(Verteiler(SelVerteiler).IDNummern) + 1) * Math.Ceiling(MargUnten / YStelle)
+                AnzSeiten = (UBound(Verteiler(SelVerteiler).IDNummern) + 1) * Math.Ceiling(BenoetigteHoehe / VerfuegbareHoehe)
             Else
                 AnzSeiten = 0
             End If
@@ -1286,17 +1284,17 @@ Public Class frmAdressbuchSerienBrief
         Dim FontBetreff As Font
         Dim FontText As Font
         Dim ind As Integer
-        Dim STempW As Single = 130 ' Logoöffnungsbreite
+        Dim LogoGroesse As Single = 130 ' Logoöffnungsbreite
         Dim hellerStift As Pen
-        Dim First As Boolean
+        Dim Abgeschlossen As Boolean
         Dim ak As Integer               ' Enthält den Index der Adresse in der Adress-Datenbank
         Dim Temp As Single
-        Dim strName As String
-        Dim AbsatzRest As Single = 0
+        Dim Anschrift As String
+        Dim FussZeilenHoehe As Single = 0
 
         ak = -1
-        strName = ""
-        First = True
+        Anschrift = ""
+        Abgeschlossen = True
         hellerStift = New Pen(Color.Black)
 
         ' Initialisierung der Variablen
@@ -1304,7 +1302,7 @@ Public Class frmAdressbuchSerienBrief
         FontText = New Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
         FontBetreff = New Font(StandardEinstellungen.SchriftArtText, StandardEinstellungen.SchriftGradText)
 
-        Dim XRechts, XStelle, UntererRand, YStelle, LogoPosition, TextPosY As Single
+        Dim XRechts, XStelle, UntererRand, YStelle, Oben_ZweiteSpalte, TextPosY As Single
         Dim BildObjekt As Bitmap
 
         ' Seite is 0 only on the first page of a job, because the last page of the previous job
@@ -1412,9 +1410,9 @@ Public Class frmAdressbuchSerienBrief
                     If FormatVorlagen(formvorlindex).Logo_Position = "Links" Then
                         XStelle = RandLinks
                     ElseIf FormatVorlagen(formvorlindex).Logo_Position = "Mitte" Then
-                        XStelle = Breite / 2 - STempW / 2
+                        XStelle = Breite / 2 - LogoGroesse / 2
                     Else
-                        XStelle = Breite - RandRechts - STempW
+                        XStelle = Breite - RandRechts - LogoGroesse
                     End If
 
                     YStelle = RandOben
@@ -1422,17 +1420,17 @@ Public Class frmAdressbuchSerienBrief
                     Try
                         BildObjekt = New Bitmap(FormatVorlagen(formvorlindex).Logo_Pfad)
                         e.Graphics.DrawImage(BildObjekt, XStelle, YStelle, _
-                                      CSng(STempW * 0.95), _
-                                      CSng(STempW * 0.95 * 0.333))
+                                      CSng(LogoGroesse * 0.95), _
+                                      CSng(LogoGroesse * 0.95 * 0.333))
                         BildObjekt.Dispose()
                     Catch EingabeKopieFehler As Exception
                     End Try
                 End If
 
-                ' The body starts below the logo block plus a one-line gap. With STempW = 130 the
+                ' The body starts below the logo block plus a one-line gap. With LogoGroesse = 130 the
                 ' logo is drawn 123.5 wide and about 41.1 high. This space is reserved whenever
                 ' Logo is set, even without a path.
-                TextPosY = TextPosY + STempW * 0.95 * 0.333 + _
+                TextPosY = TextPosY + LogoGroesse * 0.95 * 0.333 + _
                             DruckZeilenAbstand * e.Graphics.MeasureString("X", FontKopfFuss).Height
             End If
 
@@ -1449,7 +1447,7 @@ Public Class frmAdressbuchSerienBrief
                     If FormatVorlagen(formvorlindex).Logo = True Then
                         ' Logo links: Text rechts neben dem Logo
                         If FormatVorlagen(formvorlindex).Logo_Position = "Links" Then
-                            XStelle = RandLinks + STempW
+                            XStelle = RandLinks + LogoGroesse
                             XRechts = Breite - RandRechts
                             YStelle = RandOben
 
@@ -1460,7 +1458,7 @@ Public Class frmAdressbuchSerienBrief
                                                                 UntererRand, _
                                                                 DruckZeilenAbstand_KopfFussZeile, _
                                                                 FontKopfFuss, _
-                                                                First, _
+                                                                Abgeschlossen, _
                                                                 RestText)
 
                                     ' Nächste Zeile beginnt an diesem y-Startpunkt
@@ -1471,44 +1469,44 @@ Public Class frmAdressbuchSerienBrief
                             ' Logo in der Mitte: Zeilen abwechselnd links und rechts vom Logo
                             If FormatVorlagen(formvorlindex).Logo_Position = "Mitte" Then
                                 YStelle = RandOben
-                                LogoPosition = YStelle
+                                Oben_ZweiteSpalte = YStelle
 
                                 If Not IsNothing(DruckTextZeilen) Then
                                     For ind = 0 To UBound(DruckTextZeilen)
                                         ' Even lines go left of the logo and advance YStelle; odd
-                                        ' lines go right and advance LogoPosition. Example: five
+                                        ' lines go right and advance Oben_ZweiteSpalte. Example: five
                                         ' lines give three on the left and two on the right.
                                         If ind Mod 2 = 0 Then
                                             ' für gerade Zeilen (links, da 0 ist gerade)
                                             XStelle = RandLinks
-                                            XRechts = Breite / 2 - STempW / 2
+                                            XRechts = Breite / 2 - LogoGroesse / 2
                                             Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, YStelle, _
                                                                             UntererRand, _
                                                                             DruckZeilenAbstand_KopfFussZeile, _
                                                                             FontKopfFuss, _
-                                                                            First, _
+                                                                            Abgeschlossen, _
                                                                             RestText)
                                             YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
                                         Else
                                             ' für ungerade Zeilen (rechts, da 1 ist ungerade)
-                                            XStelle = Breite / 2 + STempW / 2
+                                            XStelle = Breite / 2 + LogoGroesse / 2
                                             XRechts = Breite - RandRechts
-                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, LogoPosition, _
+                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, Oben_ZweiteSpalte, _
                                                                             UntererRand, _
                                                                             DruckZeilenAbstand_KopfFussZeile, _
                                                                             FontKopfFuss, _
-                                                                            First, _
+                                                                            Abgeschlossen, _
                                                                             RestText)
-                                            LogoPosition = LogoPosition + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
+                                            Oben_ZweiteSpalte = Oben_ZweiteSpalte + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
                                         End If
                                     Next
                                 End If
                                 ' The header ends below whichever of the two columns is longer.
-                                If YStelle < LogoPosition Then YStelle = LogoPosition
+                                If YStelle < Oben_ZweiteSpalte Then YStelle = Oben_ZweiteSpalte
                             Else
                                 ' Logo rechts: Text links neben dem Logo
                                 XStelle = RandLinks
-                                XRechts = Breite - RandRechts - STempW
+                                XRechts = Breite - RandRechts - LogoGroesse
                                 YStelle = RandOben
 
                                 If Not IsNothing(DruckTextZeilen) Then
@@ -1519,9 +1517,9 @@ Public Class frmAdressbuchSerienBrief
                                                                         UntererRand, _
                                                                         DruckZeilenAbstand_KopfFussZeile, _
                                                                         FontKopfFuss, _
-                                                                        First, _
+                                                                        Abgeschlossen, _
                                                                         RestText)
-                                        If First = False Then Exit Sub
+                                        If Abgeschlossen = False Then Exit Sub
                                         YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
                                         If YStelle >= UntererRand Then Exit Sub
                                     Next
@@ -1539,8 +1537,8 @@ Public Class frmAdressbuchSerienBrief
                                                                         UntererRand, _
                                                                         DruckZeilenAbstand_KopfFussZeile, _
                                                                         FontKopfFuss, _
-                                                                        First)
-                                If First = False Then Exit Sub
+                                                                        Abgeschlossen)
+                                If Abgeschlossen = False Then Exit Sub
                                 YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
                                 If YStelle >= UntererRand Then Exit Sub
                             Next
@@ -1566,13 +1564,13 @@ Public Class frmAdressbuchSerienBrief
                     XRechts = Breite - RandRechts
 
                     ' Berechnung der Höhe der Fußzeile
-                    AbsatzRest = 0
+                    FussZeilenHoehe = 0
                     For ind = 0 To UBound(DruckTextZeilen)
-                        AbsatzRest = AbsatzRest + Ermittle_HoeheTextFeld(DruckTextZeilen(ind), e.Graphics, FontKopfFuss, DruckZeilenAbstand_KopfFussZeile, XStelle, XRechts)
+                        FussZeilenHoehe = FussZeilenHoehe + Ermittle_HoeheTextFeld(DruckTextZeilen(ind), e.Graphics, FontKopfFuss, DruckZeilenAbstand_KopfFussZeile, XStelle, XRechts)
                     Next
 
                     ' YStelle wird auf die Position des Trennstriches über der Fußzeile eingestellt
-                    YStelle = Hoehe - RandUnten - AbsatzRest - DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
+                    YStelle = Hoehe - RandUnten - FussZeilenHoehe - DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
 
                     ' !! Dies muss eingestellt werden, damit die Schreibfunktion weiß wann aufzuhören ist
                     ' (kein Text unter dem Trennstrich ausgeben)
@@ -1593,7 +1591,7 @@ Public Class frmAdressbuchSerienBrief
                                                                     Hoehe - RandUnten, _
                                                                     DruckZeilenAbstand_KopfFussZeile, _
                                                                     FontKopfFuss, _
-                                                                    First)
+                                                                    Abgeschlossen)
 
                             YStelle = YStelle + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", FontKopfFuss).Height
                         Next
@@ -1652,10 +1650,10 @@ Public Class frmAdressbuchSerienBrief
                                 Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, _
                                                                 YStelle, UntererRand, _
                                                                 DruckZeilenAbstand, _
-                                                                FontText, First, RestText)
+                                                                FontText, Abgeschlossen, RestText)
 
                                 ' Falls keine weitere Zeile mehr auf die Seite passt, wird der Druck unterbrochen
-                                If First = False Then
+                                If Abgeschlossen = False Then
                                     ' Rest-Zeilen als Vorgabe für die nächste Seite speichern
                                     DruckZeilenRest = RestText
                                     ' Index speichern
@@ -1764,25 +1762,25 @@ Public Class frmAdressbuchSerienBrief
                     ' when 3 is empty), then column 5 of the row. Each part is followed by Lf and
                     ' Cr before the text is split into lines. An empty column 4 is left out;
                     ' column 5 is always appended.
-                    strName = TabelleAdressbuch.Rows(ak).Item(4) & _
+                    Anschrift = TabelleAdressbuch.Rows(ak).Item(4) & _
                                     ControlChars.Lf & _
                                     ControlChars.Cr
                 End If
                 If TabelleAdressbuch.Rows(ak).Item(2) <> "" Or TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
                     If TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                        strName = strName & TabelleAdressbuch.Rows(ak).Item(3) & _
+                        Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(3) & _
                                             " " & TabelleAdressbuch.Rows(ak).Item(2) & _
                                             ControlChars.Lf & _
                                             ControlChars.Cr
                     Else
-                        strName = strName & TabelleAdressbuch.Rows(ak).Item(2) & _
+                        Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(2) & _
                                             ControlChars.Lf & _
                                             ControlChars.Cr
                     End If
                 End If
-                strName = strName & TabelleAdressbuch.Rows(ak).Item(5)
+                Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(5)
 
-                Call Entferne_ZeilenUmbruch_Matrix(strName, DruckTextZeilen)
+                Call Entferne_ZeilenUmbruch_Matrix(Anschrift, DruckTextZeilen)
 
                 XStelle = RandLinks
 
@@ -1808,10 +1806,10 @@ Public Class frmAdressbuchSerienBrief
                     End If
 
                     For ind = DruckZeilenIndex To UBound(DruckTextZeilen)
-                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, YStelle, UntererRand, DruckZeilenAbstand, FontText, First, RestText)
+                        Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, YStelle, UntererRand, DruckZeilenAbstand, FontText, Abgeschlossen, RestText)
 
                         ' Falls keine weitere Zeile mehr auf die Seite passt, wird der Druck unterbrochen
-                        If First = False Then
+                        If Abgeschlossen = False Then
                             ' Rest-Zeilen als Vorgabe für die nächste Seite speichern
                             DruckZeilenRest = RestText
                             ' Index speichern
@@ -1873,9 +1871,9 @@ Public Class frmAdressbuchSerienBrief
                 ' Der Betreff wird gedruckt
                 Call Schreibe_TextMitUmbruch(DruckTextZeilen(0), e.Graphics, XStelle, XRechts, YStelle, _
                                                 UntererRand, DruckZeilenAbstand, FontBetreff, _
-                                                First, RestText)
+                                                Abgeschlossen, RestText)
 
-                If First = False Then
+                If Abgeschlossen = False Then
                     ' Rest-Zeilen als Vorgabe für die nächste Seite speichern
                     DruckZeilenRest = RestText
 
@@ -1998,10 +1996,10 @@ Public Class frmAdressbuchSerienBrief
                 ' Die Anrede wird gedruckt
                 Call Schreibe_TextMitUmbruch(DruckTextZeilen(0), e.Graphics, XStelle, XRechts, _
                                                 YStelle, UntererRand, _
-                                                DruckZeilenAbstand, FontText, First, _
+                                                DruckZeilenAbstand, FontText, Abgeschlossen, _
                                                 RestText)
 
-                If First = False Then
+                If Abgeschlossen = False Then
                     ' Rest-Zeilen als Vorgabe für die nächste Seite speichern
                     DruckZeilenRest = RestText
                     Seite = Seite + 1
@@ -2050,10 +2048,10 @@ Public Class frmAdressbuchSerienBrief
                         Call Schreibe_TextMitUmbruch(DruckTextZeilen(ind), e.Graphics, XStelle, XRechts, _
                                                         YStelle, UntererRand, _
                                                         DruckZeilenAbstand, _
-                                                        FontText, First, RestText)
+                                                        FontText, Abgeschlossen, RestText)
 
                         ' Falls keine weitere Zeile mehr auf die Seite passt, wird der Druck unterbrochen
-                        If First = False Then
+                        If Abgeschlossen = False Then
                             ' Rest-Zeilen als Vorgabe für die nächste Seite speichern
                             DruckZeilenRest = RestText
                             ' Index speichern

@@ -55,7 +55,7 @@ Public Class frmAdressbuchSerienEMail
     Private Sub cmdSerienEMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSerienEMail.Click
         'Run Serien E-Mail
         Dim TheBCC(0) As String
-        Dim TheMailLenght As Integer = 0
+        Dim MailIndex As Integer = 0
         Dim FoundNoMail As Boolean = False
         ' This is the maximum length of one mailto string. The empty prefix "mailto:?bcc=" already
         ' uses 12 of these characters.
@@ -69,15 +69,15 @@ Public Class frmAdressbuchSerienEMail
                 While True
                     ' The first pass of the outer loop creates element 0. Each later pass adds one
                     ' element with ReDim Preserve, so the e-mails already built are kept.
-                    If TheMailLenght = 0 Then
+                    If MailIndex = 0 Then
                         ReDim TheBCC(0)
                     Else
-                        ReDim Preserve TheBCC(TheMailLenght)
+                        ReDim Preserve TheBCC(MailIndex)
                     End If
                     If PersoenlicheDaten.EMail <> "" Then
-                        TheBCC(TheMailLenght) = "mailto:" & PersoenlicheDaten.EMail & "?bcc="
+                        TheBCC(MailIndex) = "mailto:" & PersoenlicheDaten.EMail & "?bcc="
                     Else
-                        TheBCC(TheMailLenght) = "mailto:" & "?bcc="
+                        TheBCC(MailIndex) = "mailto:" & "?bcc="
                     End If
                     While c <= UBound(Verteiler(SelVerteiler).IDNummern)
                         'finde Namen in Adressbuch
@@ -91,7 +91,7 @@ Public Class frmAdressbuchSerienEMail
                                     ' and counts a ";" even where none is added. When it would be
                                     ' exceeded, c is not advanced, so the same contact starts the
                                     ' next e-mail.
-                                    If Len(TheBCC(TheMailLenght) & ";" & TabelleAdressbuch.Rows(vID).Item(9)) > MaxMailLenght Then
+                                    If Len(TheBCC(MailIndex) & ";" & TabelleAdressbuch.Rows(vID).Item(9)) > MaxMailLenght Then
                                         Exit While
                                     End If
                                     If TabelleAdressbuch.Rows(vID).Item(9) <> "" Then
@@ -99,9 +99,9 @@ Public Class frmAdressbuchSerienEMail
                                         ' a separator. Every address after it, including the first
                                         ' one of a later e-mail, gets a leading ";".
                                         If c = 0 Then
-                                            TheBCC(TheMailLenght) = TheBCC(TheMailLenght) & TabelleAdressbuch.Rows(vID).Item(9)
+                                            TheBCC(MailIndex) = TheBCC(MailIndex) & TabelleAdressbuch.Rows(vID).Item(9)
                                         Else
-                                            TheBCC(TheMailLenght) = TheBCC(TheMailLenght) & ";" & TabelleAdressbuch.Rows(vID).Item(9)
+                                            TheBCC(MailIndex) = TheBCC(MailIndex) & ";" & TabelleAdressbuch.Rows(vID).Item(9)
                                         End If
                                     Else
                                         FoundNoMail = True
@@ -117,7 +117,7 @@ Public Class frmAdressbuchSerienEMail
                     If c > UBound(Verteiler(SelVerteiler).IDNummern) Then
                         Exit While
                     End If
-                    TheMailLenght = TheMailLenght + 1
+                    MailIndex = MailIndex + 1
                 End While
                 If FoundNoMail = True Then
                     Select Case StandardEinstellungen.Sprache
@@ -129,21 +129,21 @@ Public Class frmAdressbuchSerienEMail
                             MsgBox("Nicht bei allen Mitgliedern des Verteilers ist eine E-Mail Adresse hinterlegt. Die Kontakte ohne E-Mail Adresse werden bei der Serien E-mail ignoriert.", MsgBoxStyle.OkOnly, MsgTitle)
                     End Select
                 End If
-                ' TheMailLenght is the index of the last e-mail, so the count is one more. For
-                ' example, three e-mails leave TheMailLenght at 2.
-                If TheMailLenght > 0 Then
-                    Dim Copy2Clipboard As Microsoft.VisualBasic.MsgBoxResult
+                ' MailIndex is the index of the last e-mail, so the count is one more. For
+                ' example, three e-mails leave MailIndex at 2.
+                If MailIndex > 0 Then
+                    Dim Antwort As MsgBoxResult
                     Select Case StandardEinstellungen.Sprache
                         Case "Deutsch"
-                            Copy2Clipboard = MsgBox("Um den E-Mail Client nicht zu überlasten, wurden die Adressen automatisch auf insgesamt " & TheMailLenght + 1 & " E-Mails aufgeteilt. Bitte kopieren Sie Ihren Text eigenständig in alle diese E-Mails vor dem Versenden.", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Um den E-Mail Client nicht zu überlasten, wurden die Adressen automatisch auf insgesamt " & MailIndex + 1 & " E-Mails aufgeteilt. Bitte kopieren Sie Ihren Text eigenständig in alle diese E-Mails vor dem Versenden.", MsgBoxStyle.OkCancel, MsgTitle)
                         Case "English"
-                            Copy2Clipboard = MsgBox("In order to not overload the e-mail client, the addresses have been distributed over " & TheMailLenght + 1 & " e-mails. Please copy your text in all of those e-mails prior to sending.", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("In order to not overload the e-mail client, the addresses have been distributed over " & MailIndex + 1 & " e-mails. Please copy your text in all of those e-mails prior to sending.", MsgBoxStyle.OkCancel, MsgTitle)
                         Case Else
-                            Copy2Clipboard = MsgBox("Um den E-Mail Client nicht zu überlasten, wurden die Adressen automatisch auf insgesamt " & TheMailLenght + 1 & " E-Mails aufgeteilt. Bitte kopieren Sie Ihren Text eigenständig in alle diese E-Mails vor dem Versenden.", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Um den E-Mail Client nicht zu überlasten, wurden die Adressen automatisch auf insgesamt " & MailIndex + 1 & " E-Mails aufgeteilt. Bitte kopieren Sie Ihren Text eigenständig in alle diese E-Mails vor dem Versenden.", MsgBoxStyle.OkCancel, MsgTitle)
                     End Select
                     ' Cancel opens none of the e-mails.
-                    If Copy2Clipboard = MsgBoxResult.Cancel Then Exit Sub
-                    For Send2Mail = 0 To TheMailLenght
+                    If Antwort = MsgBoxResult.Cancel Then Exit Sub
+                    For Send2Mail = 0 To MailIndex
                         ' Each mailto string is started through the shell, which opens it in the
                         ' default mail client.
                         Process.Start(TheBCC(Send2Mail))

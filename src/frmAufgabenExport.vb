@@ -21,9 +21,9 @@ Public Class frmAufgabenExport
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         Dim i As Integer
         Dim FileStr As String           'speichert den Dateinamen
-        Dim DateiLoeschung As String
+        Dim BeschreibungCSV As String
 
-        DateiLoeschung = ""
+        BeschreibungCSV = ""
 
         'Verzeichnis festlegen in dem die Datei geladen werden kann
         savAufgaben.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
@@ -73,16 +73,16 @@ Public Class frmAufgabenExport
                             ' Only the description column goes through Entferne_ZeilenUmbruch. An
                             ' empty description skips the call and is written as an empty field.
                             If TempTabelleAufgabenAktiv.Rows(i)(3) <> "" Then
-                                DateiLoeschung = Entferne_ZeilenUmbruch(TempTabelleAufgabenAktiv.Rows(i)(3))
+                                BeschreibungCSV = Entferne_ZeilenUmbruch(TempTabelleAufgabenAktiv.Rows(i)(3))
                             Else
-                                DateiLoeschung = ""
+                                BeschreibungCSV = ""
                             End If
 
                             ' Column 4 is not exported. The fields are columns 0, 1, 2, 3 and 5,
                             ' e.g. "ID;Datum;Thema;Beschreibung;Termin". Subject and description
                             ' are free text and go through CSV_Feld.
                             newWriter.WriteLine(TempTabelleAufgabenAktiv.Rows(i)(0) & ";" & TempTabelleAufgabenAktiv.Rows(i)(1) & _
-                                                ";" & CSV_Feld(Entferne_ZeilenUmbruch(TempTabelleAufgabenAktiv.Rows(i)(2))) & ";" & CSV_Feld(DateiLoeschung) & ";" & _
+                                                ";" & CSV_Feld(Entferne_ZeilenUmbruch(TempTabelleAufgabenAktiv.Rows(i)(2))) & ";" & CSV_Feld(BeschreibungCSV) & ";" & _
                                                 TempTabelleAufgabenAktiv.Rows(i)(5))
                         Next
 
@@ -123,14 +123,14 @@ Public Class frmAufgabenExport
 
                         For i = 0 To TempTabelleAufgabenArchiv.Rows.Count - 1
                             If TempTabelleAufgabenArchiv.Rows(i)(3) <> "" Then
-                                DateiLoeschung = Entferne_ZeilenUmbruch(TempTabelleAufgabenArchiv.Rows(i)(3))
+                                BeschreibungCSV = Entferne_ZeilenUmbruch(TempTabelleAufgabenArchiv.Rows(i)(3))
                             Else
-                                DateiLoeschung = ""
+                                BeschreibungCSV = ""
                             End If
                             ' Archive rows add column 6 as a sixth field, matching the six-name
                             ' header.
                             newWriter.WriteLine(TempTabelleAufgabenArchiv.Rows(i)(0) & ";" & TempTabelleAufgabenArchiv.Rows(i)(1) & _
-                                                ";" & CSV_Feld(Entferne_ZeilenUmbruch(TempTabelleAufgabenArchiv.Rows(i)(2))) & ";" & CSV_Feld(DateiLoeschung) & ";" & _
+                                                ";" & CSV_Feld(Entferne_ZeilenUmbruch(TempTabelleAufgabenArchiv.Rows(i)(2))) & ";" & CSV_Feld(BeschreibungCSV) & ";" & _
                                                 TempTabelleAufgabenArchiv.Rows(i)(5) & ";" & TempTabelleAufgabenArchiv.Rows(i)(6))
                         Next
 

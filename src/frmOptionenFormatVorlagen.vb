@@ -1461,9 +1461,9 @@ Public Class frmOptionenFormatVorlagen
     Public Sub Zeichne_Vorschau()
 
         'Variablen deklarieren
-        Dim reVerstecken As Boolean
+        Dim Abgeschlossen As Boolean
         Dim Oben_LogoKopfSchreibt As Single
-        Dim Bemerkung As String
+        Dim ZeilenRest As String
 
         'Brushes.Wählen!!
         Dim WhiteBrush As New SolidBrush(Color.White)
@@ -1668,7 +1668,7 @@ Public Class frmOptionenFormatVorlagen
 
                             For LoopVariable = 0 To UBound(ZeilenArray)
 
-                                Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, reVerstecken, Bemerkung)
+                                Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, ZeilenRest)
 
                                 Oben_LogoKopfSchreibt = Oben_LogoKopfSchreibt + DruckZeilenAbstand_KopfFussZeile * Grafik.MeasureString("X", FontKopfFuss).Height
 
@@ -1689,7 +1689,7 @@ Public Class frmOptionenFormatVorlagen
 
                                     X_Links = 10 + RandLinksVorschau
                                     X_Rechts = 50 - LogoBreite / 2
-                                    Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, reVerstecken, Bemerkung)
+                                    Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, ZeilenRest)
 
                                     Oben_LogoKopfSchreibt = Oben_LogoKopfSchreibt + DruckZeilenAbstand_KopfFussZeile * Grafik.MeasureString("X", FontKopfFuss).Height
 
@@ -1697,7 +1697,7 @@ Public Class frmOptionenFormatVorlagen
 
                                     X_Links = 50 + LogoBreite / 2
                                     X_Rechts = 90 - RandRechtsVorschau
-                                    Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_ZweiteSpalte, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, reVerstecken, Bemerkung)
+                                    Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_ZweiteSpalte, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, ZeilenRest)
 
                                     Oben_ZweiteSpalte = Oben_ZweiteSpalte + DruckZeilenAbstand_KopfFussZeile * Grafik.MeasureString("X", FontKopfFuss).Height
 
@@ -1720,7 +1720,7 @@ Public Class frmOptionenFormatVorlagen
 
                             For LoopVariable = 0 To UBound(ZeilenArray)
 
-                                Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, reVerstecken, Bemerkung)
+                                Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, ZeilenRest)
 
                                 Oben_LogoKopfSchreibt = Oben_LogoKopfSchreibt + DruckZeilenAbstand_KopfFussZeile * Grafik.MeasureString("X", FontKopfFuss).Height
 
@@ -1738,7 +1738,7 @@ Public Class frmOptionenFormatVorlagen
 
                         For LoopVariable = 0 To UBound(ZeilenArray)
 
-                            Schreibe_TextMitUmbruch_Zentriert(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, reVerstecken)
+                            Schreibe_TextMitUmbruch_Zentriert(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen)
 
                             Oben_LogoKopfSchreibt = Oben_LogoKopfSchreibt + DruckZeilenAbstand_KopfFussZeile * Grafik.MeasureString("X", FontKopfFuss).Height
 
@@ -1785,7 +1785,7 @@ Public Class frmOptionenFormatVorlagen
                     Oben_LogoKopfSchreibt += DruckZeilenAbstand_KopfFussZeile
 
                     For LoopVariable = 0 To UBound(ZeilenArray)
-                        Schreibe_TextMitUmbruch_Zentriert(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, RandObenVorschau + Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, reVerstecken)
+                        Schreibe_TextMitUmbruch_Zentriert(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, RandObenVorschau + Hoehe_Vorschau_mm, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen)
                         Oben_LogoKopfSchreibt = Oben_LogoKopfSchreibt + DruckZeilenAbstand_KopfFussZeile * Grafik.MeasureString("X", FontKopfFuss).Height
                     Next
 
@@ -1818,7 +1818,7 @@ Public Class frmOptionenFormatVorlagen
                 'Den AbsAdressKopf-Inhalt zeichnen!
 
                 For LoopVariable = 0 To UBound(ZeilenArray)
-                    Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Oben_Blatt + RandObenVorschau + Hoehe_Vorschau_mm, DruckZeilenAbstand, FontText, reVerstecken, Bemerkung)
+                    Schreibe_TextMitUmbruch(ZeilenArray(LoopVariable), Grafik, X_Links, X_Rechts, Oben_LogoKopfSchreibt, Oben_Blatt + RandObenVorschau + Hoehe_Vorschau_mm, DruckZeilenAbstand, FontText, Abgeschlossen, ZeilenRest)
 
                     Oben_LogoKopfSchreibt = Oben_LogoKopfSchreibt + DruckZeilenAbstand * Grafik.MeasureString("X", FontText).Height
                 Next
