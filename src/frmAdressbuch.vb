@@ -1140,12 +1140,12 @@ Public Class frmAdressbuch
         '============================================
         '==== Zerlegt eine gegebene Zeile durch Trennzeichen
         '============================================
-        Dim Text2 As String = ""
+        Dim Feld As String = ""
         Dim Spalte As Integer = 0
 
         If Len(TextZeile) > 0 Then
 
-            Text2 = ""
+            Feld = ""
             Spalte = 0
 
             ' == Auswertung der einzelnen Textteile
@@ -1155,7 +1155,7 @@ Public Class frmAdressbuch
                     ' The last character is handled here because no ";" follows it to close the
                     ' field.
                     If TextZeile.Substring(k, 1) <> ";" Then
-                        Text2 = Text2 & TextZeile.Substring(k, 1)
+                        Feld = Feld & TextZeile.Substring(k, 1)
                     End If
 
                     If Spalte = 0 Then
@@ -1167,13 +1167,13 @@ Public Class frmAdressbuch
                         ' always equals the field count minus one.
                         ReDim Preserve ZerlegteZeile(Spalte)
                     End If
-                    ZerlegteZeile(Spalte) = Text2
+                    ZerlegteZeile(Spalte) = Feld
 
                 Else
 
 
                     If TextZeile.Substring(k, 1) <> ";" Then
-                        Text2 = Text2 & TextZeile.Substring(k, 1)
+                        Feld = Feld & TextZeile.Substring(k, 1)
                     Else
 
                         If Spalte = 0 Then
@@ -1181,9 +1181,9 @@ Public Class frmAdressbuch
                         Else
                             ReDim Preserve ZerlegteZeile(Spalte)
                         End If
-                        ZerlegteZeile(Spalte) = Text2
+                        ZerlegteZeile(Spalte) = Feld
                         Spalte = Spalte + 1
-                        Text2 = ""
+                        Feld = ""
 
                     End If
                 End If

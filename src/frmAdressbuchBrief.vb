@@ -31,7 +31,6 @@ Public Class frmAdressbuchBrief
 
     Private Sub frmAdressbuchBrief_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Adresse As String = ""
-        Dim ex As System.Exception
         Call Sprache_Einst_AdressbuchBrief()
 
         ' Indices 0 to 3 are always present. A template's DatumFormat selects one of them through
@@ -82,7 +81,7 @@ Public Class frmAdressbuchBrief
                 Adresse = Adresse & TabelleAdressbuch.Rows(SelAdresse)(5)
                 ' Setting the text raises TextChanged, which redraws the preview.
                 txtEmpf.Text = Adresse
-            Catch ex
+            Catch ex As Exception
                 txtEmpf.Text = ""
             End Try
         End If
@@ -92,7 +91,6 @@ Public Class frmAdressbuchBrief
     Private Sub mnuOeffnen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOeffnen.Click
         Dim Datei As System.IO.FileStream
         Dim Datei_R As System.IO.StreamReader
-        Dim ex As System.Exception
         opnBrief.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
 
         Select Case StandardEinstellungen.Sprache
@@ -112,7 +110,7 @@ Public Class frmAdressbuchBrief
                 txtInhalt.Text = Datei_R.ReadToEnd()
                 ' Closing the reader also closes the FileStream.
                 Datei_R.Close()
-            Catch ex
+            Catch ex As Exception
                 Select Case StandardEinstellungen.Sprache
                     Case "Deutsch"
                         MsgBox("Datei konnte nicht geöffnet werden!", MsgBoxStyle.OkOnly, MsgTitle)
@@ -129,7 +127,6 @@ Public Class frmAdressbuchBrief
         Dim Datei As System.IO.FileStream
         Dim Datei_W As System.IO.StreamWriter
         Dim sFileName As String
-        Dim ex As System.Exception
         Dim Text(0) As String
         Dim i As Integer
         savBrief.InitialDirectory = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
@@ -157,7 +154,7 @@ Public Class frmAdressbuchBrief
                     Next i
                 End If
                 Datei_W.Close()
-            Catch ex
+            Catch ex As Exception
                 Schliesse_Datei(Datei)
                 Select Case StandardEinstellungen.Sprache
                     Case "Deutsch"

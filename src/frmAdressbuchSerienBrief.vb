@@ -458,7 +458,7 @@ Public Class frmAdressbuchSerienBrief
         Dim MargRechts As Single
         Dim MargUnten As Single
         Dim formvorlindex As Integer                       ' Index der Formatvorlage
-        Dim ak As Integer                                  ' Index der Adresse
+        Dim TabellenIndex As Integer                       ' Index der Adresse
         Dim Anschrift As String
         Dim FussZeilenHoehe As Single                      ' Höhe der Fußzeile
         Dim TextZeilen(0) As String
@@ -560,7 +560,7 @@ Public Class frmAdressbuchSerienBrief
         XRechts = 90 - MargRechts
 
         ' Index der Adresse feststellen (nur bei gewähltem Verteiler)
-        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then TabellenIndex = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
 
         ' Falls ein Design/Format gewählt worden ist
         If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
@@ -833,29 +833,29 @@ Public Class frmAdressbuchSerienBrief
         End If
 
         ' Falls ein Verteiler-Adressat zugewiesen worden ist, der im Adressbuch steht
-        If SelVerteiler > -1 And Not IsNothing(Verteiler) And ak > -1 Then
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) And TabellenIndex > -1 Then
 
             ' Anschrift der Adresse zusammensetzen
-            If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
+            If TabelleAdressbuch.Rows(TabellenIndex).Item(4) <> "" Then
                 ' Same address layout as in the print routine: column 4, columns 3 and 2 (or 2
                 ' alone), then column 5.
-                Anschrift = TabelleAdressbuch.Rows(ak).Item(4) & _
+                Anschrift = TabelleAdressbuch.Rows(TabellenIndex).Item(4) & _
                                 ControlChars.Lf & _
                                 ControlChars.Cr
             End If
-            If TabelleAdressbuch.Rows(ak).Item(2) <> "" Or TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                If TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(3) & _
-                                        " " & TabelleAdressbuch.Rows(ak).Item(2) & _
+            If TabelleAdressbuch.Rows(TabellenIndex).Item(2) <> "" Or TabelleAdressbuch.Rows(TabellenIndex).Item(3) <> "" Then
+                If TabelleAdressbuch.Rows(TabellenIndex).Item(3) <> "" Then
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(3) & _
+                                        " " & TabelleAdressbuch.Rows(TabellenIndex).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 Else
-                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(2) & _
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 End If
             End If
-            Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(5)
+            Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(5)
 
             XStelle = 10 + MargLinks
             ' Anschrift nur bei vorhandener Adresse ausgeben
@@ -966,7 +966,7 @@ Public Class frmAdressbuchSerienBrief
 
         Dim Abgeschlossen As Boolean
         Dim GDI_Temp As Graphics
-        Dim ak As Integer                                   ' Index der Adresse
+        Dim TabellenIndex As Integer                        ' Index der Adresse
         Dim Anschrift As String                             ' Enthält die Anschrift der Adresse
         Dim FussZeilenHoehe As Single = 0                   ' Höhe der Fußzeile
         Dim DruckText(0) As String
@@ -984,7 +984,7 @@ Public Class frmAdressbuchSerienBrief
         XRechts = Breite - RandRechts
 
         ' Index der Adresse feststellen (nur bei gewähltem Verteiler)
-        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) Then TabellenIndex = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(0), TabelleAdressbuch)
 
         ' Verfügbare Höhe einer Seite
         VerfuegbareHoehe = Hoehe - RandOben - RandUnten - GDI_Temp.MeasureString("X", FontText).Height * DruckZeilenAbstand
@@ -1161,26 +1161,26 @@ Public Class frmAdressbuchSerienBrief
         End If
 
         ' Falls ein Verteiler-Adressat zugewiesen worden ist, der im Adressbuch steht
-        If SelVerteiler > -1 And Not IsNothing(Verteiler) And ak > -1 Then
+        If SelVerteiler > -1 And Not IsNothing(Verteiler) And TabellenIndex > -1 Then
             ' Anschrift der Adresse zusammensetzen
-            If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
-                Anschrift = TabelleAdressbuch.Rows(ak).Item(4) & _
+            If TabelleAdressbuch.Rows(TabellenIndex).Item(4) <> "" Then
+                Anschrift = TabelleAdressbuch.Rows(TabellenIndex).Item(4) & _
                                 ControlChars.Lf & _
                                 ControlChars.Cr
             End If
-            If TabelleAdressbuch.Rows(ak).Item(2) <> "" Or TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                If TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(3) & _
-                                        " " & TabelleAdressbuch.Rows(ak).Item(2) & _
+            If TabelleAdressbuch.Rows(TabellenIndex).Item(2) <> "" Or TabelleAdressbuch.Rows(TabellenIndex).Item(3) <> "" Then
+                If TabelleAdressbuch.Rows(TabellenIndex).Item(3) <> "" Then
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(3) & _
+                                        " " & TabelleAdressbuch.Rows(TabellenIndex).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 Else
-                    Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(2) & _
+                    Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(2) & _
                                         ControlChars.Lf & _
                                         ControlChars.Cr
                 End If
             End If
-            Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(5)
+            Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(5)
 
             Call Entferne_ZeilenUmbruch_Matrix(Anschrift, DruckText)
 
@@ -1287,12 +1287,12 @@ Public Class frmAdressbuchSerienBrief
         Dim LogoGroesse As Single = 130 ' Logoöffnungsbreite
         Dim hellerStift As Pen
         Dim Abgeschlossen As Boolean
-        Dim ak As Integer               ' Enthält den Index der Adresse in der Adress-Datenbank
+        Dim TabellenIndex As Integer    ' Enthält den Index der Adresse in der Adress-Datenbank
         Dim Temp As Single
         Dim Anschrift As String
         Dim FussZeilenHoehe As Single = 0
 
-        ak = -1
+        TabellenIndex = -1
         Anschrift = ""
         Abgeschlossen = True
         hellerStift = New Pen(Color.Black)
@@ -1375,10 +1375,10 @@ Public Class frmAdressbuchSerienBrief
             For ind = AdressIndex To UBound(Verteiler(SelVerteiler).IDNummern)
 
                 ' Index der Adresse feststellen
-                ak = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(AdressIndex), TabelleAdressbuch)
+                TabellenIndex = TabellenIndexVonID(Verteiler(SelVerteiler).IDNummern(AdressIndex), TabelleAdressbuch)
 
                 ' Index gefunden? Falls ja, wird die Suche beendet
-                If ak > -1 Then Exit For
+                If TabellenIndex > -1 Then Exit For
                 ' Reached only when the lookup returned -1. The next pass then looks up the
                 ' following ID in the list.
                 AdressIndex = AdressIndex + 1
@@ -1386,7 +1386,7 @@ Public Class frmAdressbuchSerienBrief
         End If
 
         ' No ID of the list has a row in the address book, so the job ends without a letter.
-        If ak = -1 Then
+        If TabellenIndex = -1 Then
             e.HasMorePages = False
             AdressIndex = 0
             Seite = 0
@@ -1757,28 +1757,28 @@ Public Class frmAdressbuchSerienBrief
         If AdressverteilerGedruckt = False Then
             If SelVerteiler > -1 And Not IsNothing(Verteiler) Then
                 ' Anschrift der Adresse zusammensetzen
-                If TabelleAdressbuch.Rows(ak).Item(4) <> "" Then
+                If TabelleAdressbuch.Rows(TabellenIndex).Item(4) <> "" Then
                     ' The recipient block is built from column 4, then columns 3 and 2 (or 2 alone
                     ' when 3 is empty), then column 5 of the row. Each part is followed by Lf and
                     ' Cr before the text is split into lines. An empty column 4 is left out;
                     ' column 5 is always appended.
-                    Anschrift = TabelleAdressbuch.Rows(ak).Item(4) & _
+                    Anschrift = TabelleAdressbuch.Rows(TabellenIndex).Item(4) & _
                                     ControlChars.Lf & _
                                     ControlChars.Cr
                 End If
-                If TabelleAdressbuch.Rows(ak).Item(2) <> "" Or TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                    If TabelleAdressbuch.Rows(ak).Item(3) <> "" Then
-                        Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(3) & _
-                                            " " & TabelleAdressbuch.Rows(ak).Item(2) & _
+                If TabelleAdressbuch.Rows(TabellenIndex).Item(2) <> "" Or TabelleAdressbuch.Rows(TabellenIndex).Item(3) <> "" Then
+                    If TabelleAdressbuch.Rows(TabellenIndex).Item(3) <> "" Then
+                        Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(3) & _
+                                            " " & TabelleAdressbuch.Rows(TabellenIndex).Item(2) & _
                                             ControlChars.Lf & _
                                             ControlChars.Cr
                     Else
-                        Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(2) & _
+                        Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(2) & _
                                             ControlChars.Lf & _
                                             ControlChars.Cr
                     End If
                 End If
-                Anschrift = Anschrift & TabelleAdressbuch.Rows(ak).Item(5)
+                Anschrift = Anschrift & TabelleAdressbuch.Rows(TabellenIndex).Item(5)
 
                 Call Entferne_ZeilenUmbruch_Matrix(Anschrift, DruckTextZeilen)
 
@@ -1916,66 +1916,66 @@ Public Class frmAdressbuchSerienBrief
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Sehr geehrte(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Dear Mr./Mrs. " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Sehr geehrte(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                         End Select
                     Case 2
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Liebe(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Hello Mr./Mrs. " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Liebe(r) Herr/Frau " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                         End Select
                     Case 3
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Hallo Herr/Frau " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Hello " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Hallo Herr/Frau " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                         End Select
                     Case 4
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Hallo " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = "Dear " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case Else
                                 DruckTextZeilen(0) = "Hallo " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                         End Select
                     Case 5
                         Select Case StandardEinstellungen.Sprache
                             Case "Deutsch"
                                 DruckTextZeilen(0) = "Liebe(r) " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                             Case "English"
                                 DruckTextZeilen(0) = cmbAnrede.Text
                             Case Else
                                 DruckTextZeilen(0) = "Liebe(r) " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(3) & " " & _
-                                                     TabelleAdressbuch.Rows(ak).Item(2) & ","
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(3) & " " & _
+                                                     TabelleAdressbuch.Rows(TabellenIndex).Item(2) & ","
                         End Select
                     ' Any SelectedIndex outside 0 to 5, such as -1 when no item is selected,
                     ' prints the combo box text unchanged.

@@ -427,7 +427,7 @@ Public Class frmAdressbuchVerteiler
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         'Wenn bestehender Verteiler
         If rdbBestVert.Checked = True Then
-            Dim n As MsgBoxResult
+            Dim Antwort As MsgBoxResult
             Dim AktVert As Integer
             AktVert = cmbBestVert.SelectedIndex
 
@@ -440,14 +440,14 @@ Public Class frmAdressbuchVerteiler
                 If Not cmbBestVert.Text = "" Then
                     Select Case StandardEinstellungen.Sprache
                         Case "Deutsch"
-                            n = MsgBox("Der aktuelle Verteiler enthält keine Mitglieder und wird deshalb automatisch gelöscht!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Der aktuelle Verteiler enthält keine Mitglieder und wird deshalb automatisch gelöscht!", MsgBoxStyle.OkCancel, MsgTitle)
                         Case "English"
-                            n = MsgBox("The current group does not contain any members and will therefore be removed!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("The current group does not contain any members and will therefore be removed!", MsgBoxStyle.OkCancel, MsgTitle)
                         Case Else
-                            n = MsgBox("Der aktuelle Verteiler enthält keine Mitglieder und wird deshalb automatisch gelöscht!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Der aktuelle Verteiler enthält keine Mitglieder und wird deshalb automatisch gelöscht!", MsgBoxStyle.OkCancel, MsgTitle)
                     End Select
                     ' Cancel keeps the dialog open with the working copy unchanged.
-                    If n = MsgBoxResult.Cancel Then Exit Sub
+                    If Antwort = MsgBoxResult.Cancel Then Exit Sub
                     ' AktVert was read before the message box, so it still points at the group
                     ' that was on screen.
                     Call Entferne_Verteiler(AktVert, TempVerteiler)
@@ -465,32 +465,32 @@ Public Class frmAdressbuchVerteiler
             'Wenn kein neuer Name vorhanden oder keine Mitglieder im Verteiler, gebe Meldung
             If TabelleRechts.Rows.Count = 0 Or txtNeuerVert.Text = "" Then
                 If TabelleRechts.Rows.Count = 0 Then
-                    Dim n As MsgBoxResult
+                    Dim Antwort As MsgBoxResult
                     Select Case StandardEinstellungen.Sprache
                         Case "Deutsch"
-                            n = MsgBox("Der neue Verteiler hat noch keine Mitglieder und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Der neue Verteiler hat noch keine Mitglieder und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
                         Case "English"
-                            n = MsgBox("The new group does not have any menbers and will therefore not be saved!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("The new group does not have any menbers and will therefore not be saved!", MsgBoxStyle.OkCancel, MsgTitle)
                         Case Else
-                            n = MsgBox("Der neue Verteiler hat noch keine Mitglieder und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Der neue Verteiler hat noch keine Mitglieder und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
                     End Select
-                    If n = MsgBoxResult.Cancel Then Exit Sub
+                    If Antwort = MsgBoxResult.Cancel Then Exit Sub
                     ' The unfinished new group is dropped. Groups already added with
                     ' cmdHinzufuegen are part of TempVerteiler and are kept.
                     Call Swap_Verteiler(Verteiler, TempVerteiler)
                     Me.Close()
                     Exit Sub
                 ElseIf txtNeuerVert.Text = "" Then
-                    Dim n As MsgBoxResult
+                    Dim Antwort As MsgBoxResult
                     Select Case StandardEinstellungen.Sprache
                         Case "Deutsch"
-                            n = MsgBox("Der neue Verteiler hat noch keinen Namen und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Der neue Verteiler hat noch keinen Namen und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
                         Case "English"
-                            n = MsgBox("The new group does not have a name and will therefore not be saved!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("The new group does not have a name and will therefore not be saved!", MsgBoxStyle.OkCancel, MsgTitle)
                         Case Else
-                            n = MsgBox("Der neue Verteiler hat noch keinen Namen und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
+                            Antwort = MsgBox("Der neue Verteiler hat noch keinen Namen und wird deshalb nicht gespeichert!", MsgBoxStyle.OkCancel, MsgTitle)
                     End Select
-                    If n = MsgBoxResult.Cancel Then
+                    If Antwort = MsgBoxResult.Cancel Then
                         txtNeuerVert.Focus()
                         Exit Sub
                     Else

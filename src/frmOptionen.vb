@@ -25,8 +25,8 @@ Public Class frmOptionen
     End Sub
 
     Private Sub cmdAllgFormatVerw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAllgFormatVerw.Click
-        Dim FOVV As New frmOptionenFormatVorlagen
-        FOVV.ShowDialog()
+        Dim frmFormatVorl As New frmOptionenFormatVorlagen
+        frmFormatVorl.ShowDialog()
         ' Rebuilds the tab from the globals so that whatever the sub-dialog stored there is shown.
         Einstellen_Fenster_Optionen()
     End Sub
@@ -61,8 +61,8 @@ Public Class frmOptionen
     End Sub
 
     Private Sub cmdAdrVerteiler_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdrVerteiler.Click
-        Dim FAV As New frmAdressbuchVerteiler
-        FAV.ShowDialog()
+        Dim frmVerteiler As New frmAdressbuchVerteiler
+        frmVerteiler.ShowDialog()
         ' Rebuilds the group list from Verteiler after the sub-dialog closes.
         Einstellen_Fenster_Optionen()
     End Sub
@@ -88,8 +88,8 @@ Public Class frmOptionen
     End Sub
 
     Private Sub cmdPersAendern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPersAendern.Click
-        Dim FPDA As New frmOptionenPersDatenAendern
-        FPDA.ShowDialog()
+        Dim frmPersDaten As New frmOptionenPersDatenAendern
+        frmPersDaten.ShowDialog()
         ' Refreshes the personal data shown from TempPersoenlicheDaten after the sub-dialog
         ' closes.
         Einstellen_Fenster_Optionen()
