@@ -65,7 +65,7 @@ Public Class frmAdressbuchSerienBrief
 
     End Sub
 
-    Private Sub mnuÖffnen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOeffnen.Click
+    Private Sub mnuOeffnen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOeffnen.Click
         Dim Datei As FileStream
         Dim DateiLeser As StreamReader
 
