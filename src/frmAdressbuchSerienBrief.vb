@@ -1000,9 +1000,8 @@ Public Class frmAdressbuchSerienBrief
             ' Falls Logobild eingefügt werden soll (und ein Pfad angegeben wurde)
             If FormatVorlagen(formvorlindex).Logo = True Then
                 If FormatVorlagen(formvorlindex).Logo_Pfad <> "" Then
-                    ' From here on VerfuegbareHoehe is a height, not a position. Each block that appears on
-                    ' every page is subtracted from it; here that is the logo block plus one text
-                    ' line.
+                    ' Each block that appears on every page is subtracted from VerfuegbareHoehe; here
+                    ' that is the logo block plus one text line.
                     VerfuegbareHoehe = VerfuegbareHoehe - LogoGroesse * 0.95 * 0.333 - _
                               DruckZeilenAbstand * GDI_Temp.MeasureString("X", FontText).Height
                 End If
