@@ -752,7 +752,6 @@ Public Class frmAdressbuchBrief
         Dim TextPosition_Oben As Single
         Dim TextPosition_Unten As Single
         Dim temp As Single
-        Dim Tausch As Single
         Dim i As Integer
         Dim StdFormVorlIndex As Integer
         ' In printer units the logo is 130 * 0.95 = 123.5 wide and about 41.1 high.
@@ -771,11 +770,7 @@ Public Class frmAdressbuchBrief
         If SeitenNr = 0 Then       'Wenn die Seite eins ist, dann wird das Formular zurückgesetzt
             ' PaperSize does not follow the orientation, so width and height are swapped for
             ' landscape.
-            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
-                Tausch = Breite
-                Breite = Hoehe
-                Hoehe = Tausch
-            End If
+            Call Querformat_Tauschen(prtDocVorschau.DefaultPageSettings, Breite, Hoehe)
             AbsAdressKopfGedruckt = False
             DatumGedruckt = False
             EmpfaengerGedruckt = False
@@ -1279,11 +1274,7 @@ Public Class frmAdressbuchBrief
             SeitenNr = 0
             ' Width and height are swapped back, so the preview and the next job start from the
             ' paper size again.
-            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
-                Tausch = Breite
-                Breite = Hoehe
-                Hoehe = Tausch
-            End If
+            Call Querformat_Tauschen(prtDocVorschau.DefaultPageSettings, Breite, Hoehe)
         End If
     End Sub
 

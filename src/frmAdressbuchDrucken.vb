@@ -152,7 +152,7 @@ Public Class frmAdressbuchDrucken
         Dim sngBreitePapier, sngHoehePapier, sngABRand, sngOBRand As Single
         Dim sngUBRand, sngRBRand, sngDefinierterY, sngDefinierterY2 As Single
         Dim sngSpalte1Beginn, sngSpalte1Ende, sngSpalte2Beginn, sngSpalte2Ende As Single
-        Dim sngLen, sngUntererRand As Single
+        Dim sngUntererRand As Single
         Dim strAufgeteilt() As String
         Dim strAufgeteiltText() As String
         Dim strAufgeteiltZahlen() As String
@@ -186,12 +186,8 @@ Public Class frmAdressbuchDrucken
         sngDefinierterY = sngOBRand
 
         'turning printer
-        If prtDocDruckenAdrBuch.DefaultPageSettings.Landscape = True Then
-            ' In landscape, width and height are swapped for the column layout and the bottom.
-            sngLen = sngBreitePapier
-            sngBreitePapier = sngHoehePapier
-            sngHoehePapier = sngLen
-        End If
+        ' In landscape, width and height are swapped for the column layout and the bottom.
+        Call Querformat_Tauschen(prtDocDruckenAdrBuch.DefaultPageSettings, sngBreitePapier, sngHoehePapier)
 
         'Unterer Rand
         sngUntererRand = sngHoehePapier - sngUBRand - DruckZeilenAbstand * e.Graphics.MeasureString("X", fntDruckText).Height

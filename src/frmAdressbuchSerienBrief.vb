@@ -1287,7 +1287,6 @@ Public Class frmAdressbuchSerienBrief
         Dim hellerStift As Pen
         Dim Abgeschlossen As Boolean
         Dim TabellenIndex As Integer    ' Enthält den Index der Adresse in der Adress-Datenbank
-        Dim Temp As Single
         Dim Anschrift As String
         Dim FussZeilenHoehe As Single = 0
 
@@ -1310,12 +1309,7 @@ Public Class frmAdressbuchSerienBrief
             ' Breite and Hoehe are form fields, so the exchanged values stay in place for the pages
             ' of this job. The last page swaps them back for the preview, AnzSeiten and the next
             ' job.
-            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
-                ' Seite so ausrichten, wie sie gedruckt wird
-                Temp = Breite
-                Breite = Hoehe
-                Hoehe = Temp
-            End If
+            Call Querformat_Tauschen(prtDocVorschau.DefaultPageSettings, Breite, Hoehe)
             ' Anfang des Drucks: noch nichts gedruckt
             AbsAdressGedruckt = False
             DatumGedruckt = False
@@ -1389,11 +1383,7 @@ Public Class frmAdressbuchSerienBrief
             e.HasMorePages = False
             AdressIndex = 0
             Seite = 0
-            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
-                Temp = Breite
-                Breite = Hoehe
-                Hoehe = Temp
-            End If
+            Call Querformat_Tauschen(prtDocVorschau.DefaultPageSettings, Breite, Hoehe)
             Exit Sub
         End If
 
@@ -2105,11 +2095,7 @@ Public Class frmAdressbuchSerienBrief
             AdressIndex = 0
             Seite = 0
             ' Breite und Hoehe wieder wie vor dem Druck
-            If prtDocVorschau.DefaultPageSettings.Landscape = True Then
-                Temp = Breite
-                Breite = Hoehe
-                Hoehe = Temp
-            End If
+            Call Querformat_Tauschen(prtDocVorschau.DefaultPageSettings, Breite, Hoehe)
         Else
             ' Der nächste Brief beginnt auf einer neuen Seite
             AbsAdressGedruckt = False

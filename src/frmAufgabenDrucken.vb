@@ -123,7 +123,6 @@ Public Class frmAufgabenDrucken
         Dim sRandUnten As Single
         Dim sRandLinks As Single
         Dim sRandRechts As Single
-        Dim quer As Single
         Dim sOberePosition As Single
         Dim sUntererPos As Single
         Dim sLinkerRand As Single
@@ -155,11 +154,7 @@ Public Class frmAufgabenDrucken
         sOberePosition = sRandOben
 
         ' prüfen ob quer oder hoch
-        If prtDocDruckenAufgaben.DefaultPageSettings.Landscape Then
-            quer = sPapierbreite
-            sPapierbreite = sPapierhoehe
-            sPapierhoehe = quer
-        End If
+        Call Querformat_Tauschen(prtDocDruckenAufgaben.DefaultPageSettings, sPapierbreite, sPapierhoehe)
         ' The bottom follows the orientation, so it is set after the swap.
         sUntererPos = sPapierhoehe - sRandUnten
 

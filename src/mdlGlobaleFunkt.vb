@@ -1084,6 +1084,20 @@ Module mdlGlobaleFunkt
 
 
     ''' <summary>
+    ''' PaperSize does not follow the orientation, so in landscape the width and height of a page
+    ''' are swapped. The letter windows swap them back on the last page of a job.
+    ''' </summary>
+    Public Sub Querformat_Tauschen(ByVal Seite As Printing.PageSettings, ByRef Breite As Single, ByRef Hoehe As Single)
+        Dim Tausch As Single
+        If Seite.Landscape Then
+            Tausch = Breite
+            Breite = Hoehe
+            Hoehe = Tausch
+        End If
+    End Sub
+
+
+    ''' <summary>
     ''' Lets go of a file after a failed write. Close writes the buffer once more, which can fail
     ''' again; the file is closed either way. A stream that was never opened is Nothing.
     ''' </summary>

@@ -20,6 +20,15 @@ Public Class AufgabenTests
         a.cmdNeu.PerformClick()
     End Sub
 
+    ''' <summary>Two new tasks, the first one done, with the archive tab shown.</summary>
+    Private Sub ErsteVonZweiImArchiv(ByVal a As frmAufgaben, ByVal Erste As String, ByVal Zweite As String)
+        NeueAufgabe(a, Erste, "", Today, 0)
+        NeueAufgabe(a, Zweite, "", Today, 0)
+        a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
+        a.cmdErledigt.PerformClick()
+        a.tabAufgaben.SelectedIndex = 1
+    End Sub
+
     <Fact>
     Public Sub NeueAufgabe_ErscheintInDerListe()
         Dim Liste As List(Of String) = Nothing
@@ -109,11 +118,7 @@ Public Class AufgabenTests
     <Fact>
     Public Sub Loeschen_ImArchiv()
         InAufgaben(Sub(a)
-                       NeueAufgabe(a, "A", "", Today, 0)
-                       NeueAufgabe(a, "B", "", Today, 0)
-                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
-                       a.cmdErledigt.PerformClick()
-                       a.tabAufgaben.SelectedIndex = 1
+                       ErsteVonZweiImArchiv(a, "A", "B")
                        a.grdAufgabenArchiv.Rows(0).Selected = True
                        Beantworte(Knopf(DialogResult.Yes))
                        a.cmdLoeschen.PerformClick()
@@ -258,11 +263,7 @@ Public Class AufgabenTests
     Public Sub AendernUndErledigt_NichtImArchiv()
         Dim Geoeffnet As New List(Of String)
         InAufgaben(Sub(a)
-                       NeueAufgabe(a, "Alt", "", Today, 0)
-                       NeueAufgabe(a, "Beta job", "", Today, 0)
-                       a.grdAufgabenAktiv.CurrentCell = a.grdAufgabenAktiv.Rows(0).Cells(0)
-                       a.cmdErledigt.PerformClick()
-                       a.tabAufgaben.SelectedIndex = 1
+                       ErsteVonZweiImArchiv(a, "Alt", "Beta job")
                        ' The answer goes to the first entry window that opens: Change here, else New below.
                        Beantworte(Fenster(Of frmAufgabenEintrag)(Sub(e)
                                                                      Geoeffnet.Add(e.txtKurzBeschr.Text)

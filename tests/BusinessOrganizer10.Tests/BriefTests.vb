@@ -63,6 +63,17 @@ Public Class BriefTests
                        End Sub)
     End Function
 
+    ''' <summary>Prints a new letter with this body and cancels the window; gives the printed text.</summary>
+    Private Function DruckeBrief(ByVal Inhalt As String) As String
+        Dim Text As String = Nothing
+        InBrief(Sub(b)
+                    b.txtInhalt.Text = Inhalt
+                    Text = Drucke(b)
+                    b.cmdAbbrechen.PerformClick()
+                End Sub)
+        Return Text
+    End Function
+
     ''' <summary>Chooses the recipient with the Addressbook... button, found by its name.</summary>
     Private Shared Sub WaehleEmpfaenger(ByVal b As frmAdressbuchBrief, ByVal Name As String)
         Beantworte(Fenster(Of frmAdressbuchBriefEmpf)(Sub(r)
@@ -129,13 +140,7 @@ Public Class BriefTests
         Dim Serie As New frmAdressbuchSerienEMail
         Serie.Show()
         Serie.Close()
-        Dim Text As String = Nothing
-        InBrief(Sub(b)
-                    b.txtInhalt.Text = "Nach der Serienmail"
-                    Text = Drucke(b)
-                    b.cmdAbbrechen.PerformClick()
-                End Sub)
-        Assert.Contains("Nach der Serienmail", Text)
+        Assert.Contains("Nach der Serienmail", DruckeBrief("Nach der Serienmail"))
     End Sub
 
     <Fact>
@@ -200,12 +205,7 @@ Public Class BriefTests
         FormatVorlagen(0).KopfFussZeile = True
         FormatVorlagen(0).FussZeile = True
         FormatVorlagen(0).KopfFussZeileInhalt = "Kowalski Consulting - Lindenweg 7 - 20095 Hamburg"
-        Dim Text As String = Nothing
-        InBrief(Sub(b)
-                    b.txtInhalt.Text = "Open from 3 - 6 pm. Baden-Baden"
-                    Text = Drucke(b)
-                    b.cmdAbbrechen.PerformClick()
-                End Sub)
+        Dim Text As String = DruckeBrief("Open from 3 - 6 pm. Baden-Baden")
         Assert.Contains("Open from 3 - 6 pm. Baden-Baden", Zeilen(Text))
         Assert.Contains("Kowalski Consulting - Lindenweg 7 - 20095 Hamburg", Zeilen(Text))
     End Sub
