@@ -409,7 +409,7 @@ Public Class frmAdressbuchBrief
         Dim TextPosition_Rechts As Single
         Dim TextPosition_Oben As Single
         Dim TextPosition_Unten As Single
-        Dim temp As Single
+        Dim Oben_ZweiteSpalte As Single
         Dim i As Integer
         Dim StdFormVorlIndex As Integer
         Dim strTempZeile(0) As String
@@ -531,14 +531,14 @@ Public Class frmAdressbuchBrief
                         Else
                             If FormatVorlagen(StdFormVorlIndex).Logo_Position = "Mitte" Then
                                 TextPosition_Oben = Offset_Oben + RandOben_Mm
-                                temp = TextPosition_Oben
+                                Oben_ZweiteSpalte = TextPosition_Oben
                                 If Not IsNothing(strTempZeile) Then
                                     For i = 0 To UBound(strTempZeile)
                                         ' With the logo in the middle, header lines alternate
                                         ' between columns. Even indices go left of the logo and
                                         ' odd ones go right, so five lines give three on the left
-                                        ' and two on the right. temp tracks the y position of the
-                                        ' right column.
+                                        ' and two on the right. Oben_ZweiteSpalte tracks the y
+                                        ' position of the right column.
                                         If i Mod 2 = 0 Then
                                             TextPosition_Links = 10 + RandLinks_Mm
                                             TextPosition_Rechts = 50 - (KopfBreite / 2)
@@ -547,13 +547,13 @@ Public Class frmAdressbuchBrief
                                         Else
                                             TextPosition_Links = 50 + (KopfBreite / 2)
                                             TextPosition_Rechts = 90 - RandRechts_Mm
-                                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, temp, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
-                                            temp = temp + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
+                                            Call Schreibe_TextMitUmbruch(strTempZeile(i), grafVorschau, TextPosition_Links, TextPosition_Rechts, Oben_ZweiteSpalte, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
+                                            Oben_ZweiteSpalte = Oben_ZweiteSpalte + DruckZeilenAbstand_KopfFussZeile * grafVorschau.MeasureString("X", fntKopfFuss).Height
                                         End If
                                     Next
                                 End If
                                 ' The header ends below the longer of the two columns.
-                                If TextPosition_Oben < temp Then TextPosition_Oben = temp
+                                If TextPosition_Oben < Oben_ZweiteSpalte Then TextPosition_Oben = Oben_ZweiteSpalte
                             Else
                                 TextPosition_Links = 10 + RandLinks_Mm
                                 TextPosition_Rechts = 90 - RandRechts_Mm - KopfBreite
@@ -751,7 +751,7 @@ Public Class frmAdressbuchBrief
         Dim TextPosition_Rechts As Single
         Dim TextPosition_Oben As Single
         Dim TextPosition_Unten As Single
-        Dim temp As Single
+        Dim Oben_ZweiteSpalte As Single
         Dim i As Integer
         Dim StdFormVorlIndex As Integer
         ' In printer units the logo is 130 * 0.95 = 123.5 wide and about 41.1 high.
@@ -861,7 +861,7 @@ Public Class frmAdressbuchBrief
                         Else
                             If FormatVorlagen(StdFormVorlIndex).Logo_Position = "Mitte" Then
                                 TextPosition_Oben = RandOben
-                                temp = TextPosition_Oben
+                                Oben_ZweiteSpalte = TextPosition_Oben
                                 If Not IsNothing(DruckTextZeilen) Then
                                     For i = 0 To UBound(DruckTextZeilen)
                                         If i Mod 2 = 0 Then
@@ -872,13 +872,13 @@ Public Class frmAdressbuchBrief
                                         Else
                                             TextPosition_Links = (Breite / 2) + (KopfBreite / 2)
                                             TextPosition_Rechts = Breite - RandRechts
-                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, temp, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
-                                            temp = temp + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
+                                            Call Schreibe_TextMitUmbruch(DruckTextZeilen(i), e.Graphics, TextPosition_Links, TextPosition_Rechts, Oben_ZweiteSpalte, FussZeilen_Position, DruckZeilenAbstand_KopfFussZeile, fntKopfFuss, Abgeschlossen, ZeilenRest)
+                                            Oben_ZweiteSpalte = Oben_ZweiteSpalte + DruckZeilenAbstand_KopfFussZeile * e.Graphics.MeasureString("X", fntKopfFuss).Height
                                         End If
                                     Next
                                 End If
                                 ' The header ends below the longer of the two columns.
-                                If TextPosition_Oben < temp Then TextPosition_Oben = temp
+                                If TextPosition_Oben < Oben_ZweiteSpalte Then TextPosition_Oben = Oben_ZweiteSpalte
                             Else
                                 TextPosition_Links = RandLinks
                                 TextPosition_Rechts = Breite - RandRechts - KopfBreite

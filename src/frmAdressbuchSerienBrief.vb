@@ -428,14 +428,14 @@ Public Class frmAdressbuchSerienBrief
     Private Sub Zeichne_Vorschau_SerienBrief()
         Dim Abgeschlossen As Boolean = True                ' Wird gesetzt, solange der Text noch auf die Seite passt
         Dim RestText As String                             ' Enthält die restlichen auszugebenden Zeichen einer Zeile
-        Dim Breiter As Single                              ' Breite des Bildes in mm
-        Dim WFarbe As New SolidBrush(Color.White)
-        Dim SFarbe As SolidBrush
-        SFarbe = New SolidBrush(Color.Gray)
+        Dim Breite_Vorschau_mm As Single                   ' Breite des Bildes in mm
+        Dim Weiss As New SolidBrush(Color.White)
+        Dim Grau As SolidBrush
+        Grau = New SolidBrush(Color.Gray)
         Dim FontKopfFuss As Font                           ' Speicherorte für die Einstellungen bei Schrift-Modifikationen
         Dim FontBetreff, FontText As Font
         Dim GDI As Graphics
-        Dim Hoeher As Single                               ' Höhe des Bildes in mm
+        Dim Hoehe_Vorschau_mm As Single                    ' Höhe des Bildes in mm
         Dim ind As Integer
         Dim LogoGroesse As Single
         Dim Stift As New Pen(Color.Black)
@@ -486,27 +486,27 @@ Public Class frmAdressbuchSerienBrief
         Stift.Width = 0.1
 
         ' Umrechnen der Breiten- und Hoehenwerte auf die am Bildschirm verfügbaren Werte (in Millimeter)
-        Breiter = 80                        ' mm
+        Breite_Vorschau_mm = 80 ' mm
         ' Keeps the paper's aspect ratio at a width of 80. Example: A4 in hundredths of an inch is
-        ' 827 × 1169, which gives Hoeher ≈ 113.1.
-        Hoeher = Breiter / Breite * Hoehe   ' mm
+        ' 827 × 1169, which gives Hoehe_Vorschau_mm ≈ 113.1.
+        Hoehe_Vorschau_mm = Breite_Vorschau_mm / Breite * Hoehe   ' mm
 
         ' Each margin is scaled by the factor of its side; a margin of 100 on a width of 827
         ' becomes about 9.67.
-        MargLinks = Breiter * RandLinks / Breite  ' mm
-        MargRechts = Breiter * RandRechts / Breite  ' mm
-        MargOben = Hoeher * RandOben / Hoehe   ' mm
-        MargUnten = Hoeher * RandUnten / Hoehe  ' mm
+        MargLinks = Breite_Vorschau_mm * RandLinks / Breite  ' mm
+        MargRechts = Breite_Vorschau_mm * RandRechts / Breite  ' mm
+        MargOben = Hoehe_Vorschau_mm * RandOben / Hoehe   ' mm
+        MargUnten = Hoehe_Vorschau_mm * RandUnten / Hoehe  ' mm
 
         Dim XRechts As Single                              ' Rechte Grenze des Ausdrucks auf dem Bild in mm
         Dim XStelle As Single                              ' Horizontale und vertikale Lage des
         Dim UntererRand As Single                          ' Enthält die Position des unteren Randes
         Dim YStelle As Single                              ' Ausdrucks auf dem Bild in mm
         Dim Oben_ZweiteSpalte As Single
-        ' 63.5 is half of 127, so the sheet is centred vertically; with Hoeher 113.1 its top lies
+        ' 63.5 is half of 127, so the sheet is centred vertically; with Hoehe_Vorschau_mm 113.1 its top lies
         ' at about 6.95. Horizontally the sheet runs from x = 10 to 90, which is why left edges
         ' are 10 + MargLinks and right edges 90 - MargRechts.
-        Dim BlattOben As Single = 63.5 - Hoeher / 2        ' Oberer Rand des Blattes im Bild (senkrecht zentriert)
+        Dim BlattOben As Single = 63.5 - Hoehe_Vorschau_mm / 2        ' Oberer Rand des Blattes im Bild (senkrecht zentriert)
         Dim TextPosY As Single = BlattOben + MargOben
         Dim BildObjekt As Bitmap
 
@@ -543,18 +543,18 @@ Public Class frmAdressbuchSerienBrief
         ' Zeichnen des Bildes
         If Breite > 0 Then
             ' Dunkler Schatten
-            GDI.FillRectangle(SFarbe, 7, BlattOben - 2, Breiter + 1, Hoeher + 1)
+            GDI.FillRectangle(Grau, 7, BlattOben - 2, Breite_Vorschau_mm + 1, Hoehe_Vorschau_mm + 1)
             ' Weißer Hintergrund
-            GDI.FillRectangle(WFarbe, 10, BlattOben, Breiter, Hoeher)
+            GDI.FillRectangle(Weiss, 10, BlattOben, Breite_Vorschau_mm, Hoehe_Vorschau_mm)
             ' Schwarzer Rand
-            GDI.DrawRectangle(Stift, 10, BlattOben, Breiter, Hoeher)
+            GDI.DrawRectangle(Stift, 10, BlattOben, Breite_Vorschau_mm, Hoehe_Vorschau_mm)
         End If
 
         ' --------------------------------------------------------------------------------
         ' Die einzelnen Felder füllen
         ' --------------------------------------------------------------------------------
 
-        UntererRand = BlattOben + Hoeher - MargUnten
+        UntererRand = BlattOben + Hoehe_Vorschau_mm - MargUnten
         YStelle = BlattOben + MargOben
 
         XRechts = 90 - MargRechts
@@ -724,7 +724,7 @@ Public Class frmAdressbuchSerienBrief
                     Next
 
                     ' YStelle wird auf die Position des Trennstriches über der Fußzeile eingestellt
-                    YStelle = BlattOben + Hoeher - MargUnten - FussZeilenHoehe - _
+                    YStelle = BlattOben + Hoehe_Vorschau_mm - MargUnten - FussZeilenHoehe - _
                                 DruckZeilenAbstand_KopfFussZeile * GDI.MeasureString("X", FontKopfFuss).Height
 
                     '!! Dies muss eingestellt werden, damit die Schreibfunktion weiß wann aufzuhören ist
@@ -738,7 +738,7 @@ Public Class frmAdressbuchSerienBrief
                             Call Schreibe_TextMitUmbruch_Zentriert(TextZeilen(ind), GDI, XStelle, _
                                                                     XRechts, _
                                                                     YStelle, _
-                                                                    MargOben + Hoeher, _
+                                                                    MargOben + Hoehe_Vorschau_mm, _
                                                                     DruckZeilenAbstand_KopfFussZeile, _
                                                                     FontKopfFuss, _
                                                                     Abgeschlossen)
@@ -989,7 +989,7 @@ Public Class frmAdressbuchSerienBrief
         ' Verfügbare Höhe einer Seite
         VerfuegbareHoehe = Hoehe - RandOben - RandUnten - GDI_Temp.MeasureString("X", FontText).Height * DruckZeilenAbstand
 
-        Dim Temp As Single
+        Dim Oben_ZweiteSpalte As Single
 
         ' Falls ein Design/Format gewählt worden ist
         If cmbFormatVorl.Text <> "" And Not IsNothing(FormatVorlagen) Then
@@ -1032,7 +1032,7 @@ Public Class frmAdressbuchSerienBrief
                             ' Logo in der Mitte: Zeilen abwechselnd links und rechts vom Logo
                             If FormatVorlagen(formvorlindex).Logo_Position = "Mitte" Then
                                 BenoetigteHoehe = 0
-                                Temp = 0
+                                Oben_ZweiteSpalte = 0
 
                                 If Not IsNothing(DruckText) Then
                                     For zaehler = 0 To UBound(DruckText)
@@ -1047,12 +1047,12 @@ Public Class frmAdressbuchSerienBrief
                                             XStelle = Breite / 2 + LogoGroesse / 2
                                             XRechts = Breite - RandRechts
                                             Call Schreibe_TextMitUmbruch(DruckText(zaehler), GDI_Temp, XStelle, XRechts, BenoetigteHoehe, UntererRand, DruckZeilenAbstand_KopfFussZeile, FontKopfFuss, Abgeschlossen, RestText)
-                                            Temp = Temp + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
+                                            Oben_ZweiteSpalte = Oben_ZweiteSpalte + DruckZeilenAbstand_KopfFussZeile * GDI_Temp.MeasureString("X", FontKopfFuss).Height
                                         End If
                                     Next
                                 End If
                                 ' As on paper, the header height is that of the longer column.
-                                If BenoetigteHoehe < Temp Then BenoetigteHoehe = Temp
+                                If BenoetigteHoehe < Oben_ZweiteSpalte Then BenoetigteHoehe = Oben_ZweiteSpalte
                             Else
                                 ' Logo rechts: Text links neben dem Logo
                                 XStelle = RandLinks

@@ -59,7 +59,7 @@ Public Class frmAdressbuchSerienEMail
         Dim FoundNoMail As Boolean = False
         ' This is the maximum length of one mailto string. The empty prefix "mailto:?bcc=" already
         ' uses 12 of these characters.
-        Dim MaxMailLenght As Single = 1950
+        Dim MaxMailLaenge As Single = 1950
         SelVerteiler = -1
 
         If cmbVerteiler.Text <> "" Then SelVerteiler = cmbVerteiler.SelectedIndex
@@ -91,7 +91,7 @@ Public Class frmAdressbuchSerienEMail
                                     ' and counts a ";" even where none is added. When it would be
                                     ' exceeded, c is not advanced, so the same contact starts the
                                     ' next e-mail.
-                                    If Len(TheBCC(MailIndex) & ";" & TabelleAdressbuch.Rows(vID).Item(9)) > MaxMailLenght Then
+                                    If Len(TheBCC(MailIndex) & ";" & TabelleAdressbuch.Rows(vID).Item(9)) > MaxMailLaenge Then
                                         Exit While
                                     End If
                                     If TabelleAdressbuch.Rows(vID).Item(9) <> "" Then
