@@ -759,7 +759,7 @@ Public Class frmAdressbuch
         ' ****************************************
         Dim SelektiertEintrag() As Integer
         Dim Meldung As String
-        Dim nLauf As Integer
+        Dim TabellenIndex As Integer
 
         ' == Ermittlung der selektierten Einträge
         Select Case StandardEinstellungen.Sprache
@@ -802,7 +802,7 @@ Public Class frmAdressbuch
                         Try
 
                             ' == Laufindex
-                            nLauf = ErmTabellenIndex(SelektiertEintrag(i), grdAdressen, TabelleAdressbuch)
+                            TabellenIndex = ErmTabellenIndex(SelektiertEintrag(i), grdAdressen, TabelleAdressbuch)
 
                             '== Verteiler prüfen
 
@@ -826,7 +826,7 @@ Public Class frmAdressbuch
                                         Dim k As Integer
 
                                         For k = 0 To UBound(Verteiler(j).IDNummern)
-                                            If TabelleAdressbuch.Rows(nLauf)(0) = Verteiler(j).IDNummern(k) Then
+                                            If TabelleAdressbuch.Rows(TabellenIndex)(0) = Verteiler(j).IDNummern(k) Then
                                                 IDIndex = k
                                                 Exit For
                                             End If
@@ -860,7 +860,7 @@ Public Class frmAdressbuch
                             End If
 
                             ' == Tabellenzeile selektieren
-                            Dim DRow As DataRow = TabelleAdressbuch.Rows(nLauf)
+                            Dim DRow As DataRow = TabelleAdressbuch.Rows(TabellenIndex)
                             ' grdAdressen shows a separate copy of the data, so the grid row
                             ' numbers in SelektiertEintrag stay valid until
                             ' Erneuern_TabellenAnzeige runs below.
