@@ -70,8 +70,8 @@ Public Class frmAufgabenExport
                         End Select
 
                         For i = 0 To TempTabelleAufgabenAktiv.Rows.Count - 1
-                            ' Only the description column goes through Entferne_ZeilenUmbruch. An
-                            ' empty description skips the call and is written as an empty field.
+                            ' An empty description skips Entferne_ZeilenUmbruch and is written as
+                            ' an empty field.
                             If TempTabelleAufgabenAktiv.Rows(i)(3) <> "" Then
                                 BeschreibungCSV = Entferne_ZeilenUmbruch(TempTabelleAufgabenAktiv.Rows(i)(3))
                             Else

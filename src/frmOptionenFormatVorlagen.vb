@@ -1146,7 +1146,7 @@ Public Class frmOptionenFormatVorlagen
                 chkDatum.Checked = TempFormatVorlagen(i).Datum
                 ' Must follow the refill of cmbDatum above. Format 4 is listed only while a place is
                 ' set; without one the plain date of format 0 is shown.
-                cmbDatum.SelectedIndex = If(TempFormatVorlagen(i).DatumFormat > UBound(DatumsFormate), 0, TempFormatVorlagen(i).DatumFormat)
+                cmbDatum.SelectedIndex = DatumsFormat_Index(TempFormatVorlagen(i).DatumFormat)
 
 
                 chkKopfFussZeile_CheckedChanged(sender, e)

@@ -1110,12 +1110,21 @@ Module mdlGlobaleFunkt
 
 
     ''' <summary>
-    ''' The date as a template's DatumFormat shows it. Format 4, the place before the date, is in
-    ''' DatumsFormate only while a place is set; without one the plain date of format 0 is used.
+    ''' The entry of DatumsFormate that a template's DatumFormat selects. Format 4, the place
+    ''' before the date, is in DatumsFormate only while a place is set; without one the plain date
+    ''' of format 0 is used.
+    ''' </summary>
+    Public Function DatumsFormat_Index(ByVal DatumFormat As Integer) As Integer
+        If DatumFormat > UBound(DatumsFormate) Then Return 0
+        Return DatumFormat
+    End Function
+
+
+    ''' <summary>
+    ''' The date as a template's DatumFormat shows it.
     ''' </summary>
     Public Function DatumsFormat_Text(ByVal DatumFormat As Integer) As String
-        If DatumFormat > UBound(DatumsFormate) Then DatumFormat = 0
-        Return DatumsFormate(DatumFormat)
+        Return DatumsFormate(DatumsFormat_Index(DatumFormat))
     End Function
 
 
